@@ -56,7 +56,7 @@ namespace HistogramHelper
             for (int i = 0; i < similarHists.Count; i++)
             {
                 histograms[similarHists[i]].ClId = nextClusterId;
-                List<int> belongedHistogramsWithClusterId = this.GetAllPointsInCluster(histograms[similarHists[i]].ClId);
+                List<int> belongedHistogramsWithClusterId = this.GetAllSimilarHistogramIndices(similarHists[i]);
 
                 if (belongedHistogramsWithClusterId.Count >= this.minPoints - 1)
                 {
