@@ -1,0 +1,190 @@
+' Stands in for SQL Server Compact's SqlCeDataReader: reads the rows of Mono.Data.Sqlite's
+' SqliteDataReader, which does the work.
+Imports Mono.Data.Sqlite
+
+Namespace System.Data.SqlServerCe
+
+    Public Class SqlCeDataReader
+        Inherits DbDataReader
+
+        Private ReadOnly _inner As SqliteDataReader
+        Private ReadOnly _command As SqliteCommand
+
+        Friend Sub New(ByVal inner As SqliteDataReader, ByVal command As SqliteCommand)
+            _inner = inner
+            _command = command
+        End Sub
+
+        Public Overrides Function Read() As Boolean
+            Return _inner.Read()
+        End Function
+
+        Public Overrides Function NextResult() As Boolean
+            Return _inner.NextResult()
+        End Function
+
+        Public Overrides Sub Close()
+            _inner.Close()
+            _command.Dispose()
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then Close()
+            MyBase.Dispose(disposing)
+        End Sub
+
+        ''' <summary>
+        ''' SQLite's schema, with an INTEGER key that is the table's only key (SQLite's row id, which
+        ''' numbers itself as an IDENTITY column does) marked AutoIncrement.
+        ''' </summary>
+        Public Overrides Function GetSchemaTable() As DataTable
+            Dim schema As DataTable = _inner.GetSchemaTable()
+            If schema Is Nothing OrElse Not schema.Columns.Contains("IsAutoIncrement") OrElse Not schema.Columns.Contains("IsKey") Then Return schema
+            Dim keys As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+            For Each row As DataRow In schema.Rows
+                If row("IsKey") IsNot DBNull.Value AndAlso CBool(row("IsKey")) Then
+                    Dim table As String = Convert.ToString(row("BaseTableName"))
+                    keys(table) = If(keys.ContainsKey(table), keys(table), 0) + 1
+                End If
+            Next
+            For Each row As DataRow In schema.Rows
+                If row("IsKey") IsNot DBNull.Value AndAlso CBool(row("IsKey")) AndAlso keys(Convert.ToString(row("BaseTableName"))) = 1 _
+                   AndAlso String.Equals(Convert.ToString(row("DataTypeName")), "INTEGER", StringComparison.OrdinalIgnoreCase) Then
+                    row("IsAutoIncrement") = True
+                End If
+            Next
+            Return schema
+        End Function
+
+        Public Overrides ReadOnly Property Depth() As Integer
+            Get
+                Return _inner.Depth
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property FieldCount() As Integer
+            Get
+                Return _inner.FieldCount
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property HasRows() As Boolean
+            Get
+                Return _inner.HasRows
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsClosed() As Boolean
+            Get
+                Return _inner.IsClosed
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property RecordsAffected() As Integer
+            Get
+                Return _inner.RecordsAffected
+            End Get
+        End Property
+
+        Default Public Overrides ReadOnly Property Item(ByVal ordinal As Integer) As Object
+            Get
+                Return _inner(ordinal)
+            End Get
+        End Property
+
+        Default Public Overrides ReadOnly Property Item(ByVal name As String) As Object
+            Get
+                Return _inner(name)
+            End Get
+        End Property
+
+        Public Overrides Function GetBoolean(ByVal ordinal As Integer) As Boolean
+            Return _inner.GetBoolean(ordinal)
+        End Function
+
+        Public Overrides Function GetByte(ByVal ordinal As Integer) As Byte
+            Return _inner.GetByte(ordinal)
+        End Function
+
+        Public Overrides Function GetBytes(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer() As Byte, ByVal bufferOffset As Integer, ByVal length As Integer) As Long
+            Return _inner.GetBytes(ordinal, dataOffset, buffer, bufferOffset, length)
+        End Function
+
+        Public Overrides Function GetChar(ByVal ordinal As Integer) As Char
+            Return _inner.GetChar(ordinal)
+        End Function
+
+        Public Overrides Function GetChars(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer() As Char, ByVal bufferOffset As Integer, ByVal length As Integer) As Long
+            Return _inner.GetChars(ordinal, dataOffset, buffer, bufferOffset, length)
+        End Function
+
+        Public Overrides Function GetDataTypeName(ByVal ordinal As Integer) As String
+            Return _inner.GetDataTypeName(ordinal)
+        End Function
+
+        Public Overrides Function GetDateTime(ByVal ordinal As Integer) As Date
+            Return _inner.GetDateTime(ordinal)
+        End Function
+
+        Public Overrides Function GetDecimal(ByVal ordinal As Integer) As Decimal
+            Return _inner.GetDecimal(ordinal)
+        End Function
+
+        Public Overrides Function GetDouble(ByVal ordinal As Integer) As Double
+            Return _inner.GetDouble(ordinal)
+        End Function
+
+        Public Overrides Function GetEnumerator() As IEnumerator
+            Return New DbEnumerator(Me)
+        End Function
+
+        Public Overrides Function GetFieldType(ByVal ordinal As Integer) As Type
+            Return _inner.GetFieldType(ordinal)
+        End Function
+
+        Public Overrides Function GetFloat(ByVal ordinal As Integer) As Single
+            Return _inner.GetFloat(ordinal)
+        End Function
+
+        Public Overrides Function GetGuid(ByVal ordinal As Integer) As Guid
+            Return _inner.GetGuid(ordinal)
+        End Function
+
+        Public Overrides Function GetInt16(ByVal ordinal As Integer) As Short
+            Return _inner.GetInt16(ordinal)
+        End Function
+
+        Public Overrides Function GetInt32(ByVal ordinal As Integer) As Integer
+            Return _inner.GetInt32(ordinal)
+        End Function
+
+        Public Overrides Function GetInt64(ByVal ordinal As Integer) As Long
+            Return _inner.GetInt64(ordinal)
+        End Function
+
+        Public Overrides Function GetName(ByVal ordinal As Integer) As String
+            Return _inner.GetName(ordinal)
+        End Function
+
+        Public Overrides Function GetOrdinal(ByVal name As String) As Integer
+            Return _inner.GetOrdinal(name)
+        End Function
+
+        Public Overrides Function GetString(ByVal ordinal As Integer) As String
+            Return _inner.GetString(ordinal)
+        End Function
+
+        Public Overrides Function GetValue(ByVal ordinal As Integer) As Object
+            Return _inner.GetValue(ordinal)
+        End Function
+
+        Public Overrides Function GetValues(ByVal values() As Object) As Integer
+            Return _inner.GetValues(values)
+        End Function
+
+        Public Overrides Function IsDBNull(ByVal ordinal As Integer) As Boolean
+            Return _inner.IsDBNull(ordinal)
+        End Function
+    End Class
+
+End Namespace
