@@ -61,7 +61,7 @@ Public Class IndexerDB
     ''' Appended verbatim after "Order by" in every page query. It must name a column that exists in
     ''' the query being paged.
     ''' </summary>
-    Private mSortCol As String = "DupeGroupID"
+    Protected mSortCol As String = "DupeGroupID"
     ''' <summary>
     ''' Appended as a raw SQL condition to every page query. In Visual Basic, Nothing compares equal
     ''' to "", so an unset filter means no filter.
@@ -80,14 +80,14 @@ Public Class IndexerDB
     ''' The template of the same name ships in the application's startup folder, and NewProc and
     ''' RecopyDBFile copy it from there.
     ''' </summary>
-    Private Shared DBName As String = "DalriZo.sdf"
+    Protected Shared DBName As String = "DalriZo.sdf"
     Private Shared DBPathTmp As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
     ''' <summary>
     ''' Keeps everything before the last backslash of the per-user application data folder. For
     ''' ...\X\Y\Z this gives ...\X\Y. NewProc may replace this shared value with the temp folder,
     ''' which then applies to every later instance and to RecopyDBFile.
     ''' </summary>
-    Private Shared DBPath As String = DBPathTmp.Substring(0, DBPathTmp.LastIndexOf("\"))
+    Protected Shared DBPath As String = DBPathTmp.Substring(0, DBPathTmp.LastIndexOf("\"))
 
     ''' <summary>
     ''' Each call returns a new, already open connection, and the caller must close it. If opening
