@@ -453,6 +453,20 @@ Public Class DlgDownload
     End Sub
 
     ''' <summary>
+    ''' Hands this download to the progress dialog: its url, size and target file, the from and
+    ''' to lines, a title with the file's name, and the cancel caption its cancel button expects.
+    ''' </summary>
+    Public Sub InitDlgPro(ByVal fileName As String, ByVal p As DlgDownloadPro)
+        p.url = url
+        p.fileSize = fileSize
+        p.fileFullName = fileName
+        p.lb_from.Text = My.Resources.DownloadDialogMessage.LB_From & " " & url
+        p.lb_to.Text = My.Resources.DownloadDialogMessage.LB_To & " " & fileName
+        p.Text = My.Resources.DialogMessage.LB_Downloading & " " & Path.GetFileName(fileName)
+        p.bt_cancle.Text = My.Resources.DialogMessage.BT_Cancel
+    End Sub
+
+    ''' <summary>
     ''' Handles the MouseMove event of the DuplicateListBox control.
     ''' </summary>
     ''' <param name="sender">The source of the event.</param>
