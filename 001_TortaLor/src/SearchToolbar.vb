@@ -36,7 +36,7 @@ Partial Public Class SearchToolbar
     ''' <summary>
     ''' The history file is kept under the roaming application data folder for the current user.
     ''' </summary>
-    Public historyXmlPath As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\toolbarSearchHistory.xml"
+    Public historyXmlPath As String = Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "Reasonable Software House Ltd", "DalriZo 2011", "toolbarSearchHistory.xml")
     Public splitLocation As Point
 
     Public Structure StructAd
@@ -91,7 +91,7 @@ Partial Public Class SearchToolbar
                     Dim xn As XmlNode = xd.SelectSingleNode("configuration/appSettings/add[@key='language']")
                     ' If the config has no language entry, xn is Nothing and this throws into the
                     ' Catch. The culture is then left unchanged.
-                    language = xn.Attributes.Item("value").Value
+                    language = xn.Attributes.ItemOf("value").Value
                     System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(language.Trim)
                     mLan = language
                 End If
@@ -126,7 +126,7 @@ Partial Public Class SearchToolbar
 
     End Sub
 
-    Public Sub SearchComboBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub SearchComboBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchComboBox.GotFocus
         SugestTimer.Enabled = False
         OnGotFocus(e)
     End Sub
@@ -293,6 +293,7 @@ Partial Public Class SearchToolbar
         rootNode.AppendChild(valueText)
         historyDoc.AppendChild(rootNode)
 
+        Directory.CreateDirectory(Path.GetDirectoryName(historyXmlPath))
         historyDoc.Save(historyXmlPath)
     End Sub
 
@@ -386,7 +387,7 @@ Partial Public Class SearchToolbar
 
     End Sub
 
-    Private Sub SearchComboBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SearchComboBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchComboBox.LostFocus
         SugestTimer.Enabled = True
     End Sub
 #End Region
