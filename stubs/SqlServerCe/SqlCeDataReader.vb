@@ -88,13 +88,13 @@ Namespace System.Data.SqlServerCe
 
         Default Public Overrides ReadOnly Property Item(ByVal ordinal As Integer) As Object
             Get
-                Return _inner(ordinal)
+                Return GetValue(ordinal)
             End Get
         End Property
 
         Default Public Overrides ReadOnly Property Item(ByVal name As String) As Object
             Get
-                Return _inner(name)
+                Return GetValue(GetOrdinal(name))
             End Get
         End Property
 
@@ -123,7 +123,19 @@ Namespace System.Data.SqlServerCe
         End Function
 
         Public Overrides Function GetDateTime(ByVal ordinal As Integer) As Date
-            Return _inner.GetDateTime(ordinal)
+            Try
+                Return _inner.GetDateTime(ordinal)
+            Catch ex As FormatException
+                Return DateFromText(ordinal)
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' A date pasted into the SQL as text in the user's format (SQL Server Compact converts it on
+        ''' insert, SQLite keeps the text), read back as the date SQL Server Compact would return.
+        ''' </summary>
+        Private Function DateFromText(ByVal ordinal As Integer) As Date
+            Return Date.Parse(_inner.GetString(ordinal), Globalization.CultureInfo.CurrentCulture)
         End Function
 
         Public Overrides Function GetDecimal(ByVal ordinal As Integer) As Decimal
@@ -175,11 +187,19 @@ Namespace System.Data.SqlServerCe
         End Function
 
         Public Overrides Function GetValue(ByVal ordinal As Integer) As Object
-            Return _inner.GetValue(ordinal)
+            Try
+                Return _inner.GetValue(ordinal)
+            Catch ex As FormatException
+                Return DateFromText(ordinal)
+            End Try
         End Function
 
         Public Overrides Function GetValues(ByVal values() As Object) As Integer
-            Return _inner.GetValues(values)
+            Dim n As Integer = Math.Min(values.Length, FieldCount)
+            For i As Integer = 0 To n - 1
+                values(i) = GetValue(i)
+            Next
+            Return n
         End Function
 
         Public Overrides Function IsDBNull(ByVal ordinal As Integer) As Boolean
