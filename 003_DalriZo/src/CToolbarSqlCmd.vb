@@ -37,11 +37,11 @@ Public Class CToolbarSqlCmd
             Dim cmd As New SqlCeCommand
             cmd.Connection = _conn
 
-            ' Splits at the last backslash, so "C:\a\b.txt" gives folder "C:\a" and name "b.txt";
-            ' a path with no backslash makes Substring throw, which is caught, so nothing is
+            ' Splits at the last directory separator, so "C:\a\b.txt" gives folder "C:\a" and name "b.txt";
+            ' a path with no separator makes Substring throw, which is caught, so nothing is
             ' inserted.
-            Dim fileFolder As String = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
-            Dim fileName As String = fileFullPath.Substring(fileFullPath.LastIndexOf("\") + 1)
+            Dim fileFolder As String = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            Dim fileName As String = fileFullPath.Substring(fileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             Dim sqlcmd As String
             sqlcmd = "Select max(FileID) from IndexerFiles"
             cmd.CommandText = sqlcmd
@@ -127,10 +127,10 @@ Public Class CToolbarSqlCmd
             Dim cmd As New SqlCeCommand
             cmd.Connection = _conn
 
-            ' Same backslash split as in AddIndexerFileHashDirect, with the same exception when
-            ' there is no backslash.
-            Dim fileFolder As String = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
-            Dim fileName As String = fileFullPath.Substring(fileFullPath.LastIndexOf("\") + 1)
+            ' Same split as in AddIndexerFileHashDirect, with the same exception when
+            ' there is no separator.
+            Dim fileFolder As String = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            Dim fileName As String = fileFullPath.Substring(fileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             'Update file in IndexerFiles
             Dim sqlcmd As String = "update IndexerFiles set ComputeHashStatus=1, Hash=@Hash,fileSize=@FileSize,ModDate=@ModDate," & _
                                     "NTFSNumOfLinks=@NTFSNumOfLinks,NTFSDriveSN=@NTFSDriveSN,NTFSIndex=@NTFSIndex," & _

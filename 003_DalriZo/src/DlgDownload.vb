@@ -423,12 +423,12 @@ Public Class DlgDownload
     ''' <param name="e">The <see cref="System.EventArgs" /> instance containing the event data.</param>
     Private Sub bt_open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenButton.Click
         Try
-            Dim sTempFolderPath As String = Environment.GetEnvironmentVariable("TEMP")
+            Dim sTempFolderPath As String = Path.GetTempPath().TrimEnd(Path.DirectorySeparatorChar)
             Dim leafName As String = Path.GetFileName(url.Substring(url.LastIndexOf("/") + 1))
             If leafName = "." OrElse leafName = ".." Then
                 Throw New ArgumentException("Invalid file name in download URL: " + url)
             End If
-            Dim fileName As String = sTempFolderPath + "\" + leafName
+            Dim fileName As String = sTempFolderPath + Path.DirectorySeparatorChar + leafName
 
             Me.Visible = False
             Dim p As New DlgDownloadPro(DlgDownloadPro.enumAction.open)
@@ -604,13 +604,13 @@ Public Class DlgDownload
                         folderPath = dataTableIndexerFolder.Rows(0)("FolderPath").ToString.Trim
 
                         fileFullPath = ""
-                        ' Joins folder and file with exactly one backslash, so "C:\Dl\" and
+                        ' Joins folder and file with exactly one directory separator, so "C:\Dl\" and
                         ' "C:\Dl" both give "C:\Dl\a.zip". An empty folder path also takes this
                         ' branch, since -1 equals Length - 1, leaving the bare file name.
-                        If folderPath.LastIndexOf("\") = folderPath.Length - 1 Then
+                        If folderPath.LastIndexOf(Path.DirectorySeparatorChar) = folderPath.Length - 1 Then
                             fileFullPath = folderPath + indexerFilesRow.FileName
                         Else
-                            fileFullPath = folderPath + "\" + indexerFilesRow.FileName
+                            fileFullPath = folderPath + Path.DirectorySeparatorChar + indexerFilesRow.FileName
                         End If
 
                         ' Filled on the worker thread and read only in RunWorkerCompleted, after

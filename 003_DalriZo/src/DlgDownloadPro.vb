@@ -312,7 +312,7 @@ Public Class DlgDownloadPro
             Dim fileName As String = fileNameString
 
             Dim tpl = System.Net.ServicePointManager.DefaultConnectionLimit
-            threadProBar(blockNum).Maximum = blockLength
+            OnUIThread(Sub() threadProBar(blockNum).Maximum = blockLength)
             Dim Request As System.Net.HttpWebRequest
             Request = DirectCast(WebRequest.Create(url), System.Net.HttpWebRequest)
             Dim start As Integer = Convert.ToInt32(postion)
@@ -364,6 +364,7 @@ Public Class DlgDownloadPro
 
                 p = p + wInstance.Length
 
+                OnUIThread(Sub()
                 If MainProBar.Value + wInstance.Length > MainProBar.Maximum Then
                     MainProBar.Value = MainProBar.Maximum
                 Else
@@ -378,12 +379,13 @@ Public Class DlgDownloadPro
                 End If
 
                 gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
+                           End Sub)
 
                 If status = enumStatusType.stCancel Or status = enumStatusType.stStop Then
                     '如果保存断点信息
                     If postion < _end Then
                         '添加新行
-                        addNewRowToStatusTable(postion, _end, blockLength)
+                        OnUIThread(Sub() addNewRowToStatusTable(postion, _end, blockLength))
 
                     End If
                     Exit Do
@@ -395,6 +397,7 @@ Public Class DlgDownloadPro
             Request.Abort()
             Response.Close()
 
+            OnUIThread(Sub()
             If status = enumStatusType.stStart Then
                 statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
@@ -423,6 +426,7 @@ Public Class DlgDownloadPro
                     End If
                 End If
             End If
+                       End Sub)
 
             If (status = enumStatusType.stCancel) Then
                 Try
@@ -445,6 +449,18 @@ Public Class DlgDownloadPro
 
         Catch ex As Exception
             toolbarAppLogHelper.LogText("In DownloadFile Function: " & ex.ToString & vbCrLf)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs a change of the dialog's controls or shared state on the dialog's own thread, which
+    ''' the block workers need under Mono's X11 driver; once the dialog is gone it is dropped.
+    ''' </summary>
+    Private Sub OnUIThread(ByVal work As MethodInvoker)
+        If Me.IsDisposed Then Return
+        Try
+            If Me.InvokeRequired Then Me.Invoke(work) Else work()
+        Catch ex As ObjectDisposedException
         End Try
     End Sub
 
@@ -489,10 +505,10 @@ Public Class DlgDownloadPro
             Dim folder As String = GetFileFolder(fileFullName)
 
             If (System.IO.File.Exists(fileFullName)) Then
-                Shell("explorer.exe /select,""" & fileFullName.Replace("""", "") & """", AppWinStyle.NormalFocus)
+                Process.Start(folder)
 
             Else
-                Shell("explorer.exe /e,""" & folder.Replace("""", "") & """", AppWinStyle.NormalFocus)
+                Process.Start(folder)
             End If
 
             Me.Close()
@@ -515,8 +531,8 @@ Public Class DlgDownloadPro
     Function GetFileFolder(ByVal fileFullPath As String) As String
         Try
             Dim _path As String = ""
-            If fileFullPath.Contains("\") Then
-                _path = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
+            If fileFullPath.Contains(Path.DirectorySeparatorChar) Then
+                _path = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
             Else
                 _path = fileFullPath.Substring(0, fileFullPath.LastIndexOf(":") + 1)
             End If
@@ -565,7 +581,7 @@ Public Class DlgDownloadPro
             currentSize2 = currentSize1
             currentSize1 = proBar.Value
 
-            speed = (currentSize1 - currentSize2 + (currentSize2 - currentSize3) + (currentSize3 - currentSize4) + (currentSize4 - currentSize5)) / 3
+            speed = (currentSize1 - currentSize2 + (currentSize2 - currentSize3) + (currentSize3 - currentSize4) + (currentSize4 - currentSize5)) / 4
 
             If (speed > 0) Then
                 Dim strspeed = GetFileSizeFormat(speed)
@@ -604,7 +620,7 @@ Public Class DlgDownloadPro
             '更新目录
             Dim fileName As String = ""
             Dim folder As String = ""
-            fileName = fileFullName.Substring(fileFullName.LastIndexOf("\") + 1)
+            fileName = fileFullName.Substring(fileFullName.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             folder = GetFileFolder(fileFullName)
 
             Dim sqlCmd As New CToolbarSqlCmd
@@ -633,7 +649,7 @@ Public Class DlgDownloadPro
 
             Dim CloneDB As New IndexerDB(False)
 
-            If (fileFullName.Substring(0, fileFullName.LastIndexOf("\")).Equals(Environment.GetEnvironmentVariable("TEMP"))) Then
+            If (fileFullName.Substring(0, fileFullName.LastIndexOf(Path.DirectorySeparatorChar)).Equals(Path.GetTempPath().TrimEnd(Path.DirectorySeparatorChar))) Then
 
             Else
                 If IsFileExits(folderID, fileName.Trim) Then
@@ -719,7 +735,8 @@ Public Class DlgDownloadPro
         End If
     End Sub
 
-    Private Sub DlgDownloadPro_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub DlgDownloadPro_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If status <> enumStatusType.stStart OrElse finishedThreadNum = threadCount Then Return
         Dim dr = MessageBox.Show(My.Resources.DialogMessage.DO_Cancle, "Cancel", MessageBoxButtons.YesNo)
         If dr = Windows.Forms.DialogResult.Yes Then
             status = enumStatusType.stStop
@@ -831,8 +848,10 @@ Public Class DlgDownloadPro
             Dim fileName As String = fileNameString
 
             Dim tpl = System.Net.ServicePointManager.DefaultConnectionLimit
+            OnUIThread(Sub()
             threadProBar(blockNum).Maximum = blockLength
             threadProBar(blockNum).Value = blockLength - (endPoint - startPoint) - 1
+                       End Sub)
 
             Dim Request As System.Net.HttpWebRequest
             Request = DirectCast(WebRequest.Create(url), System.Net.HttpWebRequest)
@@ -875,6 +894,7 @@ Public Class DlgDownloadPro
 
                 p = p + wInstance.Length
 
+                OnUIThread(Sub()
                 If MainProBar.Value + wInstance.Length > MainProBar.Maximum Then
                     MainProBar.Value = MainProBar.Maximum
                 Else
@@ -889,10 +909,11 @@ Public Class DlgDownloadPro
                 End If
 
                 gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
+                           End Sub)
 
                 If status = enumStatusType.stCancel Or status = enumStatusType.stStop Then
                     '添加新行
-                    addNewRowToStatusTable(postion, _end, blockLength)
+                    OnUIThread(Sub() addNewRowToStatusTable(postion, _end, blockLength))
                     Exit Do
                 End If
             Loop Until fileNo <= 0
@@ -902,6 +923,7 @@ Public Class DlgDownloadPro
             Request.Abort()
             Response.Close()
 
+            OnUIThread(Sub()
             If status = enumStatusType.stStart Then
                 statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
@@ -929,6 +951,7 @@ Public Class DlgDownloadPro
                     End If
                 End If
             End If
+                       End Sub)
 
             If (status = enumStatusType.stCancel) Then
                 Try
