@@ -7,6 +7,7 @@ Public Class DlgGuidSetting
 
     Private Sub DlgGuidSetting_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         AddHandler Me.panelInstant.OnNext, AddressOf Me.OnNext
+        AddHandler Me.panelInstant.OnClose, AddressOf Me.OnClose
         Me.Controls.Add(panelInstant)
     End Sub
 
