@@ -33,27 +33,9 @@ Namespace System.Data.SqlServerCe
             MyBase.Dispose(disposing)
         End Sub
 
-        ''' <summary>
-        ''' SQLite's schema, with an INTEGER key that is the table's only key (SQLite's row id, which
-        ''' numbers itself as an IDENTITY column does) marked AutoIncrement.
-        ''' </summary>
+        ''' <summary>SQLite's schema: an INTEGER PRIMARY KEY AUTOINCREMENT column (an IDENTITY column) is AutoIncrement.</summary>
         Public Overrides Function GetSchemaTable() As DataTable
-            Dim schema As DataTable = _inner.GetSchemaTable()
-            If schema Is Nothing OrElse Not schema.Columns.Contains("IsAutoIncrement") OrElse Not schema.Columns.Contains("IsKey") Then Return schema
-            Dim keys As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
-            For Each row As DataRow In schema.Rows
-                If row("IsKey") IsNot DBNull.Value AndAlso CBool(row("IsKey")) Then
-                    Dim table As String = Convert.ToString(row("BaseTableName"))
-                    keys(table) = If(keys.ContainsKey(table), keys(table), 0) + 1
-                End If
-            Next
-            For Each row As DataRow In schema.Rows
-                If row("IsKey") IsNot DBNull.Value AndAlso CBool(row("IsKey")) AndAlso keys(Convert.ToString(row("BaseTableName"))) = 1 _
-                   AndAlso String.Equals(Convert.ToString(row("DataTypeName")), "INTEGER", StringComparison.OrdinalIgnoreCase) Then
-                    row("IsAutoIncrement") = True
-                End If
-            Next
-            Return schema
+            Return _inner.GetSchemaTable()
         End Function
 
         Public Overrides ReadOnly Property Depth() As Integer
