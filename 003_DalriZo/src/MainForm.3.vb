@@ -63,6 +63,7 @@ Partial Public Class MainForm
             ' function falls out of the Try and returns DialogResult.None, which callers do not
             ' treat as OK.
             gSearchDB.IsDirty = False
+            My.Settings.LastSession = Filename
             Return DialogResult.OK
         Catch ex As Exception
             ExpHelper.ErrorReport(ex, "Error saving session.")
@@ -322,7 +323,7 @@ Partial Public Class MainForm
         Try
             If (gSearchDB.SrchArg.mEmailArg.Valid) Then
                 If pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows.Count > 0 Then
-                    Dim sFiles(pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows.Count) As String
+                    Dim sFiles(pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows.Count - 1) As String
                     For Each r As DataGridViewRow In pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows
                         ' In mail mode the rows are identified by their Outlook EntryId, not by
                         ' file id, so the matching mail marking call is used.

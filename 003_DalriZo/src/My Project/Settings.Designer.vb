@@ -103,6 +103,18 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public Property LastSession() As String
+            Get
+                Return CType(Me("LastSession"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("LastSession") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("True")> _
         Public Property PreviewWholeGroup() As Boolean
             Get
