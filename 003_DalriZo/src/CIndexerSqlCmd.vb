@@ -21,9 +21,8 @@ Public Class CIndexerSqlCmd
 
     Function GetDBPath() As String
         Dim appDataPath As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
-        ' Drops the last folder of the per-user application data path; a path without a backslash
-        ' makes Substring throw.
-        Dim roamingAppDataPath As String = appDataPath.Substring(0, appDataPath.LastIndexOf("\"))
+        ' Drops the last folder of the per-user application data path.
+        Dim roamingAppDataPath As String = appDataPath.Substring(0, appDataPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         Dim dbPath As String = roamingAppDataPath + "\DalriZo.sdf"
         Return dbPath
     End Function

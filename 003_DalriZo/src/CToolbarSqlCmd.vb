@@ -15,11 +15,11 @@ Public Class CToolbarSqlCmd
     Dim _conn As SqlCeConnection
     Public Sub Open()
         Try
-            Dim dbdir As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\BeldeLor"
+            Dim dbdir As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\Reasonable Software House Ltd"
             ' Points to the database file under the user's application data folder, with Max
             ' Database Size in megabytes; if Open fails, the error is only logged and the
             ' connection may stay unopened.
-            Dim sConnStr As String = "Data Source = " + System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\BeldeLor\DalriZo 2011\DalriZo.sdf" + ";Max Database Size = " & "2048"
+            Dim sConnStr As String = "Data Source = " + System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf" + ";Max Database Size = " & "2048"
             _conn = New SqlCeConnection(sConnStr)
             _conn.Open()
         Catch ex As Exception

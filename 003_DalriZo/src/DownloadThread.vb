@@ -9,7 +9,7 @@ Imports System.Net
 ''' </summary>
 Public Class DownloadThread
 
-    Public dbPathString = "Data Source = " + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Contoso Apps\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
+    Public dbPathString = "Data Source = " + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
 
     Public url As String
     Public position As Long 'Start position of the chunk to be downloaded

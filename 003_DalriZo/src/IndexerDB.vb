@@ -83,11 +83,11 @@ Public Class IndexerDB
     Protected Shared DBName As String = "DalriZo.sdf"
     Private Shared DBPathTmp As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
     ''' <summary>
-    ''' Keeps everything before the last backslash of the per-user application data folder. For
+    ''' Keeps everything before the last separator of the per-user application data folder. For
     ''' ...\X\Y\Z this gives ...\X\Y. NewProc may replace this shared value with the temp folder,
     ''' which then applies to every later instance and to RecopyDBFile.
     ''' </summary>
-    Protected Shared DBPath As String = DBPathTmp.Substring(0, DBPathTmp.LastIndexOf("\"))
+    Protected Shared DBPath As String = DBPathTmp.Substring(0, DBPathTmp.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
     ''' <summary>
     ''' Each call returns a new, already open connection, and the caller must close it. If opening
@@ -379,7 +379,7 @@ Public Class IndexerDB
             DBPath = _DBPath
         End If
         qq = Nothing
-        mypath = _DBPath + "\" + DBName
+        mypath = IO.Path.Combine(_DBPath, DBName)
         ' Points at the same file as mypath. Every connection from ConnectObj goes to this file.
         ConnString = "Data Source=" + _DBPath + "\" + DBName + ";Max Database Size = 3072"
         qq = My.Computer.FileSystem
@@ -388,7 +388,7 @@ Public Class IndexerDB
         ' The copy overwrites the file, so ClearPreviousDB discards all indexed data. An existing
         ' file is otherwise kept as it is.
         If Not qq.FileExists(mypath) OrElse ClearPreviousDB Then
-            qq.CopyFile(Application.StartupPath + "\" + DBName, mypath, True)
+            qq.CopyFile(IO.Path.Combine(Application.StartupPath, DBName), mypath, True)
         End If
         qq = Nothing
         Init()
