@@ -34,4 +34,85 @@ Partial Public Class MainForm
         MyBase.Dispose(disposing)
     End Sub
 
+    ''' <summary>
+    ''' Set when the program was started with /startup (from the Run key SetStartUp writes): the
+    ''' window stays hidden and DalriZo waits in the tray.
+    ''' </summary>
+    Private mStartHidden As Boolean
+
+    ''' <summary>
+    ''' DalriZo.exe [session file | null] [/startup]: prepares the database from the template, loads
+    ''' the session given, and starts the splash work; the indexer follows 10 s after it (UpdateTimer).
+    ''' </summary>
+    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        Dim args As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
+        For Each a As String In args
+            If a.Trim.ToLower = "/startup" Then mStartHidden = True
+        Next
+        If mStartHidden Then
+            Me.ShowInTaskbar = False
+            Me.WindowState = FormWindowState.Minimized
+        End If
+        LoadLanguage()
+        CheckDownloadStatus()
+        If MainLib.gSearchDB Is Nothing Then MainLib.gSearchDB = New SearchDB(False)
+        If args.Count > 0 AndAlso args(0) <> "null" AndAlso Not args(0).StartsWith("/") Then
+            LoadSession(args(0), True)
+        End If
+        StatusMsg.Text = My.Resources.DialogMessage.LB_Ready
+        BGWorkSplashScreen.RunWorkerAsync()
+    End Sub
+
+    Private Sub MainForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        If mStartHidden Then Me.Hide()
+    End Sub
+
+    ''' <summary>
+    ''' The start-up work behind the splash: the indexer and its database connection, and the Run key
+    ''' that starts DalriZo in the tray at logon.
+    ''' </summary>
+    Private Sub BGWorkSplashScreen_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BGWorkSplashScreen.DoWork
+        gIndexer = New IndexerEngine
+        SetStartUp()
+    End Sub
+
+    Private Sub BGWorkSplashScreen_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BGWorkSplashScreen.RunWorkerCompleted
+        If e.Error IsNot Nothing Then ExpHelper.ErrorReport(e.Error, "Error starting DalriZo.")
+        UpdateTimer.Enabled = True
+        If Not My.Settings.HavePopoutGuid AndAlso Not mStartHidden Then
+            Dim guide As New DlgGuidSetting
+            guide.Show(Me)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Closing the window asks as Quit does; only a Yes ends the program.
+    ''' </summary>
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
+        QuitToolStripMenuItem_Click(sender, e)
+        e.Cancel = True
+    End Sub
+
+    Private Sub Button1_Joined(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Button1_Click(sender, e)
+    End Sub
+
+    Private Sub tlbMain_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs) Handles tlbMain.ButtonClick
+        If e.Button Is TBtnDownload Then
+            Dim dlg As New DlgAddDownloadUrl
+            dlg.Show()
+        ElseIf e.Button Is ToolBarButton2 Then
+            DefinereportToolStripMenuItem_Click(sender, e)
+        ElseIf e.Button Is TBtnMark Then
+            SmartMarkerToolStripMenuItem_Click(sender, e)
+        ElseIf e.Button Is TBtnSS Then
+            SaveSpaceToolStripMenuItem_Click(sender, e)
+        ElseIf e.Button Is TBtnExport Then
+            ExportToolStripMenuItem_Click(sender, e)
+        ElseIf e.Button Is TBtnVersion Then
+            ToolStripStatusLabelVersion_Click(sender, e)
+        End If
+    End Sub
+
 End Class
