@@ -196,7 +196,7 @@ Partial Public Class SearchToolbar
                 ' so the host can move focus out of the band.
                 If msg.wParam = Keys.Tab Or msg.wParam = Keys.F6 Then
                     ' Check whether tab has been successfully processed.
-                    If Me.SelectNextControl(Me.ActiveControl, _
+                    If Me.SelectNextControl(Me.SplitContainer1.ActiveControl, _
                         IIf(Control.ModifierKeys = Keys.Shift, False, True), _
                         True, True, False) Then
                         Return 0

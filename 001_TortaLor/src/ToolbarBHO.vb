@@ -2,6 +2,7 @@ Imports BandObjectLib
 Imports Microsoft.Win32
 Imports System.Runtime.InteropServices
 
+<Guid("742677E4-86AC-4FAC-A004-8C7DB1DD84A5")> _
 Public Class ToolbarBHO
     Implements IObjectWithSite
     Dim explorer As SHDocVw.InternetExplorer

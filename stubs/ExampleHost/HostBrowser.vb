@@ -10,9 +10,13 @@ Public Class HostBrowser
     Private ReadOnly bands As New Dictionary(Of Guid, BandObject)
     Private focusedBand As BandObject
 
+    ''' <summary>The URL of the page shown last.</summary>
+    Public Property LocationURL As String
+
     Public Sub Navigate(ByVal URL As String, ByRef Flags As Object, ByRef TargetFrameName As Object, ByRef PostData As Object, ByRef Headers As Object) Implements SHDocVw.IWebBrowser2.Navigate
         Console.WriteLine("Navigate: " & URL)
         Console.Out.Flush()
+        LocationURL = URL
         Window.ShowPage(URL)
     End Sub
 
