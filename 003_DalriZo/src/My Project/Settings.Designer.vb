@@ -199,6 +199,16 @@ Namespace My
                 Return CType(Me("DalriZo_prineRo_Service"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8765/DalriZoService/Service.asmx")> _
+        Public ReadOnly Property DalriZo_DalriZoService_Service() As String
+            Get
+                Return CType(Me("DalriZo_DalriZoService_Service"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

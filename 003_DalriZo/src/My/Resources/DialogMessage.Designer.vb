@@ -461,5 +461,95 @@ Namespace My.Resources
                 Return ResourceManager.GetString("SP_VisitOrderPage", resourceCulture)
             End Get
         End Property
+        '''<summary>
+        '''  Looks up a localized string similar to Later.
+        '''</summary>
+        Friend Shared ReadOnly Property RG_Later() As String
+            Get
+                Return ResourceManager.GetString("RG_Later", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to The registration code was not accepted. Check the name and the code and try again, or buy DalriZo on the order page..
+        '''</summary>
+        Friend Shared ReadOnly Property RG_Refused() As String
+            Get
+                Return ResourceManager.GetString("RG_Refused", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to You are using the free edition of DalriZo. Register it to use all its features..
+        '''</summary>
+        Friend Shared ReadOnly Property RG_Reminder() As String
+            Get
+                Return ResourceManager.GetString("RG_Reminder", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to {0} is already subscribed to the DalriZo newsletter..
+        '''</summary>
+        Friend Shared ReadOnly Property SB_AlreadySubscribed() As String
+            Get
+                Return ResourceManager.GetString("SB_AlreadySubscribed", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to The subscription could not be sent: {0}.
+        '''</summary>
+        Friend Shared ReadOnly Property SB_Failed() As String
+            Get
+                Return ResourceManager.GetString("SB_Failed", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Please enter a valid e-mail address..
+        '''</summary>
+        Friend Shared ReadOnly Property SB_InvalidEmail() As String
+            Get
+                Return ResourceManager.GetString("SB_InvalidEmail", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to {0} is subscribed to the DalriZo newsletter. Please confirm with the link in the e-mail we sent you..
+        '''</summary>
+        Friend Shared ReadOnly Property SB_Subscribed() As String
+            Get
+                Return ResourceManager.GetString("SB_Subscribed", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Could not check for updates: {0}.
+        '''</summary>
+        Friend Shared ReadOnly Property UP_CheckFailed() As String
+            Get
+                Return ResourceManager.GetString("UP_CheckFailed", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to DalriZo {0} is available (you have {1}). Do you want to open the download page?.
+        '''</summary>
+        Friend Shared ReadOnly Property UP_NewVersion() As String
+            Get
+                Return ResourceManager.GetString("UP_NewVersion", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Your DalriZo is up to date (version {0})..
+        '''</summary>
+        Friend Shared ReadOnly Property UP_UpToDate() As String
+            Get
+                Return ResourceManager.GetString("UP_UpToDate", resourceCulture)
+            End Get
+        End Property
+
     End Class
 End Namespace
