@@ -79,7 +79,7 @@ Partial Public Class MainForm
     End Sub
 #End Region
 
-    Private Sub UpgradeToEnterpriseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpgradeToEnterpriseToolStripMenuItem1.Click
+    Private Sub UpgradeToEnterpriseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpgradeToEnterpriseToolStripMenuItem1.Click, UpgradeToEnterpriseToolStripMenuItem.Click
         Dim oDlg As dlgUpgrade
         oDlg = New dlgUpgrade
         ' The upgrade menu is hidden only when the dialog returns OK.
@@ -190,11 +190,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DalriZoNotifier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DalriZoNotifier.Click
-        ' NotifyIcon raises Click with MouseEventArgs, so the cast yields the button. Only a left
-        ' click restores the window.
-        Dim mouseEvent As Windows.Forms.MouseEventArgs = e
+        ' On Windows NotifyIcon raises Click with MouseEventArgs, so the cast yields the button and
+        ' only a left click restores the window. Mono passes EventArgs.Empty (no button): restore.
+        Dim mouseEvent As Windows.Forms.MouseEventArgs = TryCast(e, Windows.Forms.MouseEventArgs)
 
-        If mouseEvent.Button = MouseButtons.Left Then
+        If mouseEvent Is Nothing OrElse mouseEvent.Button = MouseButtons.Left Then
             Me.ShowInTaskbar = True
             Me.Show()
             If Me.WindowState = FormWindowState.Minimized Then

@@ -14,6 +14,13 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
+    ''' The result menu shows the stored preview-whole-group choice (a click flips both).
+    ''' </summary>
+    Private Sub CMSResult_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CMSResult.Opening
+        TSMIPreviewWhole.Checked = My.Settings.PreviewWholeGroup
+    End Sub
+
+    ''' <summary>
     ''' Help menu: Check for updates, telling the result either way.
     ''' </summary>
     Public Sub ChkUpdate()
