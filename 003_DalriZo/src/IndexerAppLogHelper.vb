@@ -4,18 +4,21 @@ Module IndexerAppLogHelper
     Public Sub LogText(ByVal textInfo As String)
         Dim strFileName As String
 
-        ' Creates the log file in the install folder on first use, then appends one timestamped
-        ' line per call.
-        strFileName = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + "\Fabrikam DalriZo 2011 Home Beta\log_IndexerService.txt"
+        ' Creates the log file in the install folder (the program's own folder) on first use, then
+        ' appends one timestamped line per call. The scan and the watchers log from several
+        ' threads, so one call writes at a time.
+        strFileName = Path.Combine(Application.StartupPath, "log_IndexerService.txt")
 
-        If Not File.Exists(strFileName) Then
-            File.CreateText(strFileName).Close()
-        End If
+        SyncLock GetType(IndexerAppLogHelper)
+            If Not File.Exists(strFileName) Then
+                File.CreateText(strFileName).Close()
+            End If
 
-        Using sw As StreamWriter = New StreamWriter(strFileName, True)
-            sw.WriteLine(Date.Now() + ": " + textInfo)
-            sw.Close()
-        End Using
+            Using sw As StreamWriter = New StreamWriter(strFileName, True)
+                sw.WriteLine(Date.Now() + ": " + textInfo)
+                sw.Close()
+            End Using
+        End SyncLock
     End Sub
 
 End Module

@@ -944,16 +944,16 @@ Public Class IndexerDB
     End Function
 
     ''' <summary>
-    ''' Splits the path at its last backslash, so C:\a\b.txt is looked up as folder "c:\a" and name
-    ''' "b.txt". A path without a backslash makes Substring throw, which is logged, and the function
-    ''' then returns False.
+    ''' Splits the path at its last separator ("\", "/" under Mono), so C:\a\b.txt is looked up as
+    ''' folder "c:\a" and name "b.txt". A path without a separator makes Substring throw, which is
+    ''' logged, and the function then returns False.
     ''' </summary>
     Public Function IsIndexerFileExist(ByVal FileFullPath As String) As Boolean
         Try
             Dim sSQL As String
             Dim FolderPath As String, FileName As String
-            FolderPath = FileFullPath.Substring(0, FileFullPath.LastIndexOf("\"))
-            FileName = FileFullPath.Substring(FileFullPath.LastIndexOf("\") + 1)
+            FolderPath = FileFullPath.Substring(0, FileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            FileName = FileFullPath.Substring(FileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             sSQL = String.Format("Select * from IndexerFiles inf " + _
                                  "inner join IndexerFolders info on inf.folderid=info.folderid " + _
                                  "where info.FolderPath='{0}' and inf.FileName='{1}'", FolderPath.ToLower.Replace("'", "''"), FileName.ToLower.Replace("'", "''"))
@@ -1016,14 +1016,16 @@ Public Class IndexerDB
             Dim myCommand As SqlCeCommand
             Dim connection As SqlCeConnection
             Dim FolderPath As String, FileName As String, folderID As Long
-            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
-            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf("\") + 1)
+            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             Dim sFolderID As Object
             Dim Sql As String
             Sql = "Select Max(folderID) from IndexerFolders where folderPath='" + FolderPath.Trim.ToLower.Replace("'", "''") + "'"
             sFolderID = ExecuteScalar(Sql)
             If sFolderID Is DBNull.Value Or sFolderID Is Nothing Then
-                folderID = AddIndexerFolderDirect(FolderPath)
+                ' AddIndexerFolderDirect returns a success flag, so the new folder's id is read back.
+                AddIndexerFolderDirect(FolderPath)
+                folderID = Convert.ToInt64(ExecuteScalar(Sql))
             Else
                 folderID = Convert.ToInt64(ExecuteScalar(Sql))
             End If
@@ -1090,8 +1092,8 @@ Public Class IndexerDB
             Dim myCommand As SqlCeCommand
             Dim connection As SqlCeConnection
             Dim FolderPath As String, FileName As String
-            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
-            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf("\") + 1)
+            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
 
             Dim Sql As String
 
@@ -1121,7 +1123,8 @@ Public Class IndexerDB
 
     ''' <summary>
     ''' GetChanges returns Nothing when no row is pending, which is why Update is guarded. The
-    ''' command builder supplies the INSERT for the Added rows in the copy.
+    ''' command builder supplies the INSERT for the Added rows in the copy. The buffered rows are
+    ''' then cleared, so the next call does not send them again.
     ''' </summary>
     Public Sub UpdateIndexerFiles()
         Try
@@ -1131,6 +1134,7 @@ Public Class IndexerDB
             Dim cmdb As New SqlCeCommandBuilder(mAdpIndexerFiles)
             ds = FilesDS.Tables("IndexerFiles").GetChanges()
             If ds IsNot Nothing Then mAdpIndexerFiles.Update(ds)
+            FilesDS.Tables("IndexerFiles").Clear()
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
         End Try
@@ -1153,7 +1157,8 @@ Public Class IndexerDB
     ''' <summary>
     ''' Sends pending IndexerNTFS rows to the database in batches of at most 1000, so 2500 rows go
     ''' out as 1000, 1000 and 500. A batch that fails is logged and the loop goes on with the next
-    ''' one, so one bad row only loses its own batch.
+    ''' one, so one bad row only loses its own batch. The buffered rows are then cleared, so the
+    ''' next call sends only rows added since.
     ''' </summary>
     Public Sub UpdateIndexerNTFSIndexes()
         Dim BLOCK_SIZE As Integer
@@ -1184,6 +1189,7 @@ Public Class IndexerDB
                     IndexerAppLogHelper.LogText(ex.ToString)
                 End Try
             Loop
+            FilesDS.Tables("IndexerNTFS").Clear()
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
         End Try
@@ -1203,7 +1209,8 @@ Public Class IndexerDB
 
     ''' <summary>
     ''' Batches pending IndexerHash rows in the same way as UpdateIndexerNTFSIndexes. Each row
-    ''' becomes an UPDATE of Hash and ComputeHashStatus for its FileID.
+    ''' becomes an UPDATE of Hash and ComputeHashStatus for its FileID. The buffered rows are then
+    ''' cleared.
     ''' </summary>
     Public Sub UpdateIndexerFilesHashes()
         Dim BLOCK_SIZE As Integer
@@ -1234,6 +1241,7 @@ Public Class IndexerDB
                     IndexerAppLogHelper.LogText(ex.ToString)
                 End Try
             Loop
+            FilesDS.Tables("IndexerHash").Clear()
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
         End Try
@@ -1279,8 +1287,8 @@ Public Class IndexerDB
                                             Optional ByVal NTFSIndexLow As Long = 0)
         Try
             Dim FolderPath As String, FileName As String
-            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
-            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf("\") + 1)
+            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             Dim sSQL As String
             sSQL = "update IndexerFiles set ComputeHashStatus=1, Hash=@Hash,fileSize=@FileSize,ModDate=@ModDate,NTFSNumOfLinks=@NTFSNumOfLinks,NTFSDriveSN=@NTFSDriveSN,NTFSIndex=@NTFSIndex,NTFSIndexHigh=@NTFSIndexHigh,NTFSIndexLow=@NTFSIndexLow where FileName=@FileName and FolderID in(Select FolderID From IndexerFolders Where FolderPath=@FolderPath)"
             Dim connection As SqlCeConnection
@@ -1345,13 +1353,13 @@ Public Class IndexerDB
         Try
             Dim FolderPath As String, FileName As String
             Dim FolderPathOld As String, FileNameOld As String, fileIDold As Long
-            FileNameOld = oldFilePath.Substring(oldFilePath.LastIndexOf("\") + 1)
-            FolderPathOld = oldFilePath.Substring(0, oldFilePath.LastIndexOf("\"))
+            FileNameOld = oldFilePath.Substring(oldFilePath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
+            FolderPathOld = oldFilePath.Substring(0, oldFilePath.LastIndexOf(Path.DirectorySeparatorChar))
             fileIDold = Convert.ToInt64(ExecuteScalar(String.Format("Select max(fileID) from IndexerFiles Where fileName='{0}'" + _
                                    " and folderID in (Select folderID from IndexerFolders Where folderPath='{1}')", FileNameOld.Replace("'", "''"), FolderPathOld.Replace("'", "''"))))
 
-            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
-            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf("\") + 1)
+            FolderPath = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
+            FileName = fileFullPath.Substring(fileFullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             Dim sSQL As String
             sSQL = "update IndexerFiles set ComputeHashStatus=1, Hash=@Hash,fileSize=@fileSize,ModDate=@ModDate,NTFSNumOfLinks=@NTFSNumOfLinks,NTFSDriveSN=@NTFSDriveSN,NTFSIndex=@NTFSIndex, FileName=@FileName,NTFSIndexHigh=@NTFSIndexHigh,NTFSIndexLow=@NTFSIndexLow where fileID=@fileID"
             Dim connection As SqlCeConnection
@@ -1551,14 +1559,14 @@ Public Class IndexerDB
         End Try
     End Function
     ''' <summary>
-    ''' Counts rows with a nonzero NTFSIndex, which are exactly the rows GetThousandIndexerFiles
-    ''' leaves out.
+    ''' Counts rows whose NTFSIndex is set (0 on a volume that is not NTFS), which are exactly the
+    ''' rows GetThousandIndexerFiles leaves out.
     ''' </summary>
     Public Function ComputedTotalFilesNum2() As Long
         Try
 
             Dim sSQL As String
-            sSQL = "Select Count(*) from Indexerfiles Where NTFSIndex is not null and NTFSIndex<>0"
+            sSQL = "Select Count(*) from Indexerfiles Where NTFSIndex is not null"
             Dim nTotal As Long
             nTotal = Convert.ToInt64(ExecuteScalar(sSQL))
             Return nTotal
@@ -1598,8 +1606,9 @@ Public Class IndexerDB
     End Function
 
     ''' <summary>
-    ''' Returns up to 1000 files whose NTFSIndex is null or 0, joined with their folders so the
-    ''' caller can build full paths. Both tables have a folderid column, and DataTable renames the
+    ''' Returns up to 1000 files whose NTFSIndex is not yet set (null; a volume that is not NTFS
+    ''' stores 0, so those rows are done too), joined with their folders so the caller can build
+    ''' full paths. Both tables have a folderid column, and DataTable renames the
     ''' second one with a numeric suffix (folderid1).
     ''' </summary>
     Public Function GetThousandIndexerFiles() As DataTable
@@ -1608,7 +1617,7 @@ Public Class IndexerDB
             connection = Me.ConnectObj()
             Try
                 Dim sSQL As String
-                sSQL = "select top(1000) * from indexerfiles f inner join indexerfolders fo on f.folderid = fo.folderid where NTFSIndex is null or NTFSIndex=0"
+                sSQL = "select top(1000) * from indexerfiles f inner join indexerfolders fo on f.folderid = fo.folderid where NTFSIndex is null"
                 Dim adapter As SqlCeDataAdapter
                 Dim resultDS As DataTable
                 adapter = New SqlCeDataAdapter(sSQL, connection)

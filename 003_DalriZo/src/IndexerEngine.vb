@@ -35,6 +35,12 @@ Public Class IndexerEngine
     ''' </summary>
     Public mIndexerStatus As enumIndexerStatus = enumIndexerStatus.stPausing
     Private IndexerExclFolders As String()
+    ''' <summary>
+    ''' The watchers made by the first OnStart and the worker of the running scan, which OnStop
+    ''' cancels.
+    ''' </summary>
+    Private mWatchers As FileSystemWatcher()
+    Private mWorker As BackgroundWorker
     Enum enumIndexerStatus
         stStop = 0
         stContinue = 1
@@ -54,13 +60,14 @@ Public Class IndexerEngine
     ''' Collects the Windows folder and the Program Files folders to skip. For "C:\Program Files
     ''' (x86)", cutting after the last "s" gives "C:\Program Files", so both program folders are
     ''' excluded. For "C:\Program Files" the cut leaves the path unchanged and the same entry is
-    ''' added twice. AddRange is the last step, so an exception leaves the list unchanged and is
-    ''' only logged.
+    ''' added twice. Folders that are empty here (Mono has no Windows or Program Files folder) are
+    ''' left out, since an empty entry would match every path. AddRange is the last step, so an
+    ''' exception leaves the list unchanged and is only logged.
     ''' </summary>
     Public Sub InitIndexerExcludeFolders()
         Try
             Dim ProgramFilesFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
-            Dim sDrv As String = ProgramFilesFolder.Substring(0, ProgramFilesFolder.IndexOf("\")).Trim.ToLower
+            Dim sDrv As String = ProgramFilesFolder.Substring(0, Math.Max(ProgramFilesFolder.IndexOf("\"), 0)).Trim.ToLower
             Dim WinSysPath As String
             Dim ProgramFilesFolder2 As String
             If ProgramFilesFolder.Contains("86") Then
@@ -72,7 +79,7 @@ Public Class IndexerEngine
             WinSysPath = System.Environment.GetEnvironmentVariable("windir")
             Dim dirArr As String() = New String() {WinSysPath, ProgramFilesFolder, ProgramFilesFolder2}
             If dirArr IsNot Nothing Then
-                mIndexerExclFolders.AddRange(dirArr)
+                mIndexerExclFolders.AddRange(Array.FindAll(dirArr, Function(s) Not String.IsNullOrEmpty(s)))
             End If
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
@@ -102,35 +109,36 @@ Public Class IndexerEngine
     Public Function OnStart(ByVal worker As BackgroundWorker)
         Try
             mIndexerStatus = enumIndexerStatus.stRunning
+            mWorker = worker
             InitIndexerExcludeFolders()
             InitIndexerExcludeFileType()
             Dim driveNum As Integer = 0
 
             ' Counts the fixed drives other than the system drive. GetSystemDrivePath returns text
-            ' such as "C:", and a drive whose name "C:\" contains that text is left out of the
-            ' count.
+            ' such as "C:", and a drive whose name "C:\" without its separator equals that text is
+            ' left out of the count.
             For Each d As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
-                If d.DriveType = IO.DriveType.Fixed = True And d.ToString.ToLower.Trim.Contains(GetSystemDrivePath.ToLower.Trim) = False Then
+                If d.DriveType = IO.DriveType.Fixed = True And d.Name.TrimEnd(Path.DirectorySeparatorChar).Equals(GetSystemDrivePath, StringComparison.OrdinalIgnoreCase) = False Then
                     driveNum = (driveNum + 1)
                 End If
             Next
             ' A VB array bound is the upper index, so this allocates driveNum + 1 slots. That is
             ' one per non-system fixed drive plus one, which equals the number of all fixed drives
             ' when the system drive is fixed, as the loop below watches every fixed drive. For
-            ' example, fixed drives C: and D: give driveNum 1 and slots 0 and 1.
+            ' example, fixed drives C: and D: give driveNum 1 and slots 0 and 1. The watchers are
+            ' made once; a later start (resume) keeps the first set.
             Dim watchers(driveNum) As FileSystemWatcher
             Dim drvIndex As Integer = 0
             For Each d As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
 
-                If d.DriveType = IO.DriveType.Fixed = True Then
+                If d.DriveType = IO.DriveType.Fixed = True And mWatchers Is Nothing Then
                     watchers(drvIndex) = New FileSystemWatcher()
 
-                    watchers(drvIndex).Path = d.Name.ToLower
+                    watchers(drvIndex).Path = d.Name
                     watchers(drvIndex).IncludeSubdirectories = True
-                    ' With only FileName in the filter, the watcher reports files being created,
-                    ' deleted and renamed. Content writes and folder-name changes fall outside the
-                    ' filter.
-                    watchers(drvIndex).NotifyFilter = NotifyFilters.FileName
+                    ' FileName reports files being created, deleted and renamed; LastWrite
+                    ' reports content writes. Folder-name changes fall outside the filter.
+                    watchers(drvIndex).NotifyFilter = NotifyFilters.FileName Or NotifyFilters.LastWrite
                     ' Add event handlers.
                     AddHandler watchers(drvIndex).Changed, AddressOf OnChangedEvent
                     AddHandler watchers(drvIndex).Created, AddressOf OnCreatedEvent
@@ -141,9 +149,11 @@ Public Class IndexerEngine
                     drvIndex = (drvIndex + 1)
                 End If
             Next
+            If mWatchers Is Nothing Then mWatchers = watchers
             ' The scan runs synchronously here, so OnStart returns only after every phase has
-            ' returned.
+            ' returned. A cancelled scan leaves the indexer pausing, ready to be resumed.
             StartIndexerScan(worker)
+            mIndexerStatus = If(mIndexerComplete, enumIndexerStatus.stCompleted, enumIndexerStatus.stPausing)
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
         End Try
@@ -181,10 +191,10 @@ Public Class IndexerEngine
             If IsRecycleFile(e.FullPath) = True Then
                 Exit Sub
             End If
-            ' Folder rows are stored lowercase, the same form IndexerDirSearch writes, so the
-            ' existence test compares like with like.
-            If mIndexerDB.IsIndexerFolderExist(sIndexerExclFolders.ToLower) = False Then
-                mIndexerDB.AddIndexerFolderDirect(sIndexerExclFolders.ToLower)
+            ' Folder rows keep the path's case, the same form IndexerDirSearch writes; the
+            ' existence test ignores case.
+            If mIndexerDB.IsIndexerFolderExist(sIndexerExclFolders) = False Then
+                mIndexerDB.AddIndexerFolderDirect(sIndexerExclFolders)
             End If
             If mIndexerDB.IsIndexerFileExist(e.FullPath) = True Then
                 ' Waits half a second before the file is opened for hashing.
@@ -241,8 +251,8 @@ Public Class IndexerEngine
             If IsRecycleFile(e.FullPath) = True Then
                 Exit Sub
             End If
-            If mIndexerDB.IsIndexerFolderExist(sIndexerExclFolders.ToLower) = False Then
-                mIndexerDB.AddIndexerFolderDirect(sIndexerExclFolders.ToLower)
+            If mIndexerDB.IsIndexerFolderExist(sIndexerExclFolders) = False Then
+                mIndexerDB.AddIndexerFolderDirect(sIndexerExclFolders)
             End If
             If mIndexerDB.IsIndexerFileExist(e.FullPath) = True Then
                 Thread.Sleep(500)
@@ -387,11 +397,12 @@ Public Class IndexerEngine
         End Try
     End Sub
     ''' <summary>
-    ''' Changes only mIndexerStatus and leaves the watchers enabled. A running scan stops through
-    ''' the worker's cancellation request, which every phase polls.
+    ''' Pauses: sets mIndexerStatus and asks the running scan's worker to cancel, which every phase
+    ''' polls. The watchers stay enabled.
     ''' </summary>
     Public Sub OnStop()
         mIndexerStatus = enumIndexerStatus.stPausing
+        If mWorker IsNot Nothing AndAlso mWorker.IsBusy Then mWorker.CancelAsync()
     End Sub
     ''' <summary>
     ''' Runs four phases in order: folders, files, NTFS ids, then hashes. Each phase runs only while
@@ -411,9 +422,10 @@ Public Class IndexerEngine
             ' key is dropped first because a column covered by a constraint cannot be dropped. The
             ' column is then re-added as IDENTITY(1,1), so new folder IDs start again at 1, and
             ' the key is restored.
-            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ScanFoldersStatus) = False Then
+            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ScanFoldersStatus) = False And worker.CancellationPending = False Then
                 sSql = "delete from indexerfolders"
                 mIndexerDB.ExecuteQuery(sSql)
+                mIndexerDB.FilesDS.Tables("IndexerFolders").Clear()
                 sSqlAlter = "alter table indexerfolders drop constraint PK__IndexerFolders"
                 mIndexerDB.ExecuteQuery(sSqlAlter)
                 sSqlAlter = "Alter table indexerfolders Drop Column  FolderID"
@@ -425,9 +437,10 @@ Public Class IndexerEngine
                 ScanIndexerFolders(worker)
             End If
             ' The same reset is applied to indexerfiles and FileID before a fresh file scan.
-            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ScanFilesStatus) = False Then
+            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ScanFilesStatus) = False And worker.CancellationPending = False Then
                 sSql = "delete from indexerfiles"
                 mIndexerDB.ExecuteQuery(sSql)
+                mIndexerDB.FilesDS.Tables("IndexerFiles").Clear()
                 sSqlAlter = "alter table indexerfiles drop constraint PK__IndexerFiles"
                 mIndexerDB.ExecuteQuery(sSqlAlter)
                 sSqlAlter = "Alter table indexerfiles Drop Column  fileid"
@@ -440,16 +453,16 @@ Public Class IndexerEngine
             End If
             ' NTFS ids are computed before hashes. Both phases read the file rows written by
             ' ScanIndexerFiles.
-            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ComputeNTFSStatus) = False Then
+            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ComputeNTFSStatus) = False And worker.CancellationPending = False Then
                 ComputeIndexerNTFSIndexes(worker)
             End If
-            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ComputeHashStatus) = False Then
+            If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ComputeHashStatus) = False And worker.CancellationPending = False Then
                 ComputeIndexerFilesHashes(worker)
             End If
             Dim itotlaNum As DateTime = DateTime.Now
             Dim ptotaltime As Object = (DateTime.Now - itotlaNum)
-            ' Set only after all four phase calls have returned.
-            mIndexerComplete = True
+            ' Set only after all four phase calls have returned and the scan was not cancelled.
+            mIndexerComplete = (worker.CancellationPending = False)
         Catch ex As UnauthorizedAccessException
             Return 0
         Catch ex As FileNotFoundException
@@ -474,9 +487,9 @@ Public Class IndexerEngine
             Dim startTime As Object = DateTime.Now
             For Each d As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
                 If d.DriveType = IO.DriveType.Fixed Then
-                    ' Drive roots are passed lowercase, such as "c:\". IsHiddenFolder never treats
-                    ' a root as hidden, so every root is recorded.
-                    Me.IndexerDirSearch(d.Name.ToLower.Trim(), worker)
+                    ' Drive roots are passed as named, such as "C:\". IsHiddenFolder never treats a
+                    ' root as hidden, so every root is recorded.
+                    Me.IndexerDirSearch(d.Name.Trim(), worker)
                     If worker.CancellationPending = True Then
                         Return
                     End If
@@ -510,11 +523,11 @@ Public Class IndexerEngine
             If Me.IsHiddenFolder(adirInfo) = True Then
                 Exit Sub
             End If
-            ' Each folder is added with 0 as its first argument and a lowercase path, the form the
-            ' watcher handlers also look up.
-            mIndexerDB.AddIndexerFolder(0, dir.ToLower.ToString)
+            ' Each folder is added with 0 as its first argument and its path in its own case (the
+            ' file system may be case-sensitive), the form the watcher handlers also look up.
+            mIndexerDB.AddIndexerFolder(0, dir.ToString)
             For Each d As String In Directory.GetDirectories(dir)
-                Me.IndexerDirSearch(d.ToLower.Trim(), worker)
+                Me.IndexerDirSearch(d.Trim(), worker)
                 ' Once cancellation is pending, each recursion level returns after its current
                 ' child, so the whole call stack unwinds.
                 If worker.CancellationPending = True Then
@@ -556,9 +569,9 @@ Public Class IndexerEngine
                             If (fAttr.Attributes And FileAttributes.Hidden) = FileAttributes.Hidden Then
                                 Continue For
                             End If
-                            ' The name is stored trimmed and lowercase. Later phases rebuild the
-                            ' full path as the folder path, "\" and this name.
-                            mIndexerDB.AddIndexerFile(fInfo.Name.Trim.ToLower, lFolderID, fInfo.Length, fInfo.LastWriteTime)
+                            ' The name is stored trimmed, in its own case. Later phases rebuild
+                            ' the full path as the folder path, the separator and this name.
+                            mIndexerDB.AddIndexerFile(fInfo.Name.Trim, lFolderID, fInfo.Length, fInfo.LastWriteTime)
                             If worker.CancellationPending = True Then
                                 ' Cancelling here returns before UpdateIndexerFiles and before the
                                 ' progress flag is set, so the next start empties indexerfiles and
@@ -620,8 +633,8 @@ Public Class IndexerEngine
                     Dim soFolderPath As Object = row("folderPath")
                     Dim sFolderPath As String
                     ' Rebuilds the full path, for example "c:\data" and "a.txt" give
-                    ' "c:\data\a.txt".
-                    sFolderPath = soFolderPath.trim.ToString & "\" & sFileName.Trim.ToString
+                    ' "c:\data\a.txt" (with "/" under Mono).
+                    sFolderPath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
                     Dim fInfo As New FileInfo(sFolderPath)
                     Dim oNTFS As Object = NTFSFileHelper.IsNTFS(sFolderPath)
                     Dim FileNTFSLinks, FileNTFSIndex As Long
@@ -698,7 +711,7 @@ Public Class IndexerEngine
                         Dim sFileName As String = CType(row("fileName"), String)
                         Dim soFolderPath As Object = row("folderPath")
                         Dim sFolderPath As String
-                        sFolderPath = soFolderPath.trim.ToString & "\" & sFileName.Trim.ToString
+                        sFolderPath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
                         Dim sFileHash As String = mIndexerDB.ComputeHash(sFolderPath)
                         mIndexerDB.UpdateIndexerFileHash(lFileID, sFileHash, 1)
                         lComputedFiles += 1
@@ -745,20 +758,21 @@ Public Class IndexerEngine
         Return fileExtension.Trim.Substring(fileExtension.LastIndexOf(".") + 1)
     End Function
     Public Function GetFileName(ByVal fileFullPath As String) As String
-        ' Cuts after the last ":" and then after the last "\": "c:\data\a.txt" gives "\data\a.txt"
-        ' and then "a.txt".
+        ' Cuts after the last ":" and then after the last separator: "c:\data\a.txt" gives
+        ' "\data\a.txt" and then "a.txt".
         Dim sFileName As String = fileFullPath.Trim.Substring(fileFullPath.Trim.LastIndexOf(":") + 1)
-        Return sFileName.Trim.Substring(sFileName.Trim.LastIndexOf("\") + 1)
+        Return sFileName.Trim.Substring(sFileName.Trim.LastIndexOf(Path.DirectorySeparatorChar) + 1)
     End Function
     ''' <summary>
-    ''' Returns the text before the last "\": "c:\data\a.txt" gives "c:\data" and "c:\a.txt" gives
-    ''' "c:" with no trailing backslash. Without any backslash it keeps the text through the last
-    ''' ":", so "c:a.txt" gives "c:" and a name with no colon gives an empty string.
+    ''' Returns the text before the last separator ("\", "/" under Mono): "c:\data\a.txt" gives
+    ''' "c:\data" and "c:\a.txt" gives "c:" with no trailing backslash. Without any separator it
+    ''' keeps the text through the last ":", so "c:a.txt" gives "c:" and a name with no colon gives
+    ''' an empty string.
     ''' </summary>
     Public Function GetFileFolder(ByVal fileFullPath As String) As String
         Dim sFileFolder As String = ""
-        If fileFullPath.Contains("\") = True Then
-            sFileFolder = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
+        If fileFullPath.Contains(Path.DirectorySeparatorChar) = True Then
+            sFileFolder = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
         Else
             sFileFolder = fileFullPath.Substring(0, fileFullPath.LastIndexOf(":") + 1)
         End If
@@ -787,15 +801,15 @@ Public Class IndexerEngine
     ''' </summary>
     Public Function IsOfficeTempFile(ByVal fullPath As String) As Boolean
         Try
-            Dim sfileName As String = fullPath.Substring(fullPath.LastIndexOf("\") + 1)
+            Dim sfileName As String = fullPath.Substring(fullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             ' Contains together with IndexOf = 0 means "~$" must be the prefix; a "~$" later in
             ' the name does not count.
             If sfileName.Contains("~$") = True And sfileName.IndexOf("~$") = 0 Then
                 Dim stempFileName As Object = sfileName.Substring(sfileName.IndexOf("~$") + "~$".Length)
-                Dim sfolder = fullPath.Substring(0, fullPath.LastIndexOf("\"))
+                Dim sfolder = fullPath.Substring(0, fullPath.LastIndexOf(Path.DirectorySeparatorChar))
 
                 For Each s As String In Directory.GetFiles(sfolder)
-                    Dim sOriFileName As String = s.Substring(s.LastIndexOf("\") + 1)
+                    Dim sOriFileName As String = s.Substring(s.LastIndexOf(Path.DirectorySeparatorChar) + 1)
 
 
                     If stempFileName.Trim.ToLower.Equals(sOriFileName.Trim.ToLower) = True Then
@@ -838,10 +852,11 @@ Public Class IndexerEngine
         End Try
     End Function
     Public Function GetSystemDrivePath() As String
-        ' Keeps the text before the first "\" of the System folder, for example
-        ' "C:\Windows\system32" gives "C:".
+        ' Keeps the text before the first separator of the System folder, for example
+        ' "C:\Windows\system32" gives "C:". Under Mono the System folder is "", which gives "",
+        ' the root "/" without its separator.
         Dim sysdir As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
-        Dim sDrv As String = sysdir.Substring(0, sysdir.IndexOf("\"))
+        Dim sDrv As String = sysdir.Substring(0, Math.Max(sysdir.IndexOf(Path.DirectorySeparatorChar), 0))
         Return sDrv
     End Function
     ''' <summary>

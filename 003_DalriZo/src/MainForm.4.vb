@@ -324,11 +324,13 @@ Partial Public Class MainForm
 
     Private Sub DalriZoIndexerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DalriZoIndexerToolStripMenuItem.Click
 
-        ' In the pausing state only the menu text changes. Any other state is left alone.
+        ' Running: OnStop pauses the scan. Pausing: the scan is resumed once the worker has
+        ' ended. Any other state is left alone.
         If gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stRunning Then
             gIndexer.OnStop()
             DalriZoIndexerToolStripMenuItem.Text = My.Resources.DialogMessage.NF_IndexerOFF
-        ElseIf gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stPausing Then
+        ElseIf gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stPausing And BgWorkerIndexer.IsBusy = False Then
+            BgWorkerIndexer.RunWorkerAsync()
             DalriZoIndexerToolStripMenuItem.Text = My.Resources.DialogMessage.NF_IndexerON
         End If
 
@@ -432,10 +434,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub BgWorkerIndexer_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgWorkerIndexer.RunWorkerCompleted
-        ' RunWorkerCompleted fires after a normal end, a cancel or an exception alike, so these
-        ' flags do not mean the index is complete.
-        mIndexerCompleted = True
-        MainLib.gSearchDB.indexerCompeleted = True
+        ' RunWorkerCompleted fires after a normal end, a cancel or an exception alike, so the
+        ' flags are taken from the engine, which sets its own only when all phases have run.
+        mIndexerCompleted = gIndexer.mIndexerComplete
+        MainLib.gSearchDB.indexerCompeleted = gIndexer.mIndexerComplete
     End Sub
 
     Private Sub BgInstantSearch_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BgInstantSearch.DoWork
