@@ -18,6 +18,7 @@ Public Class InstantSearchGuider
     Private WithEvents btnClose As New Button
 
     Public Sub New()
+        Size = New Size(474, 422)
         Dock = DockStyle.Fill
         lblPage.SetBounds(24, 24, 420, 300)
         lblPage.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom
