@@ -58,13 +58,14 @@ Public Class ToolbarJobTests
             t.StartAdServer()
             Dim bar As SearchToolbar = t.Open()
             Assert.True(Toolbar.WaitFor(Function() bar.AdLabel.Text <> ""))
-            Assert.Equal("Find duplicate files fast with DalriZo", bar.AdLabel.Text)
-            Assert.Equal(101, bar.AdDetial.AdId)
+            Dim english As New Dictionary(Of Integer, String) From {{101, "Find duplicate files fast with DalriZo"}, {102, "Free up disk space: try DalriZo 2011"}}
+            Assert.Equal(english(bar.AdDetial.AdId), bar.AdLabel.Text)
 
             Toolbar.Raise(bar.SearchComboBox, "OnGotFocus", EventArgs.Empty)
             bar.AdLabel.Text = ""
             Toolbar.Raise(bar.SearchComboBox, "OnLostFocus", EventArgs.Empty)
             Assert.True(Toolbar.WaitFor(Function() bar.AdLabel.Text <> ""))
+            Assert.Equal(english(bar.AdDetial.AdId), bar.AdLabel.Text)
         End Using
     End Sub
 
