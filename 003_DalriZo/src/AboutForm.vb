@@ -19,7 +19,7 @@ Public Class AboutForm
     End Sub
 
     Private Sub lnkHome_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkHome.LinkClicked
-        Process.Start(lnkHome.Text)
+        modHelp.OpenDocument(lnkHome.Text)
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

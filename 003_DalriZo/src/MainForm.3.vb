@@ -432,7 +432,7 @@ Partial Public Class MainForm
 
     Private Sub EmailDalriZocsCyriliocomToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EmailDalriZocsCyriliocomToolStripMenuItem.Click
         Try
-            System.Diagnostics.Process.Start("mailto:" & My.Resources.Resources.IDR_EMAIL & "?subject=DalriZo feedback")
+            NavigateURL("mailto:" & My.Resources.Resources.IDR_EMAIL & "?subject=DalriZo feedback", Me.Handle.ToInt32)
         Catch ex As Exception
             ExpHelper.ErrorReport(ex, "")
         End Try

@@ -94,7 +94,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub GetDalriZoHomeFreeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetDalriZoHomeFreeToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("http://www.trialpay.com/stores/samplevendor/dalrizo?tid=YOUR_TRIALPAY_TID")
+        NavigateURL("http://www.trialpay.com/stores/samplevendor/dalrizo?tid=YOUR_TRIALPAY_TID", Me.Handle.ToInt32)
     End Sub
 
     Private Function LoadLanguage()

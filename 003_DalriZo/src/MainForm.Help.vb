@@ -83,6 +83,6 @@ Partial Public Class MainForm
     ''' Opens url in the default browser (the desktop's opener).
     ''' </summary>
     Public Sub NavigateURL(ByVal url As String, ByVal hwnd As Integer)
-        Process.Start(url)
+        modHelp.OpenDocument(url)
     End Sub
 End Class

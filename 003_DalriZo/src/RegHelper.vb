@@ -33,7 +33,7 @@ Public Class RegHelper
     ''' Opens the order page in the default browser.
     ''' </summary>
     Public Shared Sub BuyOnline()
-        Process.Start(ORDER_PAGE)
+        modHelp.OpenDocument(ORDER_PAGE)
     End Sub
 
     ''' <summary>

@@ -4,8 +4,6 @@
 ''' </summary>
 Module modHelp
 
-    Public Const HH_DISPLAY_TOPIC As Integer = 0
-
     Private Declare Function HtmlHelp Lib "hhctrl.ocx" Alias "HtmlHelpA" (ByVal hwndCaller As IntPtr, ByVal pszFile As String, ByVal uCommand As Integer, ByVal dwData As Integer) As IntPtr
 
     ''' <summary>
@@ -16,10 +14,22 @@ Module modHelp
         Try
             Return HtmlHelp(hwndCaller, helpFile, uCommand, dwData)
         Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
-            Process.Start(HelpStandInPage(helpFile))
+            OpenDocument(HelpStandInPage(helpFile))
             Return IntPtr.Zero
         End Try
     End Function
+
+    ''' <summary>
+    ''' Opens a web page, mailto: link or document with the desktop's opener: the shell on Windows,
+    ''' xdg-open elsewhere (Mono's shell execute does not reach it).
+    ''' </summary>
+    Public Sub OpenDocument(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Process.Start(target)
+        Else
+            Process.Start(New ProcessStartInfo("xdg-open", """" & target & """") With {.UseShellExecute = False})
+        End If
+    End Sub
 
     ''' <summary>
     ''' "C:\App\DalriZo.chm::/quickstart.htm" gives "C:/App/DalriZoHelp/quickstart.htm" (with this
