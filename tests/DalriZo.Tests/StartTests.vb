@@ -1,0 +1,32 @@
+Imports DalriZo
+
+''' <summary>D0: the main window starts as DalriZo.exe starts it.</summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub D0_MainWindowStartsWithDatabaseAndTimedIndexer()
+        Dim dataFile As String = Path.Combine(SearchDB.GetDBPath(), SearchDB.GetDBName())
+        Using f As New MainForm
+            f.Show()
+            Dim until As Date = Now.AddSeconds(20)
+            While Not f.UpdateTimer.Enabled AndAlso Now < until
+                Application.DoEvents()
+            End While
+
+            Assert.True(f.UpdateTimer.Enabled)
+            Assert.Equal(10000, f.UpdateTimer.Interval)
+            Assert.NotNull(f.gIndexer)
+            Assert.NotNull(MainLib.gSearchDB)
+            Assert.True(File.Exists(dataFile))
+            Assert.Equal(DalriZo.My.Resources.DialogMessage.LB_Ready, f.StatusMsg.Text)
+            Assert.Equal(7, f.MenuStrip1.Items.Count)
+            Assert.Equal(7, f.tlbMain.Buttons.Count)
+            Assert.IsType(Of SearchPanel)(f.Controls.Find("pnlSearch", True)(0).Controls(0))
+            f.UpdateTimer.Enabled = False
+            For Each guide As DlgGuidSetting In Application.OpenForms.OfType(Of DlgGuidSetting)().ToList()
+                guide.Dispose()
+            Next
+        End Using
+    End Sub
+
+End Class
