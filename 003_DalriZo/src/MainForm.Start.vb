@@ -25,6 +25,14 @@ Partial Public Class MainForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ' Set before the window exists: changing ShowInTaskbar later makes the window again.
+        For Each a As String In My.Application.CommandLineArgs
+            If a.Trim.ToLower = "/startup" Then mStartHidden = True
+        Next
+        If mStartHidden Then
+            Me.ShowInTaskbar = False
+            Me.WindowState = FormWindowState.Minimized
+        End If
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -41,24 +49,13 @@ Partial Public Class MainForm
     Private mStartHidden As Boolean
 
     ''' <summary>
-    ''' DalriZo.exe [session file | null] [/startup]: prepares the database from the template, loads
-    ''' the session given, and starts the splash work; the indexer follows 10 s after it (UpdateTimer).
+    ''' DalriZo.exe [session file | null] [/startup]: prepares the database from the template and
+    ''' starts the splash work; the indexer follows 10 s after it (UpdateTimer).
     ''' </summary>
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        Dim args As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
-        For Each a As String In args
-            If a.Trim.ToLower = "/startup" Then mStartHidden = True
-        Next
-        If mStartHidden Then
-            Me.ShowInTaskbar = False
-            Me.WindowState = FormWindowState.Minimized
-        End If
         LoadLanguage()
         CheckDownloadStatus()
         If MainLib.gSearchDB Is Nothing Then MainLib.gSearchDB = New SearchDB(False)
-        If args.Count > 0 AndAlso args(0) <> "null" AndAlso Not args(0).StartsWith("/") Then
-            LoadSession(args(0), True)
-        End If
         StatusMsg.Text = My.Resources.DialogMessage.LB_Ready
         BGWorkSplashScreen.RunWorkerAsync()
     End Sub
@@ -76,9 +73,17 @@ Partial Public Class MainForm
         SetStartUp()
     End Sub
 
+    ''' <summary>
+    ''' After the splash work: arms the indexer timer, loads the session given on the command line
+    ''' (once the window has loaded) and shows the first-run guide once.
+    ''' </summary>
     Private Sub BGWorkSplashScreen_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BGWorkSplashScreen.RunWorkerCompleted
         If e.Error IsNot Nothing Then ExpHelper.ErrorReport(e.Error, "Error starting DalriZo.")
         UpdateTimer.Enabled = True
+        Dim args As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
+        If args.Count > 0 AndAlso args(0) <> "null" AndAlso args(0).Trim.ToLower <> "/startup" Then
+            LoadSession(args(0), True)
+        End If
         If Not My.Settings.HavePopoutGuid AndAlso Not mStartHidden Then
             Dim guide As New DlgGuidSetting
             guide.Show(Me)
