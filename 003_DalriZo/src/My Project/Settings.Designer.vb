@@ -89,16 +89,13 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("F")> _
-        Public Property Edition() As String
+        Public ReadOnly Property Edition() As String
             Get
                 Return CType(Me("Edition"), String)
             End Get
-            Set(ByVal value As String)
-                Me("Edition") = value
-            End Set
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
