@@ -46,11 +46,11 @@ Partial Public Class MainForm
         Try
             Dim latest As String = e.Result
             If IsNewerVersion(latest) Then
-                If MsgBox(String.Format(My.Resources.DialogMessage.UP_NewVersion, latest, My.Application.Info.Version), MsgBoxStyle.YesNo Or MsgBoxStyle.Information) = MsgBoxResult.Yes Then
+                If MsgBox(String.Format(My.Resources.DialogMessage.UP_NewVersion, latest, ProgramVersion), MsgBoxStyle.YesNo Or MsgBoxStyle.Information) = MsgBoxResult.Yes Then
                     NavigateURL(My.Resources.Lnk_DalriZoVersion, Me.Handle.ToInt32)
                 End If
             ElseIf Not silent Then
-                MsgBox(String.Format(My.Resources.DialogMessage.UP_UpToDate, My.Application.Info.Version), MsgBoxStyle.Information)
+                MsgBox(String.Format(My.Resources.DialogMessage.UP_UpToDate, ProgramVersion), MsgBoxStyle.Information)
             End If
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
@@ -62,8 +62,13 @@ Partial Public Class MainForm
     ''' True when the version the service names is later than this program's version.
     ''' </summary>
     Friend Shared Function IsNewerVersion(ByVal latest As String) As Boolean
-        Return New Version(latest.Trim) > My.Application.Info.Version
+        Return New Version(latest.Trim) > ProgramVersion
     End Function
+
+    ''' <summary>
+    ''' The version of DalriZo itself (also when another program hosts this window).
+    ''' </summary>
+    Private Shared ReadOnly ProgramVersion As Version = GetType(MainForm).Assembly.GetName().Version
 
     ''' <summary>
     ''' Offers the newsletter once, at the first start that gets this far.
