@@ -1,5 +1,5 @@
 ''' <summary>
-''' Fills the ad area of the download dialogs. Its close button folds the area away by raising
+''' Fills the ad area of the download dialogs. Its close mark folds the area away by raising
 ''' OnPanelResize(False), on which the dialog takes the area's height off its own.
 ''' </summary>
 Public Class AdPanel
@@ -7,20 +7,20 @@ Public Class AdPanel
 
     Public Event OnPanelResize(ByVal expand As Boolean)
 
-    Private WithEvents CloseButton As New Button
+    Private WithEvents CloseLabel As New Label
 
     Public Sub New()
         Me.Dock = DockStyle.Fill
-        CloseButton.Text = "x"
-        CloseButton.FlatStyle = FlatStyle.Flat
-        CloseButton.Size = New Size(18, 18)
-        CloseButton.Anchor = AnchorStyles.Top Or AnchorStyles.Right
-        CloseButton.Location = New Point(Me.Width - CloseButton.Width, 0)
-        Me.Controls.Add(CloseButton)
+        CloseLabel.Text = "x"
+        CloseLabel.AutoSize = True
+        CloseLabel.Cursor = Cursors.Hand
+        CloseLabel.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+        CloseLabel.Location = New Point(Me.Width - 16, 0)
+        Me.Controls.Add(CloseLabel)
     End Sub
 
-    Private Sub CloseButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseButton.Click
-        CloseButton.Enabled = False
+    Private Sub CloseLabel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseLabel.Click
+        CloseLabel.Visible = False
         RaiseEvent OnPanelResize(False)
     End Sub
 End Class

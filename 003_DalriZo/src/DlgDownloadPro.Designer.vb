@@ -107,7 +107,6 @@ Partial Public Class DlgDownloadPro
         '
         'proBar
         '
-        Me.proBar.ForeColor = System.Drawing.Color.White
         resources.ApplyResources(Me.proBar, "proBar")
         Me.proBar.Name = "proBar"
         '

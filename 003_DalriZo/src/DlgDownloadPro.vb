@@ -405,7 +405,7 @@ Public Class DlgDownloadPro
 
                 If finishedThreadNum = threadCount Then
                     If action = enumAction.open Then
-                        System.Diagnostics.Process.Start(fileFullName)
+                        OpenDocument(fileFullName)
                         Me.Close()
                     Else
                         SpeedTimer.Enabled = False
@@ -505,10 +505,10 @@ Public Class DlgDownloadPro
             Dim folder As String = GetFileFolder(fileFullName)
 
             If (System.IO.File.Exists(fileFullName)) Then
-                Process.Start(folder)
+                OpenDocument(folder)
 
             Else
-                Process.Start(folder)
+                OpenDocument(folder)
             End If
 
             Me.Close()
@@ -520,7 +520,7 @@ Public Class DlgDownloadPro
 
     Private Sub bt_open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_open.Click
         Try
-            System.Diagnostics.Process.Start(fileFullName)
+            OpenDocument(fileFullName)
             Me.Close()
         Catch ex As Exception
             toolbarAppLogHelper.LogText("In bt_open_Click Function: " & ex.ToString)
@@ -931,7 +931,7 @@ Public Class DlgDownloadPro
 
                 If finishedThreadNum = threadCount Then
                     If action = enumAction.open Then
-                        System.Diagnostics.Process.Start(fileFullName)
+                        OpenDocument(fileFullName)
                         Me.Close()
                     Else
                         SpeedTimer.Enabled = False
