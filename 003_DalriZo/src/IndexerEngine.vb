@@ -144,8 +144,13 @@ Public Class IndexerEngine
                     AddHandler watchers(drvIndex).Created, AddressOf OnCreatedEvent
                     AddHandler watchers(drvIndex).Deleted, AddressOf OnDeletedEvent
                     AddHandler watchers(drvIndex).Renamed, AddressOf OnRenamedEvent
-                    ' Begin watching.
-                    watchers(drvIndex).EnableRaisingEvents = True
+                    ' Begin watching. A drive that cannot be watched (under Mono a watcher on "/"
+                    ' fails on /proc) is logged and the scan still runs.
+                    Try
+                        watchers(drvIndex).EnableRaisingEvents = True
+                    Catch ex As Exception
+                        IndexerAppLogHelper.LogText(ex.ToString)
+                    End Try
                     drvIndex = (drvIndex + 1)
                 End If
             Next

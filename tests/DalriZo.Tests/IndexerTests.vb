@@ -1,0 +1,183 @@
+Imports System.Data
+Imports System.Diagnostics
+Imports System.Security.Cryptography
+Imports DalriZo
+
+''' <summary>
+''' DalriZo.exe as a user starts it, on a machine whose only fixed drive is a small folder: a mount
+''' namespace (root needed) with an overlay root and the folder bound in. Its data folder is on
+''' /dev/shm (a tmpfs, so no fixed drive), which the namespace shares.
+''' </summary>
+Public Class IndexerRun
+    Implements IDisposable
+
+    Public ReadOnly Base As String = "/tmp/dindex-" & Guid.NewGuid.ToString("N")
+    Public ReadOnly Drive As String = Base & "/drive"
+    Private ReadOnly Config As String = "/dev/shm/dindex-" & Guid.NewGuid.ToString("N")
+    Public ReadOnly Program As Process
+    Private ReadOnly mDB As IndexerDB
+
+    Public Sub New()
+        Directory.CreateDirectory(Drive & "/Docs/Sub")
+        Dim data(4999) As Byte
+        Call New Random().NextBytes(data)
+        File.WriteAllBytes(Drive & "/Docs/Photo.JPG", data)
+        File.WriteAllBytes(Drive & "/Docs/Sub/photo-copy.jpg", data)
+        File.WriteAllText(Drive & "/Report.doc", "report")
+        Dim psi As New ProcessStartInfo("unshare", "-m sh -c ""eval \""$SCRIPT\""""") With {.UseShellExecute = False}
+        psi.EnvironmentVariables("SCRIPT") = "set -e; mount --make-rprivate /; O=$BASE/ovl; mkdir $O; mount -t tmpfs tmpfs $O; mkdir $O/u $O/w $O/m; " &
+            "mount -t overlay overlay -o lowerdir=/,upperdir=$O/u,workdir=$O/w $O/m; for d in proc dev sys; do mount --rbind /$d $O/m/$d; done; " &
+            "mount --bind ""$DRIVE"" ""$O/m$DRIVE""; exec chroot $O/m sh -c 'cd ""$EXEDIR"" && exec mono DalriZo.exe'"
+        psi.EnvironmentVariables("BASE") = Base
+        psi.EnvironmentVariables("DRIVE") = Drive
+        psi.EnvironmentVariables("EXEDIR") = AppDomain.CurrentDomain.BaseDirectory
+        psi.EnvironmentVariables("XDG_CONFIG_HOME") = Config
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Program = Process.Start(psi)
+        Dim dataFolder As String = Config & "/Reasonable Software House Ltd/DalriZo 2011"
+        Assert.True(WaitFor(Function() File.Exists(dataFolder & "/DalriZo.sdf"), 30), "DalriZo did not start in its namespace")
+        mDB = New IndexerDB(dataFolder)
+    End Sub
+
+    Public Function Scalar(ByVal sql As String) As Object
+        Return mDB.ExecuteScalar(sql)
+    End Function
+
+    ''' <summary>The IndexerFiles row of a file of the drive as "size|hash", or Nothing.</summary>
+    Public Function Row(ByVal relPath As String) As String
+        Dim full As String = Drive & "/" & relPath
+        Return Scalar(String.Format("select f.FileSize || '|' || f.Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath='{0}' and f.FileName='{1}'", Path.GetDirectoryName(full), Path.GetFileName(full)))
+    End Function
+
+    Public Shared Function WaitFor(ByVal cond As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not cond() AndAlso Now < until
+            Threading.Thread.Sleep(100)
+        End While
+        Return cond()
+    End Function
+
+    Public Shared Function MD5Of(ByVal file As String) As String
+        Using md5 As MD5 = MD5.Create()
+            Return BitConverter.ToString(md5.ComputeHash(IO.File.ReadAllBytes(file))).Replace("-", "").ToLower
+        End Using
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Program.HasExited Then Program.Kill()
+        Program.WaitForExit(10000)
+        Directory.Delete(Base, True)
+        Directory.Delete(Config, True)
+    End Sub
+End Class
+
+Public Class IndexerTests
+    Implements IClassFixture(Of IndexerRun)
+
+    Private ReadOnly run As IndexerRun
+
+    Public Sub New(ByVal run As IndexerRun)
+        Me.run = run
+    End Sub
+
+    Private Function Indexed() As Boolean
+        Return IndexerRun.WaitFor(Function() CLng(If(run.Scalar("select FolderScanStatus+FileScanStatus+ComputeNTFSStatus+ComputeHashStatus from IndexerStatus"), 0)) = 4, 120)
+    End Function
+
+    <Fact>
+    Public Sub D1_IndexesEveryFileWithSizeDateAndMD5_AllPhasesEnd()
+        Assert.True(Indexed(), "the four indexer phases did not all end")
+        Assert.Equal(3L, CLng(run.Scalar("select count(*) from IndexerFiles")))
+        For Each f As String In New String() {"Docs/Photo.JPG", "Docs/Sub/photo-copy.jpg", "Report.doc"}
+            Assert.Equal(New FileInfo(run.Drive & "/" & f).Length & "|" & IndexerRun.MD5Of(run.Drive & "/" & f), run.Row(f))
+        Next
+        Dim modDate As Date = CDate(run.Scalar("select ModDate from IndexerFiles where FileName='Report.doc'"))
+        Assert.Equal(File.GetLastWriteTime(run.Drive & "/Report.doc"), modDate, TimeSpan.FromSeconds(1))
+        Assert.Equal(1L, CLng(run.Scalar("select count(distinct Hash) from IndexerFiles where FileName like '%photo%'")))
+        Assert.Equal(0L, CLng(run.Scalar("select count(*) from IndexerFiles where NTFSIndex is null or NTFSIndex<>0")))
+    End Sub
+
+    <Fact>
+    Public Sub D2_WatchersFollowCreateChangeRenameDelete()
+        Assert.True(Indexed())
+        File.WriteAllText(run.Drive & "/Docs/new.doc", "new")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") = "3|" & IndexerRun.MD5Of(run.Drive & "/Docs/new.doc"), 10), "created")
+        File.AppendAllText(run.Drive & "/Docs/new.doc", " text")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") = "8|" & IndexerRun.MD5Of(run.Drive & "/Docs/new.doc"), 10), "changed")
+        File.Move(run.Drive & "/Docs/new.doc", run.Drive & "/Docs/renamed.doc")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") Is Nothing AndAlso run.Row("Docs/renamed.doc") IsNot Nothing, 10), "renamed")
+        File.Delete(run.Drive & "/Docs/renamed.doc")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/renamed.doc") Is Nothing, 10), "deleted")
+    End Sub
+End Class
+
+''' <summary>D3 (the tray item) and the rules of the index writes, in this process.</summary>
+Public Class IndexerPauseTests
+
+    Private Shared Function Pump(ByVal cond As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not cond() AndAlso Now < until
+            Application.DoEvents()
+        End While
+        Return cond()
+    End Function
+
+    <Fact>
+    Public Sub D3_TrayIndexerItemPausesAndResumesTheWorker()
+        Call New IndexerDB(False).ExecuteQuery("update IndexerStatus set FolderScanStatus=0, FileScanStatus=0, ComputeNTFSStatus=0, ComputeHashStatus=0")
+        Using f As New MainForm
+            f.Show()
+            Assert.True(Pump(Function() f.UpdateTimer.Enabled, 20))
+            f.UpdateTimer.Enabled = False
+            For Each guide As DlgGuidSetting In Application.OpenForms.OfType(Of DlgGuidSetting)().ToList()
+                guide.Dispose()
+            Next
+            For i As Integer = 1 To 2
+                f.DalriZoIndexerToolStripMenuItem.PerformClick()
+                Assert.True(f.BgWorkerIndexer.IsBusy)
+                Assert.True(Pump(Function() f.gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stRunning, 10))
+                f.DalriZoIndexerToolStripMenuItem.PerformClick()
+                Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30), "the worker did not pause")
+                Assert.Equal(IndexerEngine.enumIndexerStatus.stPausing, f.gIndexer.mIndexerStatus)
+                Assert.False(f.mIndexerCompleted)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IndexWrites_FolderIdOfNewFolder_BufferedRowsSentOnce_ZeroIdsEndFileIdPhase()
+        Dim db As New IndexerDB(False)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Dim name As String = Guid.NewGuid.ToString("N")
+        db.AddIndexerFolderDirect(folder & "-other")
+        db.AddIndexerFileHashDirect(Path.Combine(folder, name & ".a"), 1, Now, "h")
+        Assert.Equal(folder, db.ExecuteScalar("select fo.FolderPath from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where f.FileName='" & name & ".a'"))
+
+        Dim folderId As Long = CLng(db.ExecuteScalar("select FolderID from IndexerFolders where FolderPath='" & folder & "'"))
+        db.AddIndexerFile(name & ".b", folderId, 2, Now)
+        db.UpdateIndexerFiles()
+        db.UpdateIndexerFiles()
+        Dim fileId As Long = CLng(db.ExecuteScalar("select max(FileID) from IndexerFiles where FileName='" & name & ".b'"))
+        Assert.Equal(1L, CLng(db.ExecuteScalar("select count(*) from IndexerFiles where FileName='" & name & ".b'")))
+
+        db.UpdateIndexerNTFSIndex(fileId, 0, 0, 0, 0, 0)
+        db.UpdateIndexerNTFSIndexes()
+        Assert.DoesNotContain(fileId, db.GetThousandIndexerFiles().Rows.Cast(Of DataRow).Select(Function(r) CLng(r("FileID"))))
+    End Sub
+
+    <Fact>
+    Public Sub HardLinkReplace_LinksTargetToSource_KeepsTargetWhenLinkingFails()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
+        Dim a As String = Path.Combine(dir, "a.doc"), b As String = Path.Combine(dir, "b.doc")
+        File.WriteAllText(a, "same")
+        File.WriteAllText(b, "same")
+        NTFSFileHelper.HardLinkReplace(a, b)
+        File.AppendAllText(a, "!")
+        Assert.Equal("same!", File.ReadAllText(b))
+
+        Assert.ThrowsAny(Of IOException)(Sub() NTFSFileHelper.HardLinkReplace(Path.Combine(dir, "missing.doc"), b))
+        Assert.Equal("same!", File.ReadAllText(b))
+        Assert.Equal(2, Directory.GetFiles(dir).Length)
+        Directory.Delete(dir, True)
+    End Sub
+End Class
