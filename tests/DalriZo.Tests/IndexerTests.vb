@@ -124,7 +124,14 @@ Public Class IndexerPauseTests
 
     <Fact>
     Public Sub D3_TrayIndexerItemPausesAndResumesTheWorker()
-        Call New IndexerDB(False).ExecuteQuery("update IndexerStatus set FolderScanStatus=0, FileScanStatus=0, ComputeNTFSStatus=0, ComputeHashStatus=0")
+        ' One file waits for its hash; the hash phase then pauses 10 s after its batch.
+        Dim db As New IndexerDB(False)
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
+        File.WriteAllText(Path.Combine(folder, "a.doc"), "a")
+        db.AddIndexerFolderDirect(folder)
+        db.AddIndexerFile("a.doc", CLng(db.ExecuteScalar("select FolderID from IndexerFolders where FolderPath='" & folder & "'")), 1, Now)
+        db.UpdateIndexerFiles()
+        db.ExecuteQuery("update IndexerStatus set FolderScanStatus=1, FileScanStatus=1, ComputeNTFSStatus=1, ComputeHashStatus=0")
         Using f As New MainForm
             f.Show()
             Assert.True(Pump(Function() f.UpdateTimer.Enabled, 20))
@@ -132,16 +139,23 @@ Public Class IndexerPauseTests
             For Each guide As DlgGuidSetting In Application.OpenForms.OfType(Of DlgGuidSetting)().ToList()
                 guide.Dispose()
             Next
-            For i As Integer = 1 To 2
-                f.DalriZoIndexerToolStripMenuItem.PerformClick()
-                Assert.True(f.BgWorkerIndexer.IsBusy)
-                Assert.True(Pump(Function() f.gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stRunning, 10))
-                f.DalriZoIndexerToolStripMenuItem.PerformClick()
-                Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30), "the worker did not pause")
-                Assert.Equal(IndexerEngine.enumIndexerStatus.stPausing, f.gIndexer.mIndexerStatus)
-                Assert.False(f.mIndexerCompleted)
-            Next
+            f.DalriZoIndexerToolStripMenuItem.PerformClick()
+            Assert.True(f.BgWorkerIndexer.IsBusy)
+            Assert.True(Pump(Function() f.gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stRunning, 10))
+            f.DalriZoIndexerToolStripMenuItem.PerformClick()
+            Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30), "the worker did not pause")
+            Assert.Equal(IndexerEngine.enumIndexerStatus.stPausing, f.gIndexer.mIndexerStatus)
+            Assert.False(f.mIndexerCompleted)
+
+            f.DalriZoIndexerToolStripMenuItem.PerformClick()
+            Assert.True(f.BgWorkerIndexer.IsBusy)
+            Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30))
+            Assert.True(f.mIndexerCompleted)
+            Assert.Equal("0cc175b9c0f1b6a831c399e269772661", db.ExecuteScalar("select Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath='" & folder & "'"))
         End Using
+        db.ExecuteQuery("delete from IndexerFiles where FolderID in (select FolderID from IndexerFolders where FolderPath='" & folder & "')")
+        db.ExecuteQuery("delete from IndexerFolders where FolderPath='" & folder & "'")
+        Directory.Delete(folder, True)
     End Sub
 
     <Fact>
@@ -163,6 +177,8 @@ Public Class IndexerPauseTests
         db.UpdateIndexerNTFSIndex(fileId, 0, 0, 0, 0, 0)
         db.UpdateIndexerNTFSIndexes()
         Assert.DoesNotContain(fileId, db.GetThousandIndexerFiles().Rows.Cast(Of DataRow).Select(Function(r) CLng(r("FileID"))))
+        db.ExecuteQuery("delete from IndexerFiles where FileName like '" & name & "%'")
+        db.ExecuteQuery("delete from IndexerFolders where FolderPath like '" & folder & "%'")
     End Sub
 
     <Fact>
