@@ -451,7 +451,12 @@ Partial Public Class SearchToolbar
         Dim adlink As String = "http://adservice.example/RedirectToAd.aspx?id=" + Me.AdDetial.AdId.ToString + "&ver=" + version + "&lan=" + language
         ' The ad opens through the shell in the default browser, not in the hosting Explorer
         ' window.
-        Process.Start(adlink)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Process.Start(adlink)
+        Else
+            ' Mono's shell execute does not reach the desktop opener (xdg-open).
+            Process.Start("xdg-open", adlink)
+        End If
 
     End Sub
 

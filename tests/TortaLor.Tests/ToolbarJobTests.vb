@@ -66,6 +66,20 @@ Public Class ToolbarJobTests
             Toolbar.Raise(bar.SearchComboBox, "OnLostFocus", EventArgs.Empty)
             Assert.True(Toolbar.WaitFor(Function() bar.AdLabel.Text <> ""))
             Assert.Equal(english(bar.AdDetial.AdId), bar.AdLabel.Text)
+
+            ' Clicking the ad hands its redirect link to the desktop opener (a recording xdg-open here).
+            Dim opened As String = Path.Combine(t.Temp, "opened.txt")
+            File.WriteAllText(Path.Combine(t.Temp, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
+            Process.Start("chmod", "+x """ & Path.Combine(t.Temp, "xdg-open") & """").WaitForExit()
+            Dim savedPath As String = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", t.Temp & ":" & savedPath)
+            Try
+                Toolbar.Raise(bar.AdLabel, "OnClick", EventArgs.Empty)
+                Assert.True(Toolbar.WaitFor(Function() File.Exists(opened)))
+                Assert.StartsWith("http://adservice.example/RedirectToAd.aspx?id=" & bar.AdDetial.AdId & "&ver=Toolbar", File.ReadAllText(opened))
+            Finally
+                Environment.SetEnvironmentVariable("PATH", savedPath)
+            End Try
         End Using
     End Sub
 
