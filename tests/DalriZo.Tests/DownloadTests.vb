@@ -37,6 +37,7 @@ Public Class DownloadTests
         web.Prefixes.Add("http://127.0.0.1:" & port & "/")
         web.Start()
         Call New Thread(AddressOf Listen) With {.IsBackground = True}.Start()
+        ' The database in the data folder, as MainForm prepares it at start.
         Dim db As New DalriZo.IndexerDB(False)
     End Sub
 
