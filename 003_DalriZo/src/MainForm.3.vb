@@ -170,7 +170,7 @@ Partial Public Class MainForm
                         filepath = System.IO.Path.Combine(CType(r.Cells("FolderPath").Value, String), CType(r.Cells("FileName").Value, String))
                         ' Files that no longer exist on disk are skipped without a message.
                         If (System.IO.File.Exists(filepath)) Then
-                            System.Diagnostics.Process.Start(filepath)
+                            modHelp.OpenDocument(filepath)
                         End If
                     End If
 
@@ -237,7 +237,7 @@ Partial Public Class MainForm
                         ' Nothing is checked here before starting the folder. If Process.Start
                         ' throws, the Catch shows the message and the remaining selected rows are
                         ' not opened.
-                        System.Diagnostics.Process.Start(folderpath)
+                        modHelp.OpenDocument(folderpath)
                     End If
                 Next
             End If

@@ -46,7 +46,7 @@ Partial Public Class MainForm
             Dim Filepath As String = IO.Path.Combine(Path, Filename)
             ' A missing file is skipped without any message.
             If File.Exists(Filepath) Then
-                Process.Start(Filepath)
+                modHelp.OpenDocument(Filepath)
             End If
 
         Catch ex As Exception

@@ -284,14 +284,15 @@ Public Class SearchDB
 
     ''' <summary>
     ''' Smart marker: marks the files whose full path fits the pattern (VB Like, case-insensitive;
-    ''' a pattern without wildcards matches any path containing it). Returns how many were marked.
+    ''' a pattern without wildcards matches any path containing it; / and \ count alike). Returns how
+    ''' many were marked.
     ''' </summary>
     Public Function MarkByPattern(ByVal pattern As String) As Integer
-        Dim p As String = pattern.Trim.ToLower
+        Dim p As String = pattern.Trim.ToLower.Replace("/", "\")
         If p.IndexOfAny(New Char() {"*"c, "?"c, "#"c, "["c}) < 0 Then p = "*" & p & "*"
         Dim ids As New List(Of String)
         For Each row As DataRow In GetResultTable().Rows
-            Dim full As String = Path.Combine(CStr(row("FolderPath")), CStr(row("FileName"))).ToLower
+            Dim full As String = FullPath(row).ToLower.Replace("/", "\")
             If full Like p Then ids.Add(CStr(row("FileID")))
         Next
         MarkSelected(True, ids.ToArray)
