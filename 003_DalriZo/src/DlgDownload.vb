@@ -513,11 +513,11 @@ Public Class DlgDownload
             Dim filefolder As String = GetFileFolder(fileName)
 
             If File.Exists(fileName) Then
-                ' Double quotes are removed so the path stays one quoted argument. /select
-                ' highlights the file; if the file no longer exists, its folder is opened instead.
-                Shell("explorer.exe /select, """ & fileName.Replace("""", "") & """", AppWinStyle.NormalFocus)
+                ' The copy's folder is opened with the desktop's opener, as it is when the file
+                ' no longer exists.
+                OpenDocument(filefolder)
             Else
-                Shell("explorer.exe /e, """ & filefolder.Replace("""", "") & """", AppWinStyle.NormalFocus)
+                OpenDocument(filefolder)
             End If
 
         Catch ex As Exception
@@ -532,11 +532,11 @@ Public Class DlgDownload
     Public Function GetFileFolder(ByVal fileFullPath As String) As String
         Try
             Dim fileFolder As String = ""
-            If fileFullPath.Contains("\") Then
-                fileFolder = fileFullPath.Substring(0, fileFullPath.LastIndexOf("\"))
+            If fileFullPath.Contains(Path.DirectorySeparatorChar) Then
+                fileFolder = fileFullPath.Substring(0, fileFullPath.LastIndexOf(Path.DirectorySeparatorChar))
             Else
-                ' "C:\a\b.zip" gives "C:\a", "C:b.zip" gives "C:", and a name with neither "\" nor
-                ' ":" gives "".
+                ' "C:\a\b.zip" gives "C:\a", "C:b.zip" gives "C:", and a name with neither separator
+                ' nor ":" gives "".
                 fileFolder = fileFullPath.Substring(0, fileFullPath.LastIndexOf(":") + 1)
             End If
 

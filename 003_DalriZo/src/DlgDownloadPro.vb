@@ -984,7 +984,7 @@ Public Class DlgDownloadPro
     End Sub
 
     Private Sub UpgradeLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles UpgradeLinkLabel.LinkClicked
-        System.Diagnostics.Process.Start("http://www.vendor.example/buy.aspx?speedup=1")
+        OpenDocument("http://www.vendor.example/buy.aspx?speedup=1")
     End Sub
 
     Private Sub DlgDownloadPro_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
