@@ -47,12 +47,16 @@ Partial Public Class MainForm
     ''' window stays hidden and DalriZo waits in the tray.
     ''' </summary>
     Private mStartHidden As Boolean
+    Private mLoaded As Boolean
 
     ''' <summary>
     ''' DalriZo.exe [session file | null] [/startup]: prepares the database from the template and
     ''' starts the splash work; the indexer follows 10 s after it (UpdateTimer).
     ''' </summary>
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        ' Mono raises Load again when ShowInTaskbar remakes the window (the tray's restore).
+        If mLoaded Then Exit Sub
+        mLoaded = True
         LoadLanguage()
         CheckDownloadStatus()
         If MainLib.gSearchDB Is Nothing Then MainLib.gSearchDB = New SearchDB(False)
