@@ -196,11 +196,16 @@ Public Class HelpTests
 
     <Fact> Public Sub D16_Tray_RestoresWindow_SwitchesDownloadHandling_OffersItOnce()
         Dim saved As Object = DownloadUI()
+        main.ShowInTaskbar = False
         main.WindowState = FormWindowState.Minimized
         main.Hide()
         GetType(NotifyIcon).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main.DalriZoNotifier, {EventArgs.Empty})
         Assert.True(main.Visible)
+        Assert.True(main.ShowInTaskbar)
         Assert.Equal(FormWindowState.Normal, main.WindowState)
+        Dim settle As Date = Now.AddSeconds(2)
+        WaitFor(Function() Now > settle)
+        Assert.False(main.UpdateTimer.Enabled)
         main.Hide()
         main.OpToolStripMenuItem.PerformClick()
         Assert.True(main.Visible)
