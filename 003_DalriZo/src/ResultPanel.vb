@@ -71,6 +71,7 @@ Public Class ResultPanel
             If g.Columns.Contains("EntryID") Then g.Columns("EntryID").Visible = mail
             If g.Columns.Contains("MailFolder") Then g.Columns("MailFolder").Visible = mail
             If g.Columns.Contains("Marked") Then g.Columns("Marked").DisplayIndex = 0
+            g.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             If firstRow > 0 AndAlso firstRow < g.RowCount Then g.FirstDisplayedScrollingRowIndex = firstRow
         Finally
             mLoading = False
@@ -166,7 +167,6 @@ Public Class DuplicateResultGrid
         ResultGrid.AllowUserToAddRows = False
         ResultGrid.AllowUserToDeleteRows = False
         ResultGrid.RowHeadersVisible = False
-        ResultGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.DisplayedCells
         ResultGrid.BackgroundColor = SystemColors.Window
         Controls.Add(ResultGrid)
     End Sub

@@ -22,6 +22,8 @@ Public Class SearchPanel
         btnExpand.Height = 22
         btnExpand.Image = My.Resources.unexpand3
         btnExpand.FlatStyle = FlatStyle.Flat
+        btnExpand.Text = "<<"
+        btnExpand.TextImageRelation = TextImageRelation.ImageBeforeText
         mBody.Dock = DockStyle.Fill
         Dim y As Integer = 8
         AddLabel("Folders to search (separate with ;)", y)
@@ -107,6 +109,7 @@ Public Class SearchPanel
         mExpanded = Not mExpanded
         mBody.Visible = mExpanded
         btnExpand.Image = If(mExpanded, My.Resources.unexpand3, My.Resources.expand3)
+        btnExpand.Text = If(mExpanded, "<<", ">>")
         RaiseEvent OnPanelResize(mExpanded)
     End Sub
 
