@@ -27,7 +27,7 @@ Public Class FileActionForm
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         ClientSize = New Size(420, 110)
         Dim l As New Label
         l.SetBounds(10, 10, 400, 18)

@@ -132,6 +132,7 @@ Partial Public Class MainForm
             cancel.DialogResult = DialogResult.Cancel
             dlg.Controls.AddRange(New Control() {l, box, ok, cancel})
             dlg.AcceptButton = ok
+            dlg.ActiveControl = box
             dlg.CancelButton = cancel
             If dlg.ShowDialog(Me) <> DialogResult.OK Then Return ""
             Return box.Text.Trim

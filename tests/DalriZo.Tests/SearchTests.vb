@@ -28,7 +28,7 @@ Public Class SearchTests
 
     ''' <summary>
     ''' Hands what the background workers post back (progress, completion) to the test's UI thread,
-    ''' which runs it while it waits (Mono keeps one Windows Forms marshaling control per process).
+    ''' which runs it while it waits.
     ''' </summary>
     Private Class PumpContext
         Inherits SynchronizationContext
@@ -39,29 +39,47 @@ Public Class SearchTests
     End Class
 
     ''' <summary>
-    ''' Runs the body on its own UI thread, on a main window whose search side is joined (not shown).
+    ''' One UI thread for these tests that keeps its message loop running: Mono sends every Windows
+    ''' Forms post of the process to the thread that made the first control.
+    ''' </summary>
+    Private Shared mUI As Control
+
+    ''' <summary>
+    ''' Runs the body on the UI thread, on a main window whose search side is joined (not shown).
     ''' </summary>
     Private Shared Sub RunUI(ByVal body As Action(Of MainForm))
+        If mUI Is Nothing Then
+            Dim ready As New ManualResetEvent(False)
+            Dim t As New Thread(Sub()
+                                    mUI = New Control
+                                    mUI.CreateControl()
+                                    ready.Set()
+                                    Application.Run()
+                                End Sub)
+            t.IsBackground = True
+            t.SetApartmentState(ApartmentState.STA)
+            t.Start()
+            ready.WaitOne()
+        End If
         Dim failure As Exception = Nothing
-        Dim t As New Thread(Sub()
-                                Try
-                                    WindowsFormsSynchronizationContext.AutoInstall = False
-                                    SynchronizationContext.SetSynchronizationContext(New PumpContext)
-                                    Using f As New MainForm
-                                        f.NotifyTimer.Enabled = False
-                                        f.CheckDefaultDownloadTimer.Enabled = False
-                                        f.InitSearchSide()
-                                        body(f)
-                                    End Using
-                                Catch ex As Exception
-                                    failure = ex
-                                Finally
-                                    WindowsFormsSynchronizationContext.AutoInstall = True
-                                End Try
-                            End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        t.Join()
+        mUI.Invoke(New MethodInvoker(Sub()
+                                         Dim previous As SynchronizationContext = SynchronizationContext.Current
+                                         Try
+                                             WindowsFormsSynchronizationContext.AutoInstall = False
+                                             SynchronizationContext.SetSynchronizationContext(New PumpContext)
+                                             Using f As New MainForm
+                                                 f.NotifyTimer.Enabled = False
+                                                 f.CheckDefaultDownloadTimer.Enabled = False
+                                                 f.InitSearchSide()
+                                                 body(f)
+                                             End Using
+                                         Catch ex As Exception
+                                             failure = ex
+                                         Finally
+                                             WindowsFormsSynchronizationContext.AutoInstall = True
+                                             SynchronizationContext.SetSynchronizationContext(previous)
+                                         End Try
+                                     End Sub))
         If failure IsNot Nothing Then Throw New Exception(failure.ToString)
     End Sub
 
