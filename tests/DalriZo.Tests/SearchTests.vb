@@ -99,9 +99,13 @@ Public Class SearchTests
     ''' <summary>
     ''' Search for the seeded folder from the Search menu and wait for BgInstantSearch to end.
     ''' </summary>
-    Private Shared Sub Search(ByVal f As MainForm, ByVal root As String)
+    Private Shared Sub Search(ByVal f As MainForm, ByVal root As String, Optional ByVal cancel As Boolean = False)
         Panel(f).cboFolders.Text = root
         f.SearchToolStripMenuItem.PerformClick()
+        If cancel Then
+            Answer("Yes")
+            f.InstantSearchCancelButton.PerformClick()
+        End If
         Dim posted As Action = Nothing
         Do While f.BgInstantSearch.IsBusy OrElse Not Panel(f).btnSearch.Enabled
             Application.DoEvents()
@@ -141,6 +145,16 @@ Public Class SearchTests
                   Assert.Equal(5, Grid(f).RowCount)
                   Assert.Equal(2L, gSearchDB.GetDupeGroupCount)
                   Assert.Equal(String.Format(Global.DalriZo.My.Resources.DialogMessage.LB_InstantResult, 3), f.StatusMsg.Text)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheCancelLabelStopsTheSearch()
+        Dim root As String = Seed()
+        RunUI(Sub(f)
+                  Search(f, root, True)
+                  Assert.Equal(0, Grid(f).RowCount)
+                  Assert.Equal(Global.DalriZo.My.Resources.DialogMessage.LB_Ready, f.StatusMsg.Text)
               End Sub)
     End Sub
 
@@ -255,6 +269,11 @@ Public Class SearchTests
                   Assert.Equal("A", File.ReadAllText(Path.Combine(target, "a2.txt")))
                   Assert.Equal(Path.GetFullPath(target), Path.GetFullPath(gSearchDB.GetMarkedFiles.Rows(0)("FolderPath")))
                   gSearchDB.MarkAllExceptOne()
+                  Dim copy As New FileActionForm(FileActionForm.enumOpType.OpTypeCopy, gSearchDB)
+                  copy.txtFolder.Text = target & "2"
+                  copy.Show()
+                  copy.btnOK.PerformClick()
+                  Assert.Equal(3, Directory.GetFiles(target & "2").Length)
                   Answer("Yes")
                   f.SaveSpaceToolStripMenuItem.PerformClick()
               End Sub)
