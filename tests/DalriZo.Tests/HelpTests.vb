@@ -32,6 +32,7 @@ Public Class HelpTests
     Private answer As Action(Of Form) = Sub(d) d.DialogResult = DialogResult.No
 
     Public Sub New()
+        answered.AddRange(Application.OpenForms.Cast(Of Form))
         Directory.CreateDirectory(temp)
         Dim opener As String = Path.Combine(temp, "xdg-open")
         File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & Path.Combine(temp, "opened") & """" & vbLf)
