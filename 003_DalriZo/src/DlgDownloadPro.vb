@@ -398,7 +398,8 @@ Public Class DlgDownloadPro
             Response.Close()
 
             OnUIThread(Sub()
-            If status = enumStatusType.stStart Then
+            ' Only a block read to its end is done; one left on a pause may end after Continue.
+            If status = enumStatusType.stStart AndAlso fileNo <= 0 Then
                 statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
                 finishedThreadNum = finishedThreadNum + 1
@@ -485,6 +486,8 @@ Public Class DlgDownloadPro
             If (bt_cancle.Text = My.Resources.DialogMessage.BT_Cancel) Then
                 Dim dr = MessageBox.Show(My.Resources.DialogMessage.DO_Cancle, "Cancel", MessageBoxButtons.YesNo)
                 If dr = Windows.Forms.DialogResult.Yes Then
+                    ' A paused download has no block worker left to remove the partial file.
+                    If status = enumStatusType.stStop Then System.IO.File.Delete(fileFullName)
                     status = enumStatusType.stCancel
                     Me.Close()
                 Else
@@ -924,7 +927,8 @@ Public Class DlgDownloadPro
             Response.Close()
 
             OnUIThread(Sub()
-            If status = enumStatusType.stStart Then
+            ' Only a block read to its end is done; one left on a pause may end after Continue.
+            If status = enumStatusType.stStart AndAlso fileNo <= 0 Then
                 statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
                 finishedThreadNum = finishedThreadNum + 1

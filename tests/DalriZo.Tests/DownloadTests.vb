@@ -113,23 +113,31 @@ Public Class DownloadTests
         Assert.Equal(body, File.ReadAllBytes(target))
     End Sub
 
-    <Fact> Public Sub PauseAndContinue_GiveTheSameFile_CancelRemovesThePartialFile()
+    <Fact> Public Sub PauseAndContinue_GiveTheSameFile_CancelRemovesThePartialFile_RunningOrPaused()
         chunkDelay = 50
         Dim target As String = Path.Combine(folder, "paused.bin")
         Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
         WaitFor(Function() p.proBar.Value > 0)
-        AnswerYes(Sub() p.stopButton.PerformClick())
-        WaitFor(Function() p.statusTable.Rows.Count + p.finishedThreadNum = 4)
+        Pause(p)
         Assert.True(p.statusTable.Rows.Count > 0)
         p.stopButton.PerformClick()
         WaitFor(Function() p.bt_open.Enabled, 60)
         Assert.Equal(body, File.ReadAllBytes(target))
 
-        Dim target2 As String = Path.Combine(folder, "cancelled.bin")
-        p = StartDownload(target2)
-        WaitFor(Function() p.proBar.Value > 0)
-        AnswerYes(Sub() p.bt_cancle.PerformClick())
-        WaitFor(Function() Not File.Exists(target2))
+        For Each pauseFirst As Boolean In {False, True}
+            Dim target2 As String = Path.Combine(folder, "cancelled-" & pauseFirst & ".bin")
+            p = StartDownload(target2)
+            WaitFor(Function() p.proBar.Value > 0)
+            If pauseFirst Then Pause(p)
+            AnswerYes(Sub() p.bt_cancle.PerformClick())
+            WaitFor(Function() Not File.Exists(target2), If(pauseFirst, 0, 20))
+        Next
+    End Sub
+
+    ''' <summary>Pauses and waits until every block not done has kept where it stopped.</summary>
+    Private Shared Sub Pause(ByVal p As DalriZo.DlgDownloadPro)
+        AnswerYes(Sub() p.stopButton.PerformClick())
+        WaitFor(Function() p.statusTable.Rows.Count + p.finishedThreadNum = 4, 60)
     End Sub
 
     Private Function StartDownload(ByVal target As String) As DalriZo.DlgDownloadPro
