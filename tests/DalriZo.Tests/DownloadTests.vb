@@ -38,6 +38,7 @@ Public Class DownloadTests
         web.Start()
         Call New Thread(AddressOf Listen) With {.IsBackground = True}.Start()
         ' The database in the data folder, as MainForm prepares it at start.
+        TestDatabase.Prepare()
         Dim db As New DalriZo.IndexerDB(False)
     End Sub
 

@@ -46,12 +46,7 @@ Public Class HelpTests
         server.Start()
         settings("DalriZo_DalriZoService_Service") = "http://127.0.0.1:" & port & "/DalriZoService/Service.asmx"
         settings("DalriZo4_com_respread_service_Spread_x0020_Web_x0020_Service") = "http://127.0.0.1:" & port & "/spread/service.asmx"
-        ' The test host is not DalriZo.exe: the template database is put where the program keeps it.
-        Dim data As String = Path.Combine(SearchDB.GetDBPath(), SearchDB.GetDBName())
-        If Not File.Exists(data) Then
-            Directory.CreateDirectory(SearchDB.GetDBPath())
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, SearchDB.GetDBName()), data)
-        End If
+        TestDatabase.Prepare()
         Registry.CurrentUser.CreateSubKey(IEKey).Close()
         main.Show()
         WaitFor(Function() main.UpdateTimer.Enabled)

@@ -33,6 +33,10 @@ Public Class IndexerRun
         psi.EnvironmentVariables("EXEDIR") = AppDomain.CurrentDomain.BaseDirectory
         psi.EnvironmentVariables("XDG_CONFIG_HOME") = Config
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        ' A user who answered the newsletter offer at an earlier start (its dialog holds the indexer).
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY)
+            key.SetValue("SubscriptionOffered", 1)
+        End Using
         Program = Process.Start(psi)
         Dim dataFolder As String = Config & "/Reasonable Software House Ltd/DalriZo 2011"
         Assert.True(WaitFor(Function() File.Exists(dataFolder & "/DalriZo.sdf"), 30), "DalriZo did not start in its namespace")
@@ -133,6 +137,8 @@ Public Class IndexerPauseTests
         db.UpdateIndexerFiles()
         db.ExecuteQuery("update IndexerStatus set FolderScanStatus=1, FileScanStatus=1, ComputeNTFSStatus=1, ComputeHashStatus=0")
         Using f As New MainForm
+            ' Its one-time download-manager offer would wait for an answer in the middle of the test.
+            f.CheckDefaultDownloadTimer.Enabled = False
             f.Show()
             Assert.True(Pump(Function() f.UpdateTimer.Enabled, 20))
             f.UpdateTimer.Enabled = False

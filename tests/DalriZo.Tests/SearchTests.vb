@@ -10,7 +10,7 @@ Imports DalriZo
 Public Class SearchTests
 
     Private Shared Function Seed() As String
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, SearchDB.GetDBName), Path.Combine(SearchDB.GetDBPath, SearchDB.GetDBName), True)
+        TestDatabase.Prepare(True)
         gSearchDB = New SearchDB(False)
         Dim root As String = Path.Combine(Path.GetTempPath, "dz" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Dim files As String() = {"in/a1.txt|A", "in/a2.txt|A", "in/sub/a3.txt|A", "in/b1.dat|B", "in/b2.dat|B", "in/u.txt|U", "out/a4.txt|A"}

@@ -6,7 +6,9 @@ Public Class StartTests
     <Fact>
     Public Sub D0_MainWindowStartsWithDatabaseAndTimedIndexer()
         Dim dataFile As String = Path.Combine(SearchDB.GetDBPath(), SearchDB.GetDBName())
+        TestDatabase.Prepare()
         Using f As New MainForm
+            f.CheckDefaultDownloadTimer.Enabled = False
             f.Show()
             Dim until As Date = Now.AddSeconds(20)
             While Not f.UpdateTimer.Enabled AndAlso Now < until
