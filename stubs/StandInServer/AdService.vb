@@ -17,12 +17,6 @@ Public Class AdService
         End Get
     End Property
 
-    Public Overrides ReadOnly Property [Namespace] As String
-        Get
-            Return "http://tempuri.org/"
-        End Get
-    End Property
-
     Public Overrides Sub Invoke(ByVal operation As String, ByVal request As XmlElement, ByVal result As XmlWriter)
         Select Case operation
             Case "HelloWorld"

@@ -12,12 +12,6 @@ Public Class FileInfoService
         End Get
     End Property
 
-    Public Overrides ReadOnly Property [Namespace] As String
-        Get
-            Return "http://tempuri.org/"
-        End Get
-    End Property
-
     Public Overrides Sub Invoke(ByVal operation As String, ByVal request As XmlElement, ByVal result As XmlWriter)
         Dim url As String = Arg(request, "url")
         SyncLock Me

@@ -6,8 +6,15 @@ Public MustInherit Class SoapService
     ''' <summary>URL path the client's setting points at, e.g. "/DalriZoAdServer/Service1.asmx".</summary>
     Public MustOverride ReadOnly Property Path As String
 
-    ''' <summary>XML namespace of the service (the proxy's WebServiceBinding Namespace).</summary>
-    Public MustOverride ReadOnly Property [Namespace] As String
+    ''' <summary>
+    ''' XML namespace of the service (the proxy's WebServiceBinding Namespace); a web service's
+    ''' default, http://tempuri.org/, unless the service names another.
+    ''' </summary>
+    Public Overridable ReadOnly Property [Namespace] As String
+        Get
+            Return "http://tempuri.org/"
+        End Get
+    End Property
 
     ''' <summary>
     ''' Answers one operation. request is the operation's element in the SOAP body; write the

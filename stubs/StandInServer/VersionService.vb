@@ -9,12 +9,6 @@ Public Class VersionService
         End Get
     End Property
 
-    Public Overrides ReadOnly Property [Namespace] As String
-        Get
-            Return "http://tempuri.org/"
-        End Get
-    End Property
-
     Public Overrides Sub Invoke(ByVal operation As String, ByVal request As XmlElement, ByVal result As XmlWriter)
         If operation <> "GetVersionNumber" Then Throw New NotSupportedException("Unknown operation " & operation)
         Dim versions As New XmlDocument
