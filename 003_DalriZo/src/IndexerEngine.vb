@@ -516,23 +516,25 @@ Public Class IndexerEngine
     ''' <summary>
     ''' Depth-first recursion that records dir and then each subfolder. The exclusion test is a
     ''' substring match, so a folder under "c:\windows" is dropped with its whole subtree without
-    ''' being listed. A hidden folder also drops its subtree. If GetDirectories throws
-    ''' access-denied, dir has already been added but none of its subfolders are visited.
+    ''' being listed. A hidden folder, a symbolic link and the root of another drive also drop
+    ''' their subtree. If GetDirectories throws access-denied, dir has already been added but none
+    ''' of its subfolders are visited.
     ''' </summary>
     Public Sub IndexerDirSearch(ByVal dir As String, ByVal worker As BackgroundWorker)
+        Static driveRoots As String() = Array.ConvertAll(DriveInfo.GetDrives(), Function(v) v.Name)
         Try
             If IndexerPathContain(mIndexerExclFolders, dir) = True Then
                 Exit Sub
             End If
             Dim adirInfo As New DirectoryInfo(dir)
-            If Me.IsHiddenFolder(adirInfo) = True Then
+            If Me.IsHiddenFolder(adirInfo) = True OrElse (adirInfo.Attributes And FileAttributes.ReparsePoint) = FileAttributes.ReparsePoint Then
                 Exit Sub
             End If
             ' Each folder is added with 0 as its first argument and its path in its own case (the
             ' file system may be case-sensitive), the form the watcher handlers also look up.
             mIndexerDB.AddIndexerFolder(0, dir.ToString)
             For Each d As String In Directory.GetDirectories(dir)
-                Me.IndexerDirSearch(d.Trim(), worker)
+                If Array.IndexOf(driveRoots, d) < 0 Then Me.IndexerDirSearch(d.Trim(), worker)
                 ' Once cancellation is pending, each recursion level returns after its current
                 ' child, so the whole call stack unwinds.
                 If worker.CancellationPending = True Then

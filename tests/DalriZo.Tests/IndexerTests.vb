@@ -24,6 +24,8 @@ Public Class IndexerRun
         File.WriteAllBytes(Drive & "/Docs/Photo.JPG", data)
         File.WriteAllBytes(Drive & "/Docs/Sub/photo-copy.jpg", data)
         File.WriteAllText(Drive & "/Report.doc", "report")
+        ' A link back to a parent folder, which the scan does not follow.
+        Process.Start("ln", "-s """ & Drive & "/Docs"" """ & Drive & "/Docs/Sub/up""").WaitForExit()
         Dim psi As New ProcessStartInfo("unshare", "-m sh -c ""eval \""$SCRIPT\""""") With {.UseShellExecute = False}
         psi.EnvironmentVariables("SCRIPT") = "set -e; mount --make-rprivate /; O=$BASE/ovl; mkdir $O; mount -t tmpfs tmpfs $O; mkdir $O/u $O/w $O/m; " &
             "mount -t overlay overlay -o lowerdir=/,upperdir=$O/u,workdir=$O/w $O/m; for d in proc dev sys; do mount --rbind /$d $O/m/$d; done; " &
@@ -50,7 +52,7 @@ Public Class IndexerRun
     ''' <summary>The IndexerFiles row of a file of the drive as "size|hash", or Nothing.</summary>
     Public Function Row(ByVal relPath As String) As String
         Dim full As String = Drive & "/" & relPath
-        Return Scalar(String.Format("select f.FileSize || '|' || f.Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath='{0}' and f.FileName='{1}'", Path.GetDirectoryName(full), Path.GetFileName(full)))
+        Return Query(mDB, "select f.FileSize || '|' || f.Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath=@p0 and f.FileName=@p1", Path.GetDirectoryName(full), Path.GetFileName(full))
     End Function
 
     Public Shared Function WaitFor(ByVal cond As Func(Of Boolean), ByVal seconds As Integer) As Boolean
@@ -133,7 +135,7 @@ Public Class IndexerPauseTests
         Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
         File.WriteAllText(Path.Combine(folder, "a.doc"), "a")
         db.AddIndexerFolderDirect(folder)
-        db.AddIndexerFile("a.doc", CLng(db.ExecuteScalar("select FolderID from IndexerFolders where FolderPath='" & folder & "'")), 1, Now)
+        db.AddIndexerFile("a.doc", CLng(Query(db, "select FolderID from IndexerFolders where FolderPath=@p0", folder)), 1, Now)
         db.UpdateIndexerFiles()
         db.ExecuteQuery("update IndexerStatus set FolderScanStatus=1, FileScanStatus=1, ComputeNTFSStatus=1, ComputeHashStatus=0")
         Using f As New MainForm
@@ -157,10 +159,10 @@ Public Class IndexerPauseTests
             Assert.True(f.BgWorkerIndexer.IsBusy)
             Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30))
             Assert.True(f.mIndexerCompleted)
-            Assert.Equal("0cc175b9c0f1b6a831c399e269772661", db.ExecuteScalar("select Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath='" & folder & "'"))
+            Assert.Equal("0cc175b9c0f1b6a831c399e269772661", Query(db, "select Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath=@p0", folder))
         End Using
-        db.ExecuteQuery("delete from IndexerFiles where FolderID in (select FolderID from IndexerFolders where FolderPath='" & folder & "')")
-        db.ExecuteQuery("delete from IndexerFolders where FolderPath='" & folder & "'")
+        Query(db, "delete from IndexerFiles where FolderID in (select FolderID from IndexerFolders where FolderPath=@p0)", folder)
+        Query(db, "delete from IndexerFolders where FolderPath=@p0", folder)
         Directory.Delete(folder, True)
     End Sub
 
@@ -171,20 +173,20 @@ Public Class IndexerPauseTests
         Dim name As String = Guid.NewGuid.ToString("N")
         db.AddIndexerFolderDirect(folder & "-other")
         db.AddIndexerFileHashDirect(Path.Combine(folder, name & ".a"), 1, Now, "h")
-        Assert.Equal(folder, db.ExecuteScalar("select fo.FolderPath from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where f.FileName='" & name & ".a'"))
+        Assert.Equal(folder, Query(db, "select fo.FolderPath from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where f.FileName=@p0", name & ".a"))
 
-        Dim folderId As Long = CLng(db.ExecuteScalar("select FolderID from IndexerFolders where FolderPath='" & folder & "'"))
+        Dim folderId As Long = CLng(Query(db, "select FolderID from IndexerFolders where FolderPath=@p0", folder))
         db.AddIndexerFile(name & ".b", folderId, 2, Now)
         db.UpdateIndexerFiles()
         db.UpdateIndexerFiles()
-        Dim fileId As Long = CLng(db.ExecuteScalar("select max(FileID) from IndexerFiles where FileName='" & name & ".b'"))
-        Assert.Equal(1L, CLng(db.ExecuteScalar("select count(*) from IndexerFiles where FileName='" & name & ".b'")))
+        Dim fileId As Long = CLng(Query(db, "select max(FileID) from IndexerFiles where FileName=@p0", name & ".b"))
+        Assert.Equal(1L, CLng(Query(db, "select count(*) from IndexerFiles where FileName=@p0", name & ".b")))
 
         db.UpdateIndexerNTFSIndex(fileId, 0, 0, 0, 0, 0)
         db.UpdateIndexerNTFSIndexes()
         Assert.DoesNotContain(fileId, db.GetThousandIndexerFiles().Rows.Cast(Of DataRow).Select(Function(r) CLng(r("FileID"))))
-        db.ExecuteQuery("delete from IndexerFiles where FileName like '" & name & "%'")
-        db.ExecuteQuery("delete from IndexerFolders where FolderPath like '" & folder & "%'")
+        Query(db, "delete from IndexerFiles where FileName like @p0", name & "%")
+        Query(db, "delete from IndexerFolders where FolderPath like @p0", folder & "%")
     End Sub
 
     <Fact>

@@ -1,3 +1,4 @@
+Imports System.Data.SqlServerCe
 Imports DalriZo
 
 ''' <summary>
@@ -18,4 +19,16 @@ Module TestDatabase
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' The first column of the first row of test SQL whose values are passed as @p0, @p1, ...
+    ''' </summary>
+    Function Query(ByVal db As IndexerDB, ByVal sql As String, ByVal ParamArray values() As Object) As Object
+        Using con As SqlCeConnection = db.ConnectObj(), cmd As New SqlCeCommand(sql, con)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
 End Module
