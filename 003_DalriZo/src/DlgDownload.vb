@@ -512,12 +512,15 @@ Public Class DlgDownload
             Dim fileName As String = DuplicateListBox.SelectedItem.ToString()
             Dim filefolder As String = GetFileFolder(fileName)
 
-            If File.Exists(fileName) Then
-                ' The copy's folder is opened with the desktop's opener, as it is when the file
-                ' no longer exists.
+            If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+                ' Off Windows the copy's folder is opened with the desktop's opener.
                 OpenDocument(filefolder)
+            ElseIf File.Exists(fileName) Then
+                ' Double quotes are removed so the path stays one quoted argument. /select
+                ' highlights the file; if the file no longer exists, its folder is opened instead.
+                Shell("explorer.exe /select, """ & fileName.Replace("""", "") & """", AppWinStyle.NormalFocus)
             Else
-                OpenDocument(filefolder)
+                Shell("explorer.exe /e, """ & filefolder.Replace("""", "") & """", AppWinStyle.NormalFocus)
             End If
 
         Catch ex As Exception

@@ -507,11 +507,13 @@ Public Class DlgDownloadPro
         Try
             Dim folder As String = GetFileFolder(fileFullName)
 
-            If (System.IO.File.Exists(fileFullName)) Then
+            If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
                 OpenDocument(folder)
+            ElseIf (System.IO.File.Exists(fileFullName)) Then
+                Shell("explorer.exe /select,""" & fileFullName.Replace("""", "") & """", AppWinStyle.NormalFocus)
 
             Else
-                OpenDocument(folder)
+                Shell("explorer.exe /e,""" & folder.Replace("""", "") & """", AppWinStyle.NormalFocus)
             End If
 
             Me.Close()

@@ -11,7 +11,7 @@ Public Class InstantSearchGuider
     Private ReadOnly mPages() As String = { _
         "Welcome to DalriZo." & vbCrLf & vbCrLf & "DalriZo indexes the files on your fixed drives in the background. The indexer starts a few seconds after DalriZo opens; its progress is shown at the right of the status bar.", _
         "Instant search" & vbCrLf & vbCrLf & "Once files are indexed, choose folders and file types in the search panel on the left and press Search. Duplicate files are shown in groups in the result panel.", _
-        "Marks and actions" & vbCrLf & vbCrLf & "Use the Mark menu to mark the copies you do not need, then move, copy or replace them with links from the Action menu. DalriZo keeps running in the tray when the window is closed."}
+        "Marks and actions" & vbCrLf & vbCrLf & "Use the Mark menu to mark the copies you do not need, then move, copy or replace them with links from the Action menu. Closing the window asks whether to quit DalriZo."}
     Private mPage As Integer
     Private WithEvents lblPage As New Label
     Private WithEvents btnNext As New Button

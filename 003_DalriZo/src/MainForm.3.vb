@@ -64,6 +64,7 @@ Partial Public Class MainForm
             ' treat as OK.
             gSearchDB.IsDirty = False
             My.Settings.LastSession = Filename
+            My.Settings.Save()
             Return DialogResult.OK
         Catch ex As Exception
             ExpHelper.ErrorReport(ex, "Error saving session.")
@@ -86,7 +87,7 @@ Partial Public Class MainForm
                 If Not .PathListHistory Is Nothing Then .PathListHistory.Clear()
                 If Not .FileTypeHistory Is Nothing Then .FileTypeHistory.Clear()
                 If Not .SmartMarkerHistory Is Nothing Then .SmartMarkerHistory.Clear()
-
+                .Save()
             End With
 
             mMainSearchPanel.RefreshHistory()
@@ -234,7 +235,7 @@ Partial Public Class MainForm
                         oh.OpenFolder(mailfolder)
                     Else
                         folderpath = CType(r.Cells("FolderPath").Value, String)
-                        ' Nothing is checked here before starting the folder. If Process.Start
+                        ' Nothing is checked here before starting the folder. If the opener
                         ' throws, the Catch shows the message and the remaining selected rows are
                         ' not opened.
                         modHelp.OpenDocument(folderpath)
@@ -549,7 +550,7 @@ Partial Public Class MainForm
         dlg.ShowDialog()
     End Sub
 
-    Private Sub Button1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Button1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button1.Click
         Application.Exit()
     End Sub
 
@@ -587,6 +588,7 @@ Partial Public Class MainForm
     Private Sub TSMIPreviewWhole_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TSMIPreviewWhole.Click
         ' Each click flips the stored setting; nothing else reads the menu state here.
         My.Settings.PreviewWholeGroup = Not My.Settings.PreviewWholeGroup
+        My.Settings.Save()
     End Sub
 
     Private Sub Button1_Click_2(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)

@@ -90,7 +90,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ToolStripStatusLabelVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        System.Diagnostics.Process.Start(My.Resources.Lnk_DalriZoVersion)
+        modHelp.OpenDocument(My.Resources.Lnk_DalriZoVersion)
     End Sub
 
     Private Sub GetDalriZoHomeFreeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetDalriZoHomeFreeToolStripMenuItem.Click
@@ -189,12 +189,12 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub DalriZoNotifier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DalriZoNotifier.Click
-        ' On Windows NotifyIcon raises Click with MouseEventArgs, so the cast yields the button and
-        ' only a left click restores the window. Mono passes EventArgs.Empty (no button): restore.
-        Dim mouseEvent As Windows.Forms.MouseEventArgs = TryCast(e, Windows.Forms.MouseEventArgs)
+    Private Sub DalriZoNotifier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DalriZoNotifier.MouseClick
+        ' NotifyIcon raises MouseClick with MouseEventArgs, so the cast yields the button. Only a left
+        ' click restores the window.
+        Dim mouseEvent As Windows.Forms.MouseEventArgs = e
 
-        If mouseEvent Is Nothing OrElse mouseEvent.Button = MouseButtons.Left Then
+        If mouseEvent.Button = MouseButtons.Left Then
             Me.ShowInTaskbar = True
             Me.Show()
             If Me.WindowState = FormWindowState.Minimized Then

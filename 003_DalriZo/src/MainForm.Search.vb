@@ -77,6 +77,7 @@ Partial Public Class MainForm
         gSearchDB.LoadSessionFile(sPath)
         SavePath = sPath
         My.Settings.LastSession = sPath
+        My.Settings.Save()
         pnlResult.ShowResult(gSearchDB, True)
         StatusMsg.Text = String.Format(My.Resources.DialogMessage.LB_InstantResult, gSearchDB.GetUIResultCount(SearchDB.ResultType.AnyDuplicates) - gSearchDB.GetDupeGroupCount())
     End Sub

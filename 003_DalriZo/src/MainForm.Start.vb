@@ -24,6 +24,8 @@ Partial Public Class MainForm
 
     Public Sub New()
         MyBase.New()
+        ' The chosen language, as UpdateTimer_Tick sets it, before the texts are loaded.
+        If My.Settings.Language <> "" Then System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(My.Settings.Language)
         InitializeComponent()
         ' Set before the window exists: changing ShowInTaskbar later makes the window again.
         For Each a As String In My.Application.CommandLineArgs
@@ -101,10 +103,6 @@ Partial Public Class MainForm
         If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         QuitToolStripMenuItem_Click(sender, e)
         e.Cancel = True
-    End Sub
-
-    Private Sub Button1_Joined(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        Button1_Click(sender, e)
     End Sub
 
     Private Sub tlbMain_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs) Handles tlbMain.ButtonClick

@@ -37,8 +37,7 @@ Public Class RegHelper
     End Sub
 
     ''' <summary>
-    ''' Leaves the edition and registration state under the program's registry key, where the
-    ''' toolbar and the next start read it.
+    ''' Writes the edition and registration state under the program's registry key.
     ''' </summary>
     Public Shared Sub SendRegInfo()
         Try

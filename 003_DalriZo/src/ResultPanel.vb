@@ -31,6 +31,7 @@ Public Class ResultPanel
         AddHandler g.CellDoubleClick, AddressOf Grid_CellDoubleClick
         AddHandler g.ColumnHeaderMouseClick, AddressOf Grid_ColumnHeaderMouseClick
         AddHandler g.CurrentCellDirtyStateChanged, AddressOf Grid_CurrentCellDirtyStateChanged
+        AddHandler g.CellContentClick, AddressOf Grid_CurrentCellDirtyStateChanged
         AddHandler g.CellValueChanged, AddressOf Grid_CellValueChanged
         AddHandler g.CellFormatting, AddressOf Grid_CellFormatting
     End Sub
@@ -125,9 +126,13 @@ Public Class ResultPanel
         RaiseEvent OnColumnSort(DuplicateResultGrid.ResultGrid.Columns(e.ColumnIndex).DataPropertyName)
     End Sub
 
+    ''' <summary>
+    ''' A tick is written at once. Mono raises no dirty-state change for a check box, only the
+    ''' content click, and there the cell does not report itself dirty.
+    ''' </summary>
     Private Sub Grid_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim g As DataGridView = DuplicateResultGrid.ResultGrid
-        If g.IsCurrentCellDirty AndAlso TypeOf g.CurrentCell Is DataGridViewCheckBoxCell Then g.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        If TypeOf g.CurrentCell Is DataGridViewCheckBoxCell Then g.CommitEdit(DataGridViewDataErrorContexts.Commit)
     End Sub
 
     Private Sub Grid_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)

@@ -88,6 +88,7 @@ Public Class SearchPanel
         If entry = "" Then Exit Sub
         history.Remove(entry)
         history.Insert(0, entry)
+        My.Settings.Save()
     End Sub
 
     Private Shared Function SplitList(ByVal text As String) As List(Of String)
