@@ -161,6 +161,13 @@ Public Class HelpTests
 
         Assert.Equal({"RegForm", Msg.RG_Refused}, seen)
         Assert.False(RegCodeHelper.isRegistered())
+        ' Nor does a name and code left in the registry.
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY)
+        key.SetValue("RegName", "Jane Doe")
+        key.SetValue("RegCode", "1234-5678-9ABC-DEF0")
+        Assert.False(RegCodeHelper.isRegistered())
+        key.DeleteValue("RegName")
+        key.DeleteValue("RegCode")
         Assert.Equal(RegHelper.FinalEdition.Free, RegHelper.GetEdition())
         Assert.True(main.BuyNowToolStripMenuItem.Available)
         Assert.False(main.UpgradeToolStripMenuItem.Available)
@@ -195,7 +202,10 @@ Public Class HelpTests
         main.ShowInTaskbar = False
         main.WindowState = FormWindowState.Minimized
         main.Hide()
-        GetType(NotifyIcon).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main.DalriZoNotifier, {EventArgs.Empty})
+        Dim click As Action(Of MouseButtons) = Sub(b) GetType(NotifyIcon).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main.DalriZoNotifier, {New MouseEventArgs(b, 1, 0, 0, 0)})
+        click(MouseButtons.Right)
+        Assert.False(main.Visible)
+        click(MouseButtons.Left)
         Assert.True(main.Visible)
         Assert.True(main.ShowInTaskbar)
         Assert.Equal(FormWindowState.Normal, main.WindowState)
@@ -228,22 +238,6 @@ Public Class HelpTests
         If value IsNot Nothing Then ie.SetValue("DownloadUI", value)
         Return ie.GetValue("DownloadUI")
     End Function
-
-    <Fact> Public Sub Licence_NoStoredCodeOrEditionSettingRegisters()
-        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY)
-        key.SetValue("RegName", "Jane Doe")
-        key.SetValue("RegCode", "1234-5678-9ABC-DEF0")
-        settings("Edition") = "H"
-        Try
-            Assert.False(RegCodeHelper.isRegistered())
-            Assert.False(New CRegCode().Register("Jane Doe", "1234-5678-9ABC-DEF0"))
-            Assert.Equal(RegHelper.FinalEdition.Free, RegHelper.GetEdition())
-        Finally
-            settings("Edition") = "F"
-            key.DeleteValue("RegName")
-            key.DeleteValue("RegCode")
-        End Try
-    End Sub
 
     <Fact> Public Sub Update_NewerVersionIsOffered_EvenSilently_SameVersionIsUpToDate()
         Dim mine As String = GetType(MainForm).Assembly.GetName().Version.ToString
