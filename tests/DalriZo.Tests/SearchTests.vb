@@ -190,12 +190,15 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub D6_DoubleClickOpensTheFileOpenFolderItsFolderAndHeadersSort()
+    Public Sub D6_DoubleClickOpensTheFileOpenFolderItsFolderOpenWithEditorNotepadAndHeadersSort()
         Dim root As String = Seed()
         Dim opened As String = Path.Combine(root, "opened.txt")
         File.WriteAllText(Path.Combine(root, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & opened & "'" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(root, "xdg-open") & """").WaitForExit()
+        File.WriteAllText(Path.Combine(root, "notepad.exe"), "#!/bin/sh" & vbLf & "echo ""notepad $# $1"" >> '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(root, "xdg-open") & """ """ & Path.Combine(root, "notepad.exe") & """").WaitForExit()
         Environment.SetEnvironmentVariable("PATH", root & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("windir", root)
+        Dim edited As String = Nothing
         RunUI(Sub(f)
                   Search(f, root)
                   Dim g As DataGridView = Grid(f)
@@ -207,14 +210,17 @@ Public Class SearchTests
                   g.ClearSelection()
                   g.Rows(0).Selected = True
                   f.OpenFolderToolStripMenuItem.PerformClick()
+                  edited = Path.Combine(root, CStr(g.Rows(0).Cells("FileName").Value))
+                  f.OpenWithdefaultEditorToolStripMenuItem.PerformClick()
               End Sub)
         For i As Integer = 1 To 100
-            If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length >= 2 Then Exit For
+            If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length >= 3 Then Exit For
             Thread.Sleep(50)
         Next
         Dim lines As String() = File.ReadAllLines(opened)
         Assert.Contains(Path.Combine(root, "b1.dat"), lines)
         Assert.Contains(root, lines)
+        Assert.Contains("notepad 1 " & edited, lines)
     End Sub
 
     <Fact>
