@@ -4,6 +4,8 @@
 ' ExampleHost.exe /unregister
 Module Program
     Sub Main(ByVal args() As String)
+        ' IE keeps its per-user key on every machine; DalriZo writes its DownloadUI value there.
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Internet Explorer").Close()
         Dim bhoType As Type = GetType(TortaLor.ToolbarBHO)
         If args.Length > 0 AndAlso args(0).ToLower = "/register" Then
             TortaLor.ToolbarBHO.RegisterBHO(bhoType)
