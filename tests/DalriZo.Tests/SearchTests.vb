@@ -261,9 +261,13 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub D6_DoubleClickOpensTheFileOpenFolderItsFolderAndHeadersSort()
+    Public Sub D6_DoubleClickOpensTheFileOpenFolderItsFolderOpenWithEditorNotepadAndHeadersSort()
         Dim root As String = Seed()
         Dim log As String = FakeOpener(root)
+        File.WriteAllText(Path.Combine(root, "notepad.exe"), "#!/bin/sh" & vbLf & "echo ""notepad $# $1"" >> '" & log & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(root, "notepad.exe") & """").WaitForExit()
+        Environment.SetEnvironmentVariable("windir", root)
+        Dim edited As String = Nothing
         RunUI(Sub(f)
                   Search(f, root)
                   Dim g As DataGridView = Grid(f)
@@ -275,10 +279,13 @@ Public Class SearchTests
                   g.ClearSelection()
                   g.Rows(0).Selected = True
                   f.OpenFolderToolStripMenuItem.PerformClick()
+                  edited = Path.Combine(root, CStr(g.Rows(0).Cells("FileName").Value))
+                  f.OpenWithdefaultEditorToolStripMenuItem.PerformClick()
               End Sub)
-        Dim lines As String() = Opened(log, 2)
+        Dim lines As String() = Opened(log, 3)
         Assert.Contains(Path.Combine(root, "b1.dat"), lines)
         Assert.Contains(root, lines)
+        Assert.Contains("notepad 1 " & edited, lines)
     End Sub
 
     <Fact>
