@@ -54,8 +54,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("<?xml version=""1.0"" encoding=""utf-16""?>"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)&"<ArrayOfString xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema"" />")> _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
         Public Property PathListHistory() As Global.System.Collections.Specialized.StringCollection
             Get
                 Return CType(Me("PathListHistory"), Global.System.Collections.Specialized.StringCollection)
@@ -66,8 +65,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("<?xml version=""1.0"" encoding=""utf-16""?>"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)&"<ArrayOfString xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema"" />")> _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
         Public Property FileTypeHistory() As Global.System.Collections.Specialized.StringCollection
             Get
                 Return CType(Me("FileTypeHistory"), Global.System.Collections.Specialized.StringCollection)
@@ -78,8 +76,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("<?xml version=""1.0"" encoding=""utf-16""?>"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)&"<ArrayOfString xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema"" />")> _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
         Public Property SmartMarkerHistory() As Global.System.Collections.Specialized.StringCollection
             Get
                 Return CType(Me("SmartMarkerHistory"), Global.System.Collections.Specialized.StringCollection)
