@@ -105,6 +105,7 @@ Partial Public Class MainForm
         Dim pattern As String = AskPattern(My.Settings.SmartMarkerHistory)
         If pattern = "" Then Exit Sub
         SearchPanel.Remember(My.Settings.SmartMarkerHistory, pattern)
+        My.Settings.Save()
         StatusMsg.Text = My.Resources.DialogMessage.MF_WaitWhileMarking
         Me.Refresh()
         gSearchDB.MarkByPattern(pattern)

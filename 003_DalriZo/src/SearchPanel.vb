@@ -81,6 +81,7 @@ Public Class SearchPanel
         If My.Settings.FileTypeHistory Is Nothing Then My.Settings.FileTypeHistory = New Specialized.StringCollection
         Remember(My.Settings.PathListHistory, cboFolders.Text.Trim)
         Remember(My.Settings.FileTypeHistory, cboFileTypes.Text.Trim)
+        My.Settings.Save()
         Return args
     End Function
 
@@ -88,7 +89,6 @@ Public Class SearchPanel
         If entry = "" Then Exit Sub
         history.Remove(entry)
         history.Insert(0, entry)
-        My.Settings.Save()
     End Sub
 
     Private Shared Function SplitList(ByVal text As String) As List(Of String)
