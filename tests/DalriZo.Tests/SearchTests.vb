@@ -169,6 +169,16 @@ Public Class SearchTests
     End Function
 
     ''' <summary>
+    ''' Answers the next smart-marker dialog with this pattern.
+    ''' </summary>
+    Private Shared Sub AnswerPattern(ByVal pattern As String)
+        WhenOpen(Sub(d)
+                     d.Controls.OfType(Of ComboBox).Single.Text = pattern
+                     Press(d, "OK")
+                 End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Answers the next file dialog with this file and filter, as a user types and picks them.
     ''' </summary>
     Private Shared Sub SaveFileAs(ByVal dialog As FileDialog, ByVal file As String, Optional ByVal filterIndex As Integer = 1)
@@ -236,10 +246,7 @@ Public Class SearchTests
         RunUI(Sub(f)
                   Search(f, root)
                   For Each pattern As String In {"*\SUB\*", "b1.dat"}
-                      WhenOpen(Sub(d)
-                                   d.Controls.OfType(Of ComboBox).Single.Text = pattern
-                                   Press(d, "OK")
-                               End Sub)
+                      AnswerPattern(pattern)
                       f.SmartMarkerToolStripMenuItem.PerformClick()
                   Next
                   Assert.Equal(2, Marked(f))
@@ -417,10 +424,7 @@ Public Class SearchTests
                   Dim button As Action(Of ToolBarButton) = Sub(b) GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.tlbMain, New Object() {New ToolBarButtonClickEventArgs(b)})
                   Search(f, root, start:=Sub() button(f.ToolBarButton2))
                   Assert.Equal(5, Grid(f).RowCount)
-                  WhenOpen(Sub(d)
-                               d.Controls.OfType(Of ComboBox).Single.Text = "b2.dat"
-                               Press(d, "OK")
-                           End Sub)
+                  AnswerPattern("b2.dat")
                   button(f.TBtnMark)
                   Assert.Equal(1, Marked(f))
                   Answer("Yes")
