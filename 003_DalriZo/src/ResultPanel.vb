@@ -127,12 +127,13 @@ Public Class ResultPanel
     End Sub
 
     ''' <summary>
-    ''' A tick is written at once. Mono raises no dirty-state change for a check box, only the
-    ''' content click, and there the cell does not report itself dirty.
+    ''' A tick is written at once, and once. Mono raises no dirty-state change for a check box, only
+    ''' the content click, and there the cell does not report itself dirty. The edit is ended, not
+    ''' only committed: an edit left open is committed again when the cell is left.
     ''' </summary>
     Private Sub Grid_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim g As DataGridView = DuplicateResultGrid.ResultGrid
-        If TypeOf g.CurrentCell Is DataGridViewCheckBoxCell Then g.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        If TypeOf g.CurrentCell Is DataGridViewCheckBoxCell Then g.EndEdit()
     End Sub
 
     Private Sub Grid_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)

@@ -25,6 +25,8 @@ Public Class SearchPanel
         btnExpand.Text = "<<"
         btnExpand.TextImageRelation = TextImageRelation.ImageBeforeText
         mBody.Dock = DockStyle.Fill
+        ' The width the controls below are laid out for; their anchors keep these margins.
+        mBody.Width = 280
         Dim y As Integer = 8
         AddLabel("Folders to search (separate with ;)", y)
         cboFolders.SetBounds(8, y + 18, 200, 21)

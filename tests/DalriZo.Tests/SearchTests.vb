@@ -361,6 +361,7 @@ Public Class SearchTests
                   Assert.True(gSearchDB.IsDirty)
                   SaveFileAs(f.SaveSearchDialog, session)
                   f.SaveSearchSessionAsToolStripMenuItem.PerformClick()
+                  Grid(f).CurrentCell = Grid(f).Rows(0).Cells("FileName")
                   Assert.False(gSearchDB.IsDirty)
                   Global.DalriZo.My.Settings.Reload()
                   Assert.Equal(session, Global.DalriZo.My.Settings.LastSession)

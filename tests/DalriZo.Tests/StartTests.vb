@@ -23,7 +23,10 @@ Public Class StartTests
             Assert.Equal(DalriZo.My.Resources.DialogMessage.LB_Ready, f.StatusMsg.Text)
             Assert.Equal(7, f.MenuStrip1.Items.Count)
             Assert.Equal(7, f.tlbMain.Buttons.Count)
-            Assert.IsType(Of SearchPanel)(f.Controls.Find("pnlSearch", True)(0).Controls(0))
+            Dim panel As SearchPanel = f.Controls.Find("pnlSearch", True)(0).Controls(0)
+            For Each c As Control In panel.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control))
+                Assert.True(panel.ClientRectangle.Contains(panel.RectangleToClient(c.RectangleToScreen(c.ClientRectangle))), c.Text & " lies outside the search panel")
+            Next
             f.UpdateTimer.Enabled = False
             For Each guide As DlgGuidSetting In Application.OpenForms.OfType(Of DlgGuidSetting)().ToList()
                 guide.Dispose()
