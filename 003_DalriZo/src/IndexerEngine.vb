@@ -304,9 +304,10 @@ Public Class IndexerEngine
                 Exit Sub
             End If
             Dim fAttr As New FileInfo(e.FullPath)
-            ' Exists is tested first so the hidden test applies only when something is still at
-            ' that path. A file that is really gone goes straight on to the delete.
-            If fAttr.Exists AndAlso (fAttr.Attributes And FileAttributes.Hidden) = FileAttributes.Hidden Then
+            ' Only a file that is really gone goes on to the delete. A file at that path again
+            ' (replaced by a hard link, as Save space does) keeps its row: Mono raises the
+            ' watcher's events in no fixed order, so its Created event may have come first.
+            If fAttr.Exists Then
                 Exit Sub
             End If
             Dim sFileType As String = GetFileType(GetFileName(e.FullPath))

@@ -176,7 +176,7 @@ Public Class HelpTests
         Assert.Contains(pages, Function(p) p.StartsWith("http://www.trialpay.com/"))
     End Sub
 
-    ''' <summary>Quit and Exit end the process, so they run in the driver program DalriZoQuit.exe.</summary>
+    ''' <summary>Quit and Exit end the process, so they run in the driver program DalriZoDriver.exe.</summary>
     <Fact> Public Sub D15_Quit_SavesUnsavedResults_Exit_RemindsToRegister()
         Dim session As String = Path.Combine(temp, "quit.sdf")
         Dim quit() As String = RunQuitDriver("quit """ & session & """")
@@ -186,7 +186,7 @@ Public Class HelpTests
     End Sub
 
     Private Function RunQuitDriver(ByVal args As String) As String()
-        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DalriZoQuit.exe") & """ " & args)
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DalriZoDriver.exe") & """ " & args)
         start.UseShellExecute = False
         start.RedirectStandardOutput = True
         Using driver As Process = Process.Start(start)

@@ -4,9 +4,9 @@ Imports System.Security.Cryptography
 Imports DalriZo
 
 ''' <summary>
-''' DalriZo.exe as a user starts it, on a machine whose only fixed drive is a small folder: a mount
-''' namespace (root needed) with an overlay root and the folder bound in. Its data folder is on
-''' /dev/shm (a tmpfs, so no fixed drive), which the namespace shares.
+''' DalriZo.exe as a user starts it, on a machine whose only fixed drive is a small folder: started
+''' through stubs/FixedDrive/run.sh (root needed). Its data folder is on /dev/shm (a tmpfs, so no
+''' fixed drive), which the namespace shares; the rest it writes stays in the run's state folder.
 ''' </summary>
 Public Class IndexerRun
     Implements IDisposable
@@ -18,6 +18,11 @@ Public Class IndexerRun
     Private ReadOnly mDB As IndexerDB
 
     Public Sub New()
+        Me.New("DalriZo.exe", "")
+    End Sub
+
+    ''' <summary>Runs this program of the test folder (DalriZo.exe or the test driver) with these arguments.</summary>
+    Friend Sub New(ByVal exe As String, ByVal args As String)
         Directory.CreateDirectory(Drive & "/Docs/Sub")
         Dim data(4999) As Byte
         Call New Random().NextBytes(data)
@@ -26,13 +31,9 @@ Public Class IndexerRun
         File.WriteAllText(Drive & "/Report.doc", "report")
         ' A link back to a parent folder, which the scan does not follow.
         Process.Start("ln", "-s """ & Drive & "/Docs"" """ & Drive & "/Docs/Sub/up""").WaitForExit()
-        Dim psi As New ProcessStartInfo("unshare", "-m sh -c ""eval \""$SCRIPT\""""") With {.UseShellExecute = False}
-        psi.EnvironmentVariables("SCRIPT") = "set -e; mount --make-rprivate /; O=$BASE/ovl; mkdir $O; mount -t tmpfs tmpfs $O; mkdir $O/u $O/w $O/m; " &
-            "mount -t overlay overlay -o lowerdir=/,upperdir=$O/u,workdir=$O/w $O/m; for d in proc dev sys; do mount --rbind /$d $O/m/$d; done; " &
-            "mount --bind ""$DRIVE"" ""$O/m$DRIVE""; exec chroot $O/m sh -c 'cd ""$EXEDIR"" && exec mono DalriZo.exe'"
-        psi.EnvironmentVariables("BASE") = Base
-        psi.EnvironmentVariables("DRIVE") = Drive
-        psi.EnvironmentVariables("EXEDIR") = AppDomain.CurrentDomain.BaseDirectory
+        Dim psi As New ProcessStartInfo("sh", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "run.sh") & """ """ & Drive & """ " & args) With {.UseShellExecute = False}
+        psi.EnvironmentVariables("DALRIZO_EXE") = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe)
+        psi.EnvironmentVariables("DALRIZO_STATE") = Base & "/state"
         psi.EnvironmentVariables("XDG_CONFIG_HOME") = Config
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         ' A user who answered the newsletter offer at an earlier start (its dialog holds the indexer).
@@ -117,8 +118,37 @@ Public Class IndexerTests
     End Sub
 End Class
 
+''' <summary>
+''' D8's Save space through the program's handler while the indexer's watchers run: the test
+''' driver does it in its own namespace, on the drive's two equal photos and five more pairs.
+''' </summary>
+Public Class SaveSpaceTests
+
+    <Fact>
+    Public Sub D8_SaveSpaceLinksEachMarkedCopy_ItsIndexRowAndHashStay()
+        Using run As New IndexerRun("DalriZoDriver.exe", "savespace")
+            Dim pairs As New List(Of String()) From {New String() {"Docs/Photo.JPG", "Docs/Sub/photo-copy.jpg"}}
+            For i As Integer = 1 To 5
+                pairs.Add(New String() {"Docs/dup" & i & ".doc", "Docs/Sub/dup" & i & ".doc"})
+                For Each f As String In pairs(i)
+                    File.WriteAllText(run.Drive & "/" & f, "copy " & i)
+                Next
+            Next
+            Dim links As Func(Of String, Integer) = Function(f) New Mono.Unix.UnixFileInfo(run.Drive & "/" & f).LinkCount
+            Assert.True(IndexerRun.WaitFor(Function() pairs.All(Function(p) links(p(0)) = 2 AndAlso links(p(1)) = 2), 120), "Save space did not link each pair")
+            Dim expected As Func(Of String, String) = Function(f) New FileInfo(run.Drive & "/" & f).Length & "|" & IndexerRun.MD5Of(run.Drive & "/" & f)
+            Dim files As IEnumerable(Of String) = pairs.SelectMany(Function(p) p)
+            Assert.False(IndexerRun.WaitFor(Function() files.Any(Function(f) run.Row(f) <> expected(f)), 10), "a linked file lost its index row or hash")
+        End Using
+    End Sub
+End Class
+
 ''' <summary>D3 (the tray item) and the rules of the index writes, in this process.</summary>
 Public Class IndexerPauseTests
+
+    Public Sub New()
+        TestDatabase.Prepare()
+    End Sub
 
     Private Shared Function Pump(ByVal cond As Func(Of Boolean), ByVal seconds As Integer) As Boolean
         Dim until As Date = Now.AddSeconds(seconds)

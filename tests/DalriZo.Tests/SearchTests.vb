@@ -321,7 +321,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub D8_MoveAndCopySendTheMarkedFilesAndSaveSpaceLinksThem()
+    Public Sub D8_MoveAndCopySendTheMarkedFiles()
         Dim root As String = Seed()
         Dim target As String = Path.Combine(root, "..", "moved")
         Dim folder As Action(Of String) = Sub(chosen) WhenOpen(Sub(d)
@@ -342,11 +342,7 @@ Public Class SearchTests
                   folder(target & "2")
                   f.CopyToolStripMenuItem.PerformClick()
                   Assert.Equal(3, Directory.GetFiles(target & "2").Length)
-                  Answer("Yes")
-                  f.SaveSpaceToolStripMenuItem.PerformClick()
               End Sub)
-        File.AppendAllText(Path.Combine(root, "b1.dat"), "+")
-        Assert.Equal("B+", File.ReadAllText(Path.Combine(root, "b2.dat")))
     End Sub
 
     <Fact>

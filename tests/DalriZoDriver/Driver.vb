@@ -1,13 +1,20 @@
 Imports System.Reflection
 Imports DalriZo
 
+' The program's vendor and product, so the driver's data folder is DalriZo's own.
+<Assembly: AssemblyCompany("Reasonable Software House Ltd")>
+<Assembly: AssemblyProduct("DalriZo 2011")>
+
 ''' <summary>
-''' DalriZoQuit.exe quit|exit [session file]: opens the main window, marks the results unsaved when
+''' DalriZoDriver.exe quit|exit [session file]: opens the main window, marks the results unsaved when
 ''' a session file is given (saving goes there), chooses Quit (menu) or Exit (tray) and answers
 ''' Yes to every question and Later to the reminder. Prints each dialog it met; the program's own
 ''' exit ends it with 0, falling through ends it with 3.
+''' DalriZoDriver.exe savespace: lets the indexer finish (its watchers keep running), searches the
+''' whole index, marks the unmarked groups and chooses Save space, answering Yes; it then keeps
+''' running until it is ended, so the watchers see what Save space did.
 ''' </summary>
-Module QuitDriver
+Module Driver
     Private ReadOnly Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
     <STAThread>
@@ -19,17 +26,38 @@ Module QuitDriver
         While updateTimer.Enabled = False AndAlso Now < until
             Application.DoEvents()
         End While
+        Dim answering As New Timer With {.Interval = 200}
+        AddHandler answering.Tick, Sub() Answer(f)
+        answering.Start()
+        If args(0) = "savespace" Then
+            SaveSpace(f)
+            Application.Run()
+        End If
         updateTimer.Enabled = False
         If args.Length > 1 Then
             MainLib.gSearchDB.IsDirty = True
             GetType(MainForm).GetField("SavePath", Hidden).SetValue(f, args(1))
         End If
-        Dim answering As New Timer With {.Interval = 200}
-        AddHandler answering.Tick, Sub() Answer(f)
-        answering.Start()
-        Dim item As ToolStripMenuItem = GetType(MainForm).GetProperty(If(args(0) = "exit", "ExitToolStripMenuItem", "QuitToolStripMenuItem"), Hidden).GetValue(f)
-        item.PerformClick()
+        Item(f, If(args(0) = "exit", "ExitToolStripMenuItem", "QuitToolStripMenuItem")).PerformClick()
         Environment.Exit(3)
+    End Sub
+
+    Private Function Item(ByVal f As MainForm, ByVal name As String) As ToolStripMenuItem
+        Return GetType(MainForm).GetProperty(name, Hidden).GetValue(f)
+    End Function
+
+    Private Sub SaveSpace(ByVal f As MainForm)
+        While Not f.mIndexerCompleted
+            Application.DoEvents()
+        End While
+        Item(f, "SearchToolStripMenuItem").PerformClick()
+        Dim search As ComponentModel.BackgroundWorker = GetType(MainForm).GetProperty("BgInstantSearch", Hidden).GetValue(f)
+        While search.IsBusy
+            Application.DoEvents()
+        End While
+        Application.DoEvents()
+        Item(f, "UnmarkedGroupsToolStripMenuItem").PerformClick()
+        Item(f, "SaveSpaceToolStripMenuItem").PerformClick()
     End Sub
 
     Private ReadOnly Answered As New List(Of Form)
