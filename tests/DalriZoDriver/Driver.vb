@@ -55,7 +55,6 @@ Module Driver
         While search.IsBusy
             Application.DoEvents()
         End While
-        Application.DoEvents()
         Item(f, "UnmarkedGroupsToolStripMenuItem").PerformClick()
         Item(f, "SaveSpaceToolStripMenuItem").PerformClick()
     End Sub
