@@ -25,7 +25,7 @@ Public Class HelpTests
     Private ReadOnly savedVersions As String = File.ReadAllText(versions)
     Private ReadOnly settings As DalriZo.My.MySettings = DalriZo.My.MySettings.Default
     Private ReadOnly server As StandInServer.SoapServer
-    Private ReadOnly main As New MainForm
+    Private ReadOnly main As MainForm
     Private ReadOnly seen As New List(Of String)
     Private ReadOnly answered As New List(Of Form)
     Private WithEvents answering As New Timer With {.Interval = 100}
@@ -47,6 +47,7 @@ Public Class HelpTests
         settings("DalriZo_DalriZoService_Service") = "http://127.0.0.1:" & port & "/DalriZoService/Service.asmx"
         settings("DalriZo4_com_respread_service_Spread_x0020_Web_x0020_Service") = "http://127.0.0.1:" & port & "/spread/service.asmx"
         TestDatabase.Prepare()
+        main = New MainForm
         Registry.CurrentUser.CreateSubKey(IEKey).Close()
         main.Show()
         WaitFor(Function() main.UpdateTimer.Enabled)

@@ -57,30 +57,11 @@ Public Class SearchTests
     End Class
 
     ''' <summary>
-    ''' One UI thread for these tests that keeps its message loop running: Mono sends every Windows
-    ''' Forms post of the process to the thread that made the first control.
-    ''' </summary>
-    Private Shared mUI As Control
-
-    ''' <summary>
     ''' Runs the body on the UI thread, on a main window whose search side is joined (not shown).
     ''' </summary>
     Private Shared Sub RunUI(ByVal body As Action(Of MainForm))
-        If mUI Is Nothing Then
-            Dim ready As New ManualResetEvent(False)
-            Dim t As New Thread(Sub()
-                                    mUI = New Control
-                                    mUI.CreateControl()
-                                    ready.Set()
-                                    Application.Run()
-                                End Sub)
-            t.IsBackground = True
-            t.SetApartmentState(ApartmentState.STA)
-            t.Start()
-            ready.WaitOne()
-        End If
         Dim failure As Exception = Nothing
-        mUI.Invoke(New MethodInvoker(Sub()
+        UI.Invoke(New MethodInvoker(Sub()
                                          Dim previous As SynchronizationContext = SynchronizationContext.Current
                                          Try
                                              WindowsFormsSynchronizationContext.AutoInstall = False

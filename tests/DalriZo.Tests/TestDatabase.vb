@@ -9,7 +9,32 @@ Imports DalriZo
 ''' </summary>
 Module TestDatabase
 
+    Private mUI As Control
+
+    ''' <summary>
+    ''' One UI thread for the tests that keeps its message loop running, started before a test makes a
+    ''' form: Mono sends every Windows Forms post of the process (a background worker's completion) to
+    ''' the thread that made the first control, and xunit may run the next test on another thread.
+    ''' </summary>
+    Function UI() As Control
+        If mUI Is Nothing Then
+            Dim ready As New Threading.ManualResetEvent(False)
+            Dim t As New Threading.Thread(Sub()
+                                              mUI = New Control
+                                              mUI.CreateControl()
+                                              ready.Set()
+                                              Application.Run()
+                                          End Sub)
+            t.IsBackground = True
+            t.SetApartmentState(Threading.ApartmentState.STA)
+            t.Start()
+            ready.WaitOne()
+        End If
+        Return mUI
+    End Function
+
     Sub Prepare(Optional ByVal overwrite As Boolean = False)
+        UI()
         Dim vendorFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Reasonable Software House Ltd", "DalriZo 2011")
         For Each folder As String In {SearchDB.GetDBPath(), vendorFolder}
             Dim data As String = Path.Combine(folder, SearchDB.GetDBName())
