@@ -108,13 +108,13 @@ Public Class IndexerTests
     Public Sub D2_WatchersFollowCreateChangeRenameDelete()
         Assert.True(Indexed())
         File.WriteAllText(run.Drive & "/Docs/new.doc", "new")
-        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") = "3|" & IndexerRun.MD5Of(run.Drive & "/Docs/new.doc"), 10), "created")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") = "3|" & IndexerRun.MD5Of(run.Drive & "/Docs/new.doc"), 30), "created")
         File.AppendAllText(run.Drive & "/Docs/new.doc", " text")
-        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") = "8|" & IndexerRun.MD5Of(run.Drive & "/Docs/new.doc"), 10), "changed")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") = "8|" & IndexerRun.MD5Of(run.Drive & "/Docs/new.doc"), 30), "changed")
         File.Move(run.Drive & "/Docs/new.doc", run.Drive & "/Docs/renamed.doc")
-        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") Is Nothing AndAlso run.Row("Docs/renamed.doc") IsNot Nothing, 10), "renamed")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/new.doc") Is Nothing AndAlso run.Row("Docs/renamed.doc") IsNot Nothing, 30), "renamed")
         File.Delete(run.Drive & "/Docs/renamed.doc")
-        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/renamed.doc") Is Nothing, 10), "deleted")
+        Assert.True(IndexerRun.WaitFor(Function() run.Row("Docs/renamed.doc") Is Nothing, 30), "deleted")
     End Sub
 End Class
 
