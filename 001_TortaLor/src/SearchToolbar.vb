@@ -96,6 +96,7 @@ Partial Public Class SearchToolbar
                     mLan = language
                 End If
             End While
+            xr.Close()
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
         End Try
@@ -274,6 +275,7 @@ Partial Public Class SearchToolbar
             historyDoc.Save(historyXmlPath)
             Return True
         Catch ex As Exception
+            toolbarAppLogHelper.LogText(ex.ToString)
         End Try
     End Function
 
@@ -308,9 +310,9 @@ Partial Public Class SearchToolbar
             historyDoc.Load(historyXmlPath)
             For Each nodeItem As XmlNode In historyDoc.SelectSingleNode("history")
                 Dim nodeTitle As XmlNode = nodeItem.LastChild
-                ' The match is exact and case-sensitive. It uses the last child of each item,
-                ' which is its title element.
-                If nodeTitle.InnerText.Equals(keyWord) Then
+                ' The match ignores case, so the lower-case entry of an Enter search is found for the
+                ' button's text as typed. It uses the last child of each item, its title element.
+                If nodeTitle.InnerText.Equals(keyWord, StringComparison.OrdinalIgnoreCase) Then
                     historyDoc.Save(historyXmlPath)
                     Return True
                 End If

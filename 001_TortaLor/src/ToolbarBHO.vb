@@ -55,6 +55,7 @@ Public Class ToolbarBHO
 
         If bhoKey IsNot Nothing Then
             bhoKey.DeleteSubKey(guidString, False)
+            bhoKey.Close()
         End If
     End Sub
 
@@ -62,12 +63,12 @@ Public Class ToolbarBHO
         Dim pUnk As IntPtr = _
          Marshal.GetIUnknownForObject(explorer)
 
-        ppvSite = New Object()
-        Dim ppv As Object = _
-         Marshal.GetIUnknownForObject(ppvSite)
+        Dim ppv As IntPtr
         Marshal.QueryInterface(pUnk, riid, ppv)
+        ppvSite = Marshal.GetObjectForIUnknown(ppv)
 
-        ' Balances the reference added by GetIUnknownForObject on the browser.
+        ' Balances the references added by QueryInterface and by GetIUnknownForObject on the browser.
+        Marshal.Release(ppv)
         Marshal.Release(pUnk)
     End Sub
 

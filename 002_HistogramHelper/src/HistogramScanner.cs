@@ -24,7 +24,7 @@ namespace HistogramHelper
         }
         public int ClusteringForHistogram(System.ComponentModel.BackgroundWorker worker)
         {
-            for (int i = 0; i < histograms.Length; i++)
+            for (int i = 0; i < histograms.Length && !worker.CancellationPending; i++)
             {
                 if (histograms[i].ClId == UNCLASSIFIED)
                 {
@@ -55,6 +55,11 @@ namespace HistogramHelper
 
             for (int i = 0; i < similarHists.Count; i++)
             {
+                // A member of an earlier cluster keeps its id and is not expanded from.
+                if (histograms[similarHists[i]].ClId > 0 && histograms[similarHists[i]].ClId < nextClusterId)
+                {
+                    continue;
+                }
                 histograms[similarHists[i]].ClId = nextClusterId;
                 List<int> belongedHistogramsWithClusterId = this.GetAllSimilarHistogramIndices(similarHists[i]);
 
@@ -75,8 +80,8 @@ namespace HistogramHelper
                         }
                     }
                 }
-                // On cancellation nextClusterId is not incremented, so the partly built cluster's
-                // id is reused by the next call.
+                // On cancellation nextClusterId is not incremented, so the partly built cluster is
+                // not counted; ClusteringForHistogram then stops.
                 if (worker.CancellationPending)
                 {
                     return;

@@ -33,8 +33,8 @@ Public Class CIndexerSqlCmd
         Dim stmt As String = "INSERT INTO [IndexerFiles] ([FileName], [FolderID], [FileSize], [ModDate], [NTFSNumOfLinks], [NTFSDriveSN], [NTFSIndex], [Hash]) VALUES (" _
         & "@FileName," _
           & folderID & "," _
-          & fileSize & ",'" _
-          & modDate & "'," _
+          & fileSize & "," _
+          & "@ModDate," _
           & ntfsNumOfLinks & "," _
           & ntfsDriveSN & "," _
           & ntfsIndex & ","
@@ -44,6 +44,8 @@ Public Class CIndexerSqlCmd
         ' NULL.
         sqlInsertRec.Parameters.AddWithValue("@FileName", If(fileName, String.Empty))
         sqlInsertRec.Parameters.AddWithValue("@Hash", If(hash, String.Empty))
+        ' The date goes as a value, not as text in the current culture's format.
+        sqlInsertRec.Parameters.AddWithValue("@ModDate", modDate)
 
         'execute the update statement
         sqlInsertRec.Connection = _conn

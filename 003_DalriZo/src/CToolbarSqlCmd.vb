@@ -28,7 +28,8 @@ Public Class CToolbarSqlCmd
     End Sub
     ''' <summary>
     ''' Looks up the file's folder row and creates it if missing, then inserts a file row with
-    ''' ComputeHashStatus 1 and the given size, date, hash and NTFS values.
+    ''' ComputeHashStatus 1 and the given size, date, hash and NTFS values. Returns the new row's
+    ''' FileID, or 0 when no row was inserted.
     ''' </summary>
     Public Function AddIndexerFileHashDirect(ByVal fileFullPath As String, ByVal FileSize As Long, ByVal modDate As Date, ByVal Hash As String, _
                                    Optional ByVal NTFSNumOfLinks As Integer = 0, Optional ByVal NTFSDriveSN As Integer = 0, _
@@ -67,8 +68,9 @@ Public Class CToolbarSqlCmd
             Dim folderID As Long
             If max Is DBNull.Value Or max Is Nothing Then
                 ' A missing folder is inserted first; AddIndexerFolderDirect returns 0 if that
-                ' insert throws.
+                ' insert throws, and then no file row is inserted.
                 folderID = AddIndexerFolderDirect(fileFolder)
+                If folderID = 0 Then Return 0
             Else
                 folderID = Convert.ToInt64(max)
             End If
@@ -109,6 +111,7 @@ Public Class CToolbarSqlCmd
             cmd.Parameters("@NTFSIndexLow").Value = NTFSIndexLow
 
             cmd.ExecuteNonQuery()
+            Return fileID
 
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
@@ -139,6 +142,8 @@ Public Class CToolbarSqlCmd
                                     "Select FolderID From IndexerFolders Where FolderPath=@FolderPath)"
             cmd.CommandText = sqlcmd
             cmd.Parameters.Add(New SqlCeParameter("@Hash", SqlDbType.NVarChar, 32))
+            ' A null hash is stored as an empty string, as AddIndexerFileHashDirect stores it.
+            If Hash Is Nothing Then Hash = ""
             cmd.Parameters("@Hash").Value = Hash
 
             cmd.Parameters.Add(New SqlCeParameter("@FileSize", SqlDbType.BigInt))
@@ -231,7 +236,9 @@ Public Class CToolbarSqlCmd
             cmd.Parameters.AddWithValue("@FileName", If(fileName, ""))
             reader = cmd.ExecuteReader
             ' One row is enough, so the reader is never advanced further.
-            If reader.Read() Then
+            Dim found As Boolean = reader.Read()
+            reader.Close()
+            If found Then
                 Return True
             Else
                 Return False

@@ -22,6 +22,7 @@ Public Class DalriZoIndexer
     Private mExclFolders As New Specialized.StringCollection
     Private mIncludeFolders As New Specialized.StringCollection
     Private mExclFileType As New Specialized.StringCollection
+    Private mWatchers() As System.IO.FileSystemWatcher
     ''' <summary>
     ''' Starts as stPausing, so ComputeAllHash does nothing until OnStart sets stRunning.
     ''' </summary>
@@ -61,11 +62,12 @@ Public Class DalriZoIndexer
             Dim i As Integer = 0
             Dim di As System.IO.DriveInfo
             For Each di In System.IO.DriveInfo.GetDrives()
-                If di.DriveType = IO.DriveType.Fixed And (Not di.ToString.ToLower.Trim.Contains(GetSystemDrivePath.ToLower.Trim)) Then
+                If di.DriveType = IO.DriveType.Fixed And (Not di.ToString.ToLower.Trim.Contains(GetSystemDrivePath.ToLower.Trim)) And mWatchers Is Nothing Then
                     fsw(i) = New System.IO.FileSystemWatcher
                     fsw(i).Path = di.Name.ToLower
                     fsw(i).IncludeSubdirectories = True
-                    fsw(i).NotifyFilter = IO.NotifyFilters.FileName
+                    ' LastWrite raises Changed when a file's content is written.
+                    fsw(i).NotifyFilter = IO.NotifyFilters.FileName Or IO.NotifyFilters.LastWrite
                     AddHandler fsw(i).Changed, AddressOf OnChangedEvent
                     AddHandler fsw(i).Created, AddressOf OnCreatedEvent
                     AddHandler fsw(i).Deleted, AddressOf OnDeletedEvent
@@ -74,6 +76,8 @@ Public Class DalriZoIndexer
                     i += 1
                 End If
             Next
+            ' The watchers are made once; a later start (resume) keeps the first set.
+            If mWatchers Is Nothing Then mWatchers = fsw
 
             ' The full scan runs synchronously on the calling thread after the watchers are armed.
             StartIndexerScan()
@@ -123,10 +127,10 @@ Public Class DalriZoIndexer
             If foldersDataTable.Count > 0 Then
                 folderID = foldersDataTable.Rows(0)("FolderID")
             Else
-                ' Assumes the row just inserted gets the highest FolderID; a concurrent insert
-                ' between these two calls would hand back the other row's ID.
+                ' The row just inserted is read back by its path, not as the highest FolderID,
+                ' which a concurrent insert could have taken.
                 FoldersTableAdapter.InsertFoldersData(0, FileFolder.Trim)
-                folderID = FoldersTableAdapter.SelectMaxFolderID
+                folderID = FoldersTableAdapter.GetDataByFolderPath(FileFolder.Trim).Rows(0)("FolderID")
             End If
 
             If IsFileExits(folderID, GetFileName(e.FullPath)) Then
@@ -170,7 +174,7 @@ Public Class DalriZoIndexer
                 folderID = foldersDataTable.Rows(0)("FolderID")
             Else
                 FoldersTableAdapter.InsertFoldersData(0, FileFolder.Trim)
-                folderID = FoldersTableAdapter.SelectMaxFolderID
+                folderID = FoldersTableAdapter.GetDataByFolderPath(FileFolder.Trim).Rows(0)("FolderID")
             End If
 
             ' The hash is computed before the existence check so both the update and the insert
@@ -194,7 +198,7 @@ Public Class DalriZoIndexer
                 Dim FileDriveSN As Integer = nDriveSN
                 ' The 64-bit file index joins the two halves, e.g. high 1 and low 5 give
                 ' 4294967301. If the index lookup fails, both stay 0 and the index is 0.
-                Dim FileIndex As Long = nIndexLow + (nIndexHigh << 32)
+                Dim FileIndex As Long = (nIndexLow And &HFFFFFFFFL) + (nIndexHigh << 32)
                 Dim insertIndexerSqlCmd As New CIndexerSqlCmd
                 insertIndexerSqlCmd.Open()
                 insertIndexerSqlCmd.InsertFiles(FileName, folderID, FileFileSize, FileLastModifytime, FileNumberOfLinks, FileDriveSN, FileIndex, fileHash)
@@ -279,7 +283,7 @@ Public Class DalriZoIndexer
                 folderID = foldersDataTable.Rows(0)("FolderID")
             Else
                 FoldersTableAdapter.InsertFoldersData(0, FileFolder.Trim)
-                folderID = FoldersTableAdapter.SelectMaxFolderID
+                folderID = FoldersTableAdapter.GetDataByFolderPath(FileFolder.Trim).Rows(0)("FolderID")
             End If
 
 
@@ -307,7 +311,7 @@ Public Class DalriZoIndexer
                 Dim FileLastModifytime As DateTime = fFileInfo.LastWriteTime
                 Dim FileNumberOfLinks As Integer = nNumberOfLinks
                 Dim FileDriveSN As Integer = nDriveSN
-                Dim FileIndex As Long = nIndexLow + (nIndexHigh << 32)
+                Dim FileIndex As Long = (nIndexLow And &HFFFFFFFFL) + (nIndexHigh << 32)
                 Dim insertIndexerSqlCmd As New CIndexerSqlCmd
                 insertIndexerSqlCmd.Open()
                 insertIndexerSqlCmd.InsertFiles(FileName, folderID, FileFileSize, FileLastModifytime, FileNumberOfLinks, FileDriveSN, FileIndex, fileHash)
@@ -588,7 +592,7 @@ Public Class DalriZoIndexer
             ' A new folder row is inserted with no lookup; this relies on the tables having been
             ' emptied before the scan.
             FoldersTableAdapter.InsertFoldersData(0, dir.Trim)
-            Dim folderID As Long = FoldersTableAdapter.SelectMaxFolderID
+            Dim folderID As Long = FoldersTableAdapter.GetDataByFolderPath(dir.Trim).Rows(0)("FolderID")
 
             ' The handler sits outside the loop, so a failure on one file ends this folder; the
             ' files after it are not recorded.
@@ -608,7 +612,7 @@ Public Class DalriZoIndexer
                 Dim FileLastModifytime As DateTime = fFileInfo.LastWriteTime
                 Dim FileNumberOfLinks As Integer = nNumberOfLinks
                 Dim FileDriveSN As Integer = nDriveSN
-                Dim FileIndex As Long = nIndexLow + (nIndexHigh << 32)
+                Dim FileIndex As Long = (nIndexLow And &HFFFFFFFFL) + (nIndexHigh << 32)
 
                 Dim insertIndexerSqlCmd As New CIndexerSqlCmd
                 insertIndexerSqlCmd.Open()
@@ -679,7 +683,8 @@ Public Class DalriZoIndexer
                     End If
                 Next
 
-                UpdateComputeHashStatus(True)
+                ' A stop during the loop leaves the phase unfinished, to resume later.
+                If mIndexerStatus = enumIndexerStatus.stRunning Then UpdateComputeHashStatus(True)
             End If
 
         Catch ex As Exception

@@ -50,24 +50,23 @@ Public Class DlgAddDownloadUrl
             Dim request As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(requestUri), System.Net.HttpWebRequest)
             request.AllowAutoRedirect = False
             Dim newUrl As String = String.Empty
-            ' If the request or the header handling throws here, the empty catch leaves newUrl
-            ' empty, so the caller gets an empty string. An invalid address fails earlier and hits
-            ' the outer catch, which returns the input URL.
+            ' If the request or the header handling throws here, the failure is logged and the
+            ' caller gets the input URL, as the outer catch gives it for an invalid address.
             Try
                 Dim response As System.Net.HttpWebResponse = CType(request.GetResponse, System.Net.HttpWebResponse)
                 newUrl = response.Headers("Location")
+                response.Close()
                 If newUrl Is Nothing Or newUrl = "" Then
                     Return url
                 End If
-                If newUrl.Length < 7 OrElse newUrl.Length >= 7 AndAlso Not (newUrl.Substring(0, 7) = "http://") Then
+                If Not newUrl.StartsWith("http://") AndAlso Not newUrl.StartsWith("https://") Then
                     Console.WriteLine("Yes")
-                    If newUrl.Substring(0, 1) = "/" Then
-                        newUrl = String.Format("http://{0}{1}", requestUri.Authority, newUrl)
-                    Else
-                        newUrl = String.Format("http://{0}{1}", requestUri.Authority, requestUri.AbsolutePath.Replace(System.IO.Path.GetFileName(requestUri.AbsolutePath), newUrl))
-                    End If
+                    ' A relative Location is resolved against the requested address and its scheme.
+                    newUrl = New Uri(requestUri, newUrl).AbsoluteUri
                 End If
-            Catch
+            Catch ex As Exception
+                toolbarAppLogHelper.LogText(ex.ToString)
+                newUrl = url
             End Try
             Return newUrl
         Catch ex As Exception

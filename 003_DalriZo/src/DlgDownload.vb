@@ -178,6 +178,7 @@ Public Class DlgDownload
             Dim res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
 
             realUrl = res.Headers("Location")
+            res.Close()
 
             If Not IsNothing(realUrl) Or Not realUrl = "" Then
                 Return True
@@ -202,25 +203,24 @@ Public Class DlgDownload
         req.AllowAutoRedirect = False
 
         Dim realUrl As String = String.Empty
-        ' If the request fails, realUrl is still String.Empty, so the caller gets an empty string
-        ' rather than the input url.
+        ' If the request fails, the failure is logged and the caller gets the input url.
         Try
             Dim res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
             realUrl = res.Headers("Location")
+            res.Close()
 
             If IsNothing(realUrl) Or realUrl = "" Then
                 Return url
             Else
-                If realUrl.Length < 7 OrElse (realUrl.Length >= 7 AndAlso realUrl.Substring(0, 7) <> "http://") Then
+                If Not realUrl.StartsWith("http://") AndAlso Not realUrl.StartsWith("https://") Then
                     Console.WriteLine("Yes")
-                    If realUrl.Substring(0, 1) = "/" Then
-                        realUrl = String.Format("http://{0}{1}", u.Authority, realUrl)
-                    Else
-                        realUrl = String.Format("http://{0}{1}", u.Authority, u.AbsolutePath.Replace(Path.GetFileName(u.AbsolutePath), realUrl))
-                    End If
+                    ' A relative Location is resolved against the requested address and its scheme.
+                    realUrl = New Uri(u, realUrl).AbsoluteUri
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            toolbarAppLogHelper.LogText(ex.ToString)
+            realUrl = url
         End Try
         Return realUrl
     End Function
@@ -326,7 +326,7 @@ Public Class DlgDownload
         ' gives "1.00 MB", and 734,003,200 gives "0.68 GB".
         If (fileSize / 1024) < 615 Then
             Return Format(CDbl(fileSize / 1024), "0.00") & " KB"
-        ElseIf (fileSize / 1024 / 1024) < 615 And (fileSize / 1024) > 615 Then
+        ElseIf (fileSize / 1024 / 1024) < 615 And (fileSize / 1024) >= 615 Then
             Return Format(CDbl(fileSize / 1024 / 1024), "0.00") & " MB"
         Else
             Return Format(CDbl(fileSize / 1024 / 1024 / 1024), "0.00") & " GB"

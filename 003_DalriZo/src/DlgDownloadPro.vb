@@ -159,6 +159,7 @@ Public Class DlgDownloadPro
                     Case 0
                         MessageBox.Show(My.Resources.DialogMessage.MF_CannotDownload, My.Resources.DialogMessage.NF_NotifyBalloonTipTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Me.Close()
+                        Return
                 End Select
             End If
             Dim wUri As New Uri(url)
@@ -171,8 +172,9 @@ Public Class DlgDownloadPro
                     ftpRequest.Abort()
             End Select
 
-            Dim req As HttpWebRequest = DirectCast(WebRequest.Create(url), System.Net.HttpWebRequest)
-            If (fileSize > 0) Then
+            ' An FTP address has no ranges to ask for, so it is fetched in one block.
+            Dim req As HttpWebRequest = TryCast(WebRequest.Create(url), System.Net.HttpWebRequest)
+            If (fileSize > 0) AndAlso req IsNot Nothing Then
                 req.AddRange(0, 1)
                 req.KeepAlive = True
                 req.Method = "GET"
@@ -181,7 +183,7 @@ Public Class DlgDownloadPro
                 bProgress = ((resp.StatusCode = HttpStatusCode.PartialContent))
                 resp.Close()
             End If
-            req.Abort()
+            If req IsNot Nothing Then req.Abort()
 
 
             'If support progress show and filesize is bigger than 0.5MB
@@ -313,15 +315,14 @@ Public Class DlgDownloadPro
 
             Dim tpl = System.Net.ServicePointManager.DefaultConnectionLimit
             OnUIThread(Sub() threadProBar(blockNum).Maximum = blockLength)
-            Dim Request As System.Net.HttpWebRequest
-            Request = DirectCast(WebRequest.Create(url), System.Net.HttpWebRequest)
-            Dim start As Integer = Convert.ToInt32(postion)
-            Dim _end As Integer = Convert.ToInt32(postion + blockLength - 1)
-            Request.AddRange(start, _end)
-            Request.UserAgent = UserAgent
-            Dim Response As System.Net.HttpWebResponse
+            Dim Request As System.Net.WebRequest
+            Request = WebRequest.Create(url)
+            Dim start As Long = postion
+            Dim _end As Long = postion + blockLength - 1
+            SetRange(Request, start, _end)
+            Dim Response As System.Net.WebResponse
             Try
-                Response = DirectCast(Request.GetResponse, System.Net.HttpWebResponse)
+                Response = Request.GetResponse
             Catch ex As Exception
                 'Restart thread
 
@@ -332,11 +333,11 @@ Public Class DlgDownloadPro
 
 
             Dim contentRange As String = Response.Headers("Content-Range")
-            Dim totalSize As Integer = 0
+            Dim totalSize As Long = 0
             If contentRange IsNot Nothing Then
                 contentRange = contentRange.Replace("bytes ", "")
                 contentRange = contentRange.Substring(0, contentRange.IndexOf("-"))
-                totalSize = Convert.ToInt32(contentRange)
+                totalSize = Convert.ToInt64(contentRange)
             End If
 
             Dim Stream As System.IO.Stream
@@ -451,6 +452,19 @@ Public Class DlgDownloadPro
         Catch ex As Exception
             toolbarAppLogHelper.LogText("In DownloadFile Function: " & ex.ToString & vbCrLf)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Asks an HTTP request for bytes start to _end; an FTP request, which has no ranges, starts at
+    ''' start and the block reads only its own length.
+    ''' </summary>
+    Private Sub SetRange(ByVal request As WebRequest, ByVal start As Long, ByVal _end As Long)
+        If TypeOf request Is FtpWebRequest Then
+            CType(request, FtpWebRequest).ContentOffset = start
+        Else
+            CType(request, HttpWebRequest).AddRange(start, _end)
+            CType(request, HttpWebRequest).UserAgent = UserAgent
+        End If
     End Sub
 
     ''' <summary>
@@ -701,7 +715,7 @@ Public Class DlgDownloadPro
 
         If ((fileSize / 1024) < 615) Then
             strFileSize = Format(fileSize / 1024, "0.00") & " KB"
-        ElseIf ((fileSize / 1024) / 1024) < 615 And (fileSize / 1024) > 615 Then
+        ElseIf ((fileSize / 1024) / 1024) < 615 And (fileSize / 1024) >= 615 Then
             strFileSize = Format(fileSize / 1024 / 1024, "0.00") & " MB"
         Else
             strFileSize = Format(fileSize / 1024 / 1024 / 1024, "0.00") & " GB"
@@ -858,20 +872,19 @@ Public Class DlgDownloadPro
             threadProBar(blockNum).Value = blockLength - (endPoint - startPoint) - 1
                        End Sub)
 
-            Dim Request As System.Net.HttpWebRequest
-            Request = DirectCast(WebRequest.Create(url), System.Net.HttpWebRequest)
-            Dim start As Integer = CType(startPoint, Integer)
-            Dim _end As Integer = CType(endPoint, Integer)
-            Request.AddRange(start, _end)
-            Request.UserAgent = UserAgent
-            Dim Response As System.Net.HttpWebResponse
-            Response = DirectCast(Request.GetResponse, System.Net.HttpWebResponse)
+            Dim Request As System.Net.WebRequest
+            Request = WebRequest.Create(url)
+            Dim start As Long = startPoint
+            Dim _end As Long = endPoint
+            SetRange(Request, start, _end)
+            Dim Response As System.Net.WebResponse
+            Response = Request.GetResponse
             Dim contentRange As String = Response.Headers("Content-Range")
-            Dim totalSize As Integer = 0
+            Dim totalSize As Long = 0
             If contentRange IsNot Nothing Then
                 contentRange = contentRange.Replace("bytes ", "")
                 contentRange = contentRange.Substring(0, contentRange.IndexOf("-"))
-                totalSize = Convert.ToInt32(contentRange)
+                totalSize = Convert.ToInt64(contentRange)
             End If
 
             Dim Stream As System.IO.Stream

@@ -52,28 +52,29 @@ Public Class DownloadThread
         Dim blockBytes() As Byte 'Startdate
 
         Dim fs As FileStream
+        Dim networkStream As Stream = Nothing
 
-
+        Try
         '3.1, create the httprquest
         Dim request As HttpWebRequest = DirectCast(HttpWebRequest.Create(url), HttpWebRequest)
         ' The range end is inclusive, so position 1000 with blockLength 500 asks for bytes
-        ' 1000-1499. Offsets above Int32.MaxValue make Convert.ToInt32 throw OverflowException.
-        request.AddRange(Convert.ToInt32(position), Convert.ToInt32(position + blockLength - 1))
+        ' 1000-1499; the offsets are 64-bit, so blocks past 2 GB are asked for too.
+        request.AddRange(position, position + blockLength - 1)
         ' Five minutes, in milliseconds, before a stalled read or write times out.
         request.ReadWriteTimeout = 300000
         '3.2, get the responseStream
         Dim response As HttpWebResponse = DirectCast(request.GetResponse, HttpWebResponse)
         ' A header of "bytes 1000-1499/5000" yields 1000. With no header, startPosition is 0.
         Dim tempStr As String = response.Headers("Content-Range")
-        Dim startPosition As Integer
+        Dim startPosition As Long
         If tempStr IsNot Nothing Then
             tempStr = tempStr.Replace("bytes ", "")
             tempStr = tempStr.Substring(0, tempStr.IndexOf("-"))
-            startPosition = Convert.ToInt32(tempStr)
+            startPosition = Convert.ToInt64(tempStr)
         Else
             startPosition = 0
         End If
-        Dim networkStream As Stream = response.GetResponseStream
+        networkStream = response.GetResponseStream
 
         Dim nContentLength As Integer
         nContentLength = 0
@@ -104,6 +105,12 @@ Public Class DownloadThread
 
         networkStream.Close()
         fs.Close()
+        Catch ex As Exception
+            ' A network or file error ends this block only; its streams are closed.
+            toolbarAppLogHelper.LogText(ex.ToString)
+            If networkStream IsNot Nothing Then networkStream.Close()
+            If fs IsNot Nothing Then fs.Close()
+        End Try
     End Sub
 
     Public Sub Download()
@@ -114,9 +121,9 @@ Public Class DownloadThread
 
             dlsize = GetLength(url)
 
-            ' Links with query characters, and sizes of 0 (including any GetLength failure), go to
-            ' the browser's downloader.
-            If url.Contains("?") Or url.Contains("&") Or dlsize = 0 Then
+            ' Links with query characters, and sizes of 0 (including any GetLength failure) or -1
+            ' (no length sent), go to the browser's downloader.
+            If url.Contains("?") Or url.Contains("&") Or dlsize <= 0 Then
                 DownloadByIE(url)
                 Return
             End If

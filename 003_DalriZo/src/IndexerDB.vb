@@ -175,6 +175,7 @@ Public Class IndexerDB
                 con = Nothing
             Catch ex As Exception
                 IndexerAppLogHelper.LogText(ex.ToString)
+                If con IsNot Nothing Then con.Close()
             End Try
             Return SRetVal
         Catch ex As Exception
@@ -300,6 +301,7 @@ Public Class IndexerDB
             myDS = New DataSet
             myAdapter.Fill(myDS)
             dt = myDS.Tables(0)
+            myConn.Close()
             Return dt
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
@@ -351,6 +353,7 @@ Public Class IndexerDB
             sqlVersion = CStr(sCommand.ExecuteScalar())
             sConnection.Close()
         Catch ex As Exception
+            sConnection.Close()
             Return False
         End Try
 
@@ -774,6 +777,7 @@ Public Class IndexerDB
             Else
                 myAdapter.Fill(myDS, p, n, "Result")
             End If
+            myConn.Close()
             Return myDS
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
@@ -830,7 +834,7 @@ Public Class IndexerDB
                     End Try
                     If MyFileStream IsNot Nothing Then
                         Dim hashDr As DataRow = ds.Tables(0).NewRow
-                        hashDr("FileID") = CardsDR("f.FileID")
+                        hashDr("FileID") = CardsDR("FileID")
                         Dim hash As Byte()
                         hash = sqlHash.ComputeHash(MyFileStream)
                         hashDr("HashValue") = Replace(BitConverter.ToString(hash), "-", "")
@@ -1141,8 +1145,7 @@ Public Class IndexerDB
     End Sub
     ''' <summary>
     ''' Adds an Added-state row by position in IndexerNTFS column order. UpdateIndexerNTFSIndexes
-    ''' later sends it through the UPDATE that acts as InsertCommand. Any error is swallowed without
-    ''' logging.
+    ''' later sends it through the UPDATE that acts as InsertCommand. Any error is logged.
     ''' </summary>
     Public Sub UpdateIndexerNTFSIndex(ByVal FileID As Integer, ByVal NTFSIndex As Long, ByVal NTFSIndexHigh As Long, ByVal NTFSIndexLow As Long, ByVal NumberOfLinks As Integer, ByVal DriveSN As Integer)
         Try
@@ -1151,6 +1154,7 @@ Public Class IndexerDB
             ds = FilesDS.Tables("IndexerNTFS")
             ds.Rows.Add(New Object() {FileID, NTFSIndex, NTFSIndexHigh, NTFSIndexLow, NumberOfLinks, DriveSN})
         Catch ex As Exception
+            IndexerAppLogHelper.LogText(ex.ToString)
         End Try
     End Sub
 

@@ -15,8 +15,7 @@ Public Class IndexerEngine
     Private mIndexerDB As New IndexerDB(False)
     ''' <summary>
     ''' Folder paths that IndexerPathContain matches as case-insensitive substrings. Each
-    ''' InitIndexerExcludeFolders call appends entries and never clears them, so duplicates can
-    ''' build up, but a duplicate never changes a match result.
+    ''' InitIndexerExcludeFolders call adds only the entries it does not hold yet.
     ''' </summary>
     Private mIndexerExclFolders As New Specialized.StringCollection
     ''' <summary>
@@ -59,10 +58,10 @@ Public Class IndexerEngine
     ''' <summary>
     ''' Collects the Windows folder and the Program Files folders to skip. For "C:\Program Files
     ''' (x86)", cutting after the last "s" gives "C:\Program Files", so both program folders are
-    ''' excluded. For "C:\Program Files" the cut leaves the path unchanged and the same entry is
-    ''' added twice. Folders that are empty here (Mono has no Windows or Program Files folder) are
-    ''' left out, since an empty entry would match every path. AddRange is the last step, so an
-    ''' exception leaves the list unchanged and is only logged.
+    ''' excluded. For "C:\Program Files" the cut leaves the path unchanged and the entry is added
+    ''' once. Folders that are empty here (Mono has no Windows or Program Files folder) are left
+    ''' out, since an empty entry would match every path. Adding is the last step, so an exception
+    ''' leaves the list unchanged and is only logged.
     ''' </summary>
     Public Sub InitIndexerExcludeFolders()
         Try
@@ -79,7 +78,11 @@ Public Class IndexerEngine
             WinSysPath = System.Environment.GetEnvironmentVariable("windir")
             Dim dirArr As String() = New String() {WinSysPath, ProgramFilesFolder, ProgramFilesFolder2}
             If dirArr IsNot Nothing Then
-                mIndexerExclFolders.AddRange(Array.FindAll(dirArr, Function(s) Not String.IsNullOrEmpty(s)))
+                ' Only missing entries are added: a later call (each scan makes one) leaves the
+                ' list that watcher events are reading unchanged.
+                For Each s As String In Array.FindAll(dirArr, Function(d) Not String.IsNullOrEmpty(d))
+                    If Not mIndexerExclFolders.Contains(s) Then mIndexerExclFolders.Add(s)
+                Next
             End If
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
@@ -93,7 +96,9 @@ Public Class IndexerEngine
         Try
             Dim ExclFilesArr As String() = New String() {"log", "txt", "dll", "nls", "bat", "dtd", "xml", "html", "ini", "dat", "bak", "mui", "ico", "bpc", "conf", "db", "pf", "xss", "xsc", "user", "xsd", "log1", "lnk", "db-journal", "tmp", "vb", "cs", "c++", "c", "resx", "vbproj", "gtmp", "resources", "config", "pdb", "htm", "chm", "cache", "manifest", "application", "cab", "sqlce"}
             If ExclFilesArr IsNot Nothing Then
-                mIndexerExclFileType.AddRange(ExclFilesArr)
+                For Each s As String In ExclFilesArr
+                    If Not mIndexerExclFileType.Contains(s) Then mIndexerExclFileType.Add(s)
+                Next
             End If
 
         Catch ex As Exception
@@ -345,7 +350,9 @@ Public Class IndexerEngine
                 Exit Sub
             End If
             Dim fAttr As New FileInfo(e.FullPath)
+            ' A file renamed out of the index (hidden, excluded type, recycle bin) loses its old row.
             If (fAttr.Attributes And FileAttributes.Hidden) = FileAttributes.Hidden Then
+                mIndexerDB.DeleteIndexerFile(e.OldFullPath)
                 Exit Sub
             End If
             Do While File.GetAttributes(e.FullPath) = FileAttributes.Offline
@@ -353,12 +360,14 @@ Public Class IndexerEngine
             Loop
             Dim sFileType As String = GetFileType(GetFileName(e.FullPath))
             If IndexerFileTypeContain(mIndexerExclFileType, sFileType) = True Then
+                mIndexerDB.DeleteIndexerFile(e.OldFullPath)
                 Exit Sub
             End If
             If IsOfficeTempFile(e.FullPath) = True Then
                 Exit Sub
             End If
             If IsRecycleFile(e.FullPath) = True Then
+                mIndexerDB.DeleteIndexerFile(e.OldFullPath)
                 Exit Sub
             End If
             If mIndexerDB.IsIndexerFileExist(e.FullPath) = True Then

@@ -132,7 +132,10 @@ Partial Public Class MainForm
                     ' are still running. Application.Exit alone would wait for the message loop to
                     ' finish.
                     Environment.Exit(0)
-
+                Else
+                    ' A cancelled or failed save keeps the program and the unsaved results.
+                    DalriZoNotifier.Visible = True
+                    Return
                 End If
             ElseIf My.Settings.Edition = "F" Or RegCodeHelper.isRegistered = False Then
                 Dim fd As New CRegCode

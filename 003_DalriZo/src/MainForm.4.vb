@@ -163,6 +163,10 @@ Partial Public Class MainForm
                         ' Environment.Exit ends the process at once, so running background workers
                         ' are not waited for and nothing after this runs.
                         System.Environment.Exit(0)
+                    Else
+                        ' A cancelled or failed save keeps the program and the unsaved results.
+                        DalriZoNotifier.Visible = True
+                        Return
                     End If
                 Else
                     DalriZoNotifier.Visible = False
@@ -180,8 +184,7 @@ Partial Public Class MainForm
                 End If
             End If
             DalriZoNotifier.Visible = False
-            ' This is reached only when the unsaved-results branch above has not already ended the
-            ' process.
+            ' This is reached only when there were no unsaved results to ask about.
             RegHelper.SendRegInfo()
             Me.Dispose()
             Application.Exit()
@@ -215,11 +218,11 @@ Partial Public Class MainForm
             ' trimmed resource string, nothing changes. The text must therefore always be set from
             ' these same resources.
             If DownloadByDalriZoOnToolStripMenuItem.Text.ToString.Trim = My.Resources.DialogMessage.NF_DownloadOFF.Trim Then
-                SetDownloadStatus(True)
+                If Not SetDownloadStatus(True) Then Return
                 DownloadByDalriZoOnToolStripMenuItem.Text = My.Resources.DialogMessage.NF_DownloadON.Trim
                 DalriZoNotifier.Icon = My.Resources.downloadOn
             ElseIf DownloadByDalriZoOnToolStripMenuItem.Text.ToString.Trim = My.Resources.DialogMessage.NF_DownloadON.Trim Then
-                SetDownloadStatus(False)
+                If Not SetDownloadStatus(False) Then Return
                 DownloadByDalriZoOnToolStripMenuItem.Text = My.Resources.DialogMessage.NF_DownloadOFF.Trim
                 DalriZoNotifier.Icon = My.Resources.dalrizo
             End If
@@ -230,8 +233,8 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' This returns Nothing on both paths, so callers get only the side effect. When the key is
-    ''' missing, OpenSubKey returns Nothing and the resulting exception is only logged.
+    ''' Returns True once the value is written, and Nothing when it is not: when the key is missing,
+    ''' OpenSubKey returns Nothing and the resulting exception is logged.
     ''' </summary>
     Public Function SetDownloadStatus(ByVal downloadStatus As Boolean)
         Try
@@ -241,6 +244,8 @@ Partial Public Class MainForm
             Else
                 DownloadKey.SetValue("DownloadUI", DOWNLOADCLSID)
             End If
+            DownloadKey.Close()
+            Return True
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
             Return Nothing
@@ -286,6 +291,7 @@ Partial Public Class MainForm
             Else
                 DownloadByDalriZoOnToolStripMenuItem.Text = My.Resources.DialogMessage.NF_DownloadOFF.Trim
             End If
+            DownloadKey.Close()
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
             Return Nothing
@@ -305,6 +311,7 @@ Partial Public Class MainForm
                 DownloadByDalriZoOnToolStripMenuItem.Text = My.Resources.DialogMessage.NF_DownloadOFF.Trim
                 DalriZoNotifier.Icon = My.Resources.dalrizo
             End If
+            DownloadKey.Close()
         Catch ex As Exception
 
         End Try

@@ -11,13 +11,13 @@ Public Class TestForm1
         Dim lpParameters As String
         Dim lpDirectory As String
         Dim nShow As Integer
-        Dim hInstApp As Integer
-        Dim lpIDList As Integer
+        Dim hInstApp As IntPtr
+        Dim lpIDList As IntPtr
         Dim lpClass As String
-        Dim hkeyClass As Integer
+        Dim hkeyClass As IntPtr
         Dim dwHotKey As UInteger
-        Dim hIcon As Integer
-        Dim hProcess As Integer
+        Dim hIcon As IntPtr
+        Dim hProcess As IntPtr
     End Structure
     Private Const SEE_MASK_NOCLOSEPROCESS As Short = 64
     Private Const SEE_MASK_FLAG_NO_UI As Short = &H400

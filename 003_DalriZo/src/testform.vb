@@ -12,13 +12,13 @@ Public Class testform
         Dim lpParameters As String
         Dim lpDirectory As String
         Dim nShow As Integer
-        Dim hInstApp As Integer
-        Dim lpIDList As Integer
+        Dim hInstApp As IntPtr
+        Dim lpIDList As IntPtr
         Dim lpClass As String
-        Dim hkeyClass As Integer
+        Dim hkeyClass As IntPtr
         Dim dwHotKey As UInteger
-        Dim hIcon As Integer
-        Dim hProcess As Integer
+        Dim hIcon As IntPtr
+        Dim hProcess As IntPtr
     End Structure
     Private Const SW_SHOW = 5
     Private Const SEE_MASK_INVOKEIDLIST = 12

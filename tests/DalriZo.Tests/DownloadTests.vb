@@ -9,8 +9,8 @@ Imports Xunit
 
 ''' <summary>
 ''' Downloads (D18-D20) and the receiving side of downloads handed over from Internet Explorer
-''' (T9), against a local HTTP server that honours ranges (or not) and the stand-in file-info
-''' service.
+''' (T9), against a local HTTP server that honours ranges (or not), a local FTP server and the
+''' stand-in file-info service.
 ''' </summary>
 Public Class DownloadTests
     Implements IDisposable
@@ -70,12 +70,14 @@ Public Class DownloadTests
         File.WriteAllBytes(copy, body)
         Dim sqlCmd As New DalriZo.CToolbarSqlCmd
         sqlCmd.Open()
-        sqlCmd.AddIndexerFileHashDirect(copy, body.Length, Now, HashOf(body))
+        Dim id As Long = sqlCmd.AddIndexerFileHashDirect(copy, body.Length, Now, HashOf(body))
         sqlCmd.Close()
         Call New DalriZo.prineRo.Service().UpLoadHash(url, HashOf(body), body.Length)
         Dim dlg As New DalriZo.DlgDownload(url & "=" & body.Length)
         dlg.Show()
         WaitFor(Function() dlg.DuplicateListBox.Items.Contains(copy))
+        Dim files As New DalriZo.ToolbarDataSetTableAdapters.IndexerFilesTableAdapter With {.ConnectionString = dlg.dbPathString}
+        Assert.Equal(id, files.GetDataByHash(HashOf(body))(0).FileID)
     End Sub
 
     <Fact> Public Sub D20_Save_DownloadsInSeveralBlocks_RecordsFileAndHash()
@@ -88,6 +90,17 @@ Public Class DownloadTests
         files.ConnectionString = p.dbPathString
         Assert.Equal("saved.bin", files.GetDataByHash(HashOf(body))(0).FileName)
         Assert.Contains(HashOf(body), New DalriZo.prineRo.Service().GetFileInfoByUrl(url))
+    End Sub
+
+    <Fact> Public Sub D20_Save_OverFtp_InOneBlock()
+        Dim ftp As New TcpListener(IPAddress.Loopback, 0)
+        ftp.Start()
+        Call New Thread(Sub() ServeFtp(ftp)) With {.IsBackground = True}.Start()
+        Dim target As String = Path.Combine(folder, "ftp.bin")
+        Dim p As DalriZo.DlgDownloadPro = StartDownload(target, "ftp://127.0.0.1:" & CType(ftp.LocalEndpoint, IPEndPoint).Port & "/files/ftp.bin")
+        WaitFor(Function() p.bt_open.Enabled, 60)
+        Assert.Equal(body, File.ReadAllBytes(target))
+        ftp.Stop()
     End Sub
 
     <Fact> Public Sub T9_WmCopyData_OpensPreDownloadDialog_WithUrlAndSize()
@@ -141,8 +154,8 @@ Public Class DownloadTests
         WaitFor(Function() p.statusTable.Rows.Count + p.finishedThreadNum = 4, 60)
     End Sub
 
-    Private Function StartDownload(ByVal target As String) As DalriZo.DlgDownloadPro
-        Dim dlg As New DalriZo.DlgDownload(url & "=" & body.Length)
+    Private Function StartDownload(ByVal target As String, Optional ByVal from As String = Nothing) As DalriZo.DlgDownloadPro
+        Dim dlg As New DalriZo.DlgDownload(If(from, url) & "=" & body.Length)
         Dim p As New DalriZo.DlgDownloadPro(DalriZo.DlgDownloadPro.enumAction.save)
         dlg.InitDlgPro(target, p)
         p.Show()
@@ -181,6 +194,51 @@ Public Class DownloadTests
             c.Response.Close()
         Catch
         End Try
+    End Sub
+
+    ''' <summary>Serves body over FTP in passive mode, from the offset a REST asks for.</summary>
+    Private Sub ServeFtp(ByVal control As TcpListener)
+        Try
+            While True
+                Dim client As TcpClient = control.AcceptTcpClient()
+                Call New Thread(Sub() FtpSession(client)) With {.IsBackground = True}.Start()
+            End While
+        Catch ex As SocketException
+        End Try
+    End Sub
+
+    Private Sub FtpSession(ByVal client As TcpClient)
+        Using client
+            Dim r As New StreamReader(client.GetStream())
+            Dim w As New StreamWriter(client.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+            Dim data As TcpListener = Nothing, offset As Integer = 0
+            w.WriteLine("220 ready")
+            Dim line As String = r.ReadLine()
+            While line IsNot Nothing
+                Select Case line.Split(" "c)(0).ToUpper
+                    Case "USER" : w.WriteLine("331 password")
+                    Case "PASS" : w.WriteLine("230 in")
+                    Case "PWD" : w.WriteLine("257 ""/""")
+                    Case "CWD" : w.WriteLine("250 ok")
+                    Case "SIZE" : w.WriteLine("213 " & body.Length)
+                    Case "REST" : offset = CInt(line.Substring(5)) : w.WriteLine("350 ok")
+                    Case "PASV"
+                        data = New TcpListener(IPAddress.Loopback, 0)
+                        data.Start()
+                        Dim port As Integer = CType(data.LocalEndpoint, IPEndPoint).Port
+                        w.WriteLine("227 Passive (127,0,0,1," & (port \ 256) & "," & (port Mod 256) & ")")
+                    Case "RETR"
+                        w.WriteLine("150 sending")
+                        Using d As TcpClient = data.AcceptTcpClient()
+                            d.GetStream().Write(body, offset, body.Length - offset)
+                        End Using
+                        data.Stop()
+                        w.WriteLine("226 done")
+                    Case Else : w.WriteLine("200 ok")
+                End Select
+                line = r.ReadLine()
+            End While
+        End Using
     End Sub
 
     ''' <summary>Runs action and answers Yes to the message box it shows.</summary>

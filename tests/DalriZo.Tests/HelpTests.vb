@@ -184,16 +184,20 @@ Public Class HelpTests
         Assert.Equal({"MessageBoxForm: " & Msg.MM_ExitDalriZoTip, "QuitForm: Quit DalriZo"}, quit)
         Assert.True(New FileInfo(session).Length > 0)
         Assert.Equal({"MessageBoxForm: " & Msg.MM_ExitDalriZoTip, "RegForm: Register DalriZo"}, RunQuitDriver("exit"))
+        ' A save that fails (its folder is a file) keeps the program and the results, from both.
+        Dim failing As String = Path.Combine(session, "quit.sdf")
+        Assert.Contains("QuitForm: Quit DalriZo", RunQuitDriver("quit """ & failing & """", 3))
+        Assert.Contains("QuitForm: Quit DalriZo", RunQuitDriver("exit """ & failing & """", 3))
     End Sub
 
-    Private Function RunQuitDriver(ByVal args As String) As String()
+    Private Function RunQuitDriver(ByVal args As String, Optional ByVal exitCode As Integer = 0) As String()
         Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DalriZoDriver.exe") & """ " & args)
         start.UseShellExecute = False
         start.RedirectStandardOutput = True
         Using driver As Process = Process.Start(start)
             Dim lines() As String = driver.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
             Assert.True(driver.WaitForExit(60000))
-            Assert.Equal(0, driver.ExitCode)
+            Assert.Equal(exitCode, driver.ExitCode)
             Return lines.Where(Function(l) Not l.StartsWith("DlgGuidSetting")).ToArray
         End Using
     End Function

@@ -39,6 +39,7 @@ Module Driver
             GetType(MainForm).GetField("SavePath", Hidden).SetValue(f, args(1))
         End If
         Item(f, If(args(0) = "exit", "ExitToolStripMenuItem", "QuitToolStripMenuItem")).PerformClick()
+        f.Dispose()
         Environment.Exit(3)
     End Sub
 

@@ -78,5 +78,40 @@ namespace HistogramHelper.Tests
             Assert.Equal(count, Cluster(scanner));
             Assert.Equal(ids, scanner.ClustersForHistogram.Select(h => h.ClId).ToArray());
         }
+
+        // R/G is core of cluster 1 (minPoints 4); R/B is its border point, also similar to the
+        // later core B/M: it stays in cluster 1.
+        [Fact]
+        public void BorderPointOfAnEarlierClusterKeepsItsId()
+        {
+            Color r = Color.Red, g = Color.Lime, b = Color.Blue, m = Color.Magenta;
+            HistogramInCluster[] hists =
+            {
+                Image("rg", 40, r, g, 0.5), Image("rb", 40, r, b, 0.5), Image("gy", 40, g, Color.Yellow, 0.5),
+                Image("gc", 40, g, Color.Cyan, 0.5), Image("bm", 40, b, m, 0.5), Image("m", 40, m, m),
+                Image("mk", 40, m, Color.Black, 0.5),
+            };
+            HistogramScanner scanner = new HistogramScanner(hists, 0.5, 4);
+
+            Assert.Equal(2, Cluster(scanner));
+            Assert.Equal(new[] { 1, 1, 1, 1, 2, 2, 2 }, scanner.ClustersForHistogram.Select(h => h.ClId).ToArray());
+        }
+
+        // Cancelled before it starts: no image is labelled, so unrelated images share no id.
+        [Fact]
+        public void CancelledClusteringLabelsNothing()
+        {
+            HistogramInCluster[] hists =
+            {
+                Image("r1", 40, Color.Red, Color.Red), Image("r2", 40, Color.Red, Color.Red),
+                Image("b1", 40, Color.Blue, Color.Blue), Image("b2", 40, Color.Blue, Color.Blue),
+            };
+            HistogramScanner scanner = new HistogramScanner(hists, 0.8);
+            BackgroundWorker worker = new BackgroundWorker { WorkerReportsProgress = true, WorkerSupportsCancellation = true };
+            worker.CancelAsync();
+
+            Assert.Equal(0, scanner.ClusteringForHistogram(worker));
+            Assert.Equal(new[] { 0, 0, 0, 0 }, scanner.ClustersForHistogram.Select(h => h.ClId).ToArray());
+        }
     }
 }

@@ -18,6 +18,7 @@ Public Class Toolbar
     Public Const DalriZoKey As String = "Software\\Reasonable DalriZo"
     Public ReadOnly Temp As String = Path.Combine(Path.GetTempPath(), "tortalor-" & Guid.NewGuid().ToString("N"))
     Public Browser As HostBrowser
+    Public Bho As IObjectWithSite
     Public Bar As SearchToolbar
     Private server As StandInServer.SoapServer
     Private ReadOnly savedFolder As Object
@@ -60,8 +61,8 @@ Public Class Toolbar
     ''' <summary>What Internet Explorer does: the helper object gets the browser, the band opens.</summary>
     Public Function Open() As SearchToolbar
         Browser = New HostBrowser
-        Dim bho As IObjectWithSite = New ToolbarBHO
-        bho.SetSite(Browser)
+        Bho = New ToolbarBHO
+        Bho.SetSite(Browser)
         Browser.Window.Show()
         Bar = Browser.Window.Controls.OfType(Of SearchToolbar)().Single()
         Application.DoEvents()

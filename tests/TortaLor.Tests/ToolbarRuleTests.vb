@@ -57,4 +57,15 @@ Public Class ToolbarRuleTests
             Assert.Equal("http://toolbar.example/searchAuto.aspx?q=x", t.Browser.LocationURL)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub HelperObject_GetSiteHandsBackTheBrowser()
+        Using t As New Toolbar
+            t.Open()
+            Dim site As Object = Nothing
+            ' IUnknown: the stand-in's IWebBrowser2 has no IID under Mono.
+            t.Bho.GetSite(New Guid("00000000-0000-0000-C000-000000000046"), site)
+            Assert.Same(t.Browser, site)
+        End Using
+    End Sub
 End Class

@@ -463,10 +463,10 @@ Namespace IndexerDataSetTableAdapters
         
         Public Property ConnectionString() As String
             Get
-                Return Me._connection.ConnectionString
+                Return Me.Connection.ConnectionString
             End Get
             Set
-                Me._connection = New Global.System.Data.SqlServerCe.SqlCeConnection
+                Me.Connection = New Global.System.Data.SqlServerCe.SqlCeConnection
                 Me._connection.ConnectionString = value
             End Set
         End Property

@@ -782,7 +782,7 @@ Namespace ToolbarDataSetTableAdapters
                 Return Me.Connection.ConnectionString
             End Get
             Set(ByVal value As String)
-                Me._connection = New Global.System.Data.SqlServerCe.SqlCeConnection()
+                Me.Connection = New Global.System.Data.SqlServerCe.SqlCeConnection()
                 Me._connection.ConnectionString = value
             End Set
         End Property
