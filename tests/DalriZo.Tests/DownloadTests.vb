@@ -43,109 +43,125 @@ Public Class DownloadTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-            f.Dispose()
-        Next
-        web.Close()
-        soap.Stop()
-        Try
-            Directory.Delete(folder, True)
-        Catch ex As IOException
-        End Try
+        OnUI(Sub()
+                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                     f.Dispose()
+                 Next
+                 web.Close()
+                 soap.Stop()
+                 Try
+                     Directory.Delete(folder, True)
+                 Catch ex As IOException
+                 End Try
+             End Sub)
     End Sub
 
     <Fact> Public Sub D18_AddDownloadUrl_OpensPreDownloadDialog_WhichAsksTheSize()
-        Dim add As New DalriZo.DlgAddDownloadUrl
-        add.Show()
-        add.tb_url.Text = url
-        add.bt_download.PerformClick()
-        Dim dlg As DalriZo.DlgDownload = Application.OpenForms.OfType(Of DalriZo.DlgDownload).Single
-        Assert.Equal(url, dlg.url)
-        WaitFor(Function() dlg.lb_size.Text = dlg.GetFileSizeFormat(body.Length))
-        Assert.Equal(Uri.UnescapeDataString(url.Substring(url.LastIndexOf("/") + 1)), dlg.lb_name.Text)
+        OnUI(Sub()
+                 Dim add As New DalriZo.DlgAddDownloadUrl
+                 add.Show()
+                 add.tb_url.Text = url
+                 add.bt_download.PerformClick()
+                 Dim dlg As DalriZo.DlgDownload = Application.OpenForms.OfType(Of DalriZo.DlgDownload).Single
+                 Assert.Equal(url, dlg.url)
+                 WaitFor(Function() dlg.lb_size.Text = dlg.GetFileSizeFormat(body.Length))
+                 Assert.Equal(Uri.UnescapeDataString(url.Substring(url.LastIndexOf("/") + 1)), dlg.lb_name.Text)
+             End Sub)
     End Sub
 
     <Fact> Public Sub D19_PreDownloadDialog_ListsTheIndexedCopy_OfTheHashTheServiceKnows()
-        Dim copy As String = Path.Combine(folder, "copy.bin")
-        File.WriteAllBytes(copy, body)
-        Dim sqlCmd As New DalriZo.CToolbarSqlCmd
-        sqlCmd.Open()
-        Dim id As Long = sqlCmd.AddIndexerFileHashDirect(copy, body.Length, Now, HashOf(body))
-        sqlCmd.Close()
-        Call New DalriZo.prineRo.Service().UpLoadHash(url, HashOf(body), body.Length)
-        Dim dlg As New DalriZo.DlgDownload(url & "=" & body.Length)
-        dlg.Show()
-        WaitFor(Function() dlg.DuplicateListBox.Items.Contains(copy))
-        Dim files As New DalriZo.ToolbarDataSetTableAdapters.IndexerFilesTableAdapter With {.ConnectionString = dlg.dbPathString}
-        Assert.Equal(id, files.GetDataByHash(HashOf(body))(0).FileID)
+        OnUI(Sub()
+                 Dim copy As String = Path.Combine(folder, "copy.bin")
+                 File.WriteAllBytes(copy, body)
+                 Dim sqlCmd As New DalriZo.CToolbarSqlCmd
+                 sqlCmd.Open()
+                 Dim id As Long = sqlCmd.AddIndexerFileHashDirect(copy, body.Length, Now, HashOf(body))
+                 sqlCmd.Close()
+                 Call New DalriZo.prineRo.Service().UpLoadHash(url, HashOf(body), body.Length)
+                 Dim dlg As New DalriZo.DlgDownload(url & "=" & body.Length)
+                 dlg.Show()
+                 WaitFor(Function() dlg.DuplicateListBox.Items.Contains(copy))
+                 Dim files As New DalriZo.ToolbarDataSetTableAdapters.IndexerFilesTableAdapter With {.ConnectionString = dlg.dbPathString}
+                 Assert.Equal(id, files.GetDataByHash(HashOf(body))(0).FileID)
+             End Sub)
     End Sub
 
     <Fact> Public Sub D20_Save_DownloadsInSeveralBlocks_RecordsFileAndHash()
-        Dim target As String = Path.Combine(folder, "saved.bin")
-        Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
-        WaitFor(Function() p.bt_open.Enabled AndAlso p.bt_openFolder.Enabled)
-        Assert.Equal(4, blockGets)
-        Assert.Equal(body, File.ReadAllBytes(target))
-        Dim files As New DalriZo.ToolbarDataSetTableAdapters.IndexerFilesTableAdapter
-        files.ConnectionString = p.dbPathString
-        Assert.Equal("saved.bin", files.GetDataByHash(HashOf(body))(0).FileName)
-        Assert.Contains(HashOf(body), New DalriZo.prineRo.Service().GetFileInfoByUrl(url))
+        OnUI(Sub()
+                 Dim target As String = Path.Combine(folder, "saved.bin")
+                 Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
+                 WaitFor(Function() p.bt_open.Enabled AndAlso p.bt_openFolder.Enabled)
+                 Assert.Equal(4, blockGets)
+                 Assert.Equal(body, File.ReadAllBytes(target))
+                 Dim files As New DalriZo.ToolbarDataSetTableAdapters.IndexerFilesTableAdapter
+                 files.ConnectionString = p.dbPathString
+                 Assert.Equal("saved.bin", files.GetDataByHash(HashOf(body))(0).FileName)
+                 Assert.Contains(HashOf(body), New DalriZo.prineRo.Service().GetFileInfoByUrl(url))
+             End Sub)
     End Sub
 
     <Fact> Public Sub D20_Save_OverFtp_InOneBlock()
-        Dim ftp As New TcpListener(IPAddress.Loopback, 0)
-        ftp.Start()
-        Call New Thread(Sub() ServeFtp(ftp)) With {.IsBackground = True}.Start()
-        Dim target As String = Path.Combine(folder, "ftp.bin")
-        Dim p As DalriZo.DlgDownloadPro = StartDownload(target, "ftp://127.0.0.1:" & CType(ftp.LocalEndpoint, IPEndPoint).Port & "/files/ftp.bin")
-        WaitFor(Function() p.bt_open.Enabled, 60)
-        Assert.Equal(body, File.ReadAllBytes(target))
-        ftp.Stop()
+        OnUI(Sub()
+                 Dim ftp As New TcpListener(IPAddress.Loopback, 0)
+                 ftp.Start()
+                 Call New Thread(Sub() ServeFtp(ftp)) With {.IsBackground = True}.Start()
+                 Dim target As String = Path.Combine(folder, "ftp.bin")
+                 Dim p As DalriZo.DlgDownloadPro = StartDownload(target, "ftp://127.0.0.1:" & CType(ftp.LocalEndpoint, IPEndPoint).Port & "/files/ftp.bin")
+                 WaitFor(Function() p.bt_open.Enabled, 60)
+                 Assert.Equal(body, File.ReadAllBytes(target))
+                 ftp.Stop()
+             End Sub)
     End Sub
 
     <Fact> Public Sub T9_WmCopyData_OpensPreDownloadDialog_WithUrlAndSize()
-        Using main As New DalriZo.MainForm
-            Dim data As New DalriZo.MainForm.COPYDATASTRUCT With {.lpData = url & "=1234"}
-            Dim ptr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(data))
-            Marshal.StructureToPtr(data, ptr, False)
-            Dim args() As Object = {Message.Create(main.Handle, &H4A, IntPtr.Zero, ptr)}
-            GetType(DalriZo.MainForm).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, args)
-            Marshal.DestroyStructure(ptr, GetType(DalriZo.MainForm.COPYDATASTRUCT))
-            Marshal.FreeHGlobal(ptr)
-            Dim dlg As DalriZo.DlgDownload = Application.OpenForms.OfType(Of DalriZo.DlgDownload).Single
-            Assert.Equal(url, dlg.url)
-            Assert.Equal(1234, dlg.fileSize)
-        End Using
+        OnUI(Sub()
+                 Using main As New DalriZo.MainForm
+                     Dim data As New DalriZo.MainForm.COPYDATASTRUCT With {.lpData = url & "=1234"}
+                     Dim ptr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(data))
+                     Marshal.StructureToPtr(data, ptr, False)
+                     Dim args() As Object = {Message.Create(main.Handle, &H4A, IntPtr.Zero, ptr)}
+                     GetType(DalriZo.MainForm).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, args)
+                     Marshal.DestroyStructure(ptr, GetType(DalriZo.MainForm.COPYDATASTRUCT))
+                     Marshal.FreeHGlobal(ptr)
+                     Dim dlg As DalriZo.DlgDownload = Application.OpenForms.OfType(Of DalriZo.DlgDownload).Single
+                     Assert.Equal(url, dlg.url)
+                     Assert.Equal(1234, dlg.fileSize)
+                 End Using
+             End Sub)
     End Sub
 
     <Fact> Public Sub ServerWithoutRanges_DownloadsInOneConnection()
-        honourRanges = False
-        Dim target As String = Path.Combine(folder, "whole.bin")
-        Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
-        WaitFor(Function() p.bt_open.Enabled)
-        Assert.Equal(1, p.MutiThreadsFlowLayoutPanel.Controls.Count)
-        Assert.Equal(body, File.ReadAllBytes(target))
+        OnUI(Sub()
+                 honourRanges = False
+                 Dim target As String = Path.Combine(folder, "whole.bin")
+                 Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
+                 WaitFor(Function() p.bt_open.Enabled)
+                 Assert.Equal(1, p.MutiThreadsFlowLayoutPanel.Controls.Count)
+                 Assert.Equal(body, File.ReadAllBytes(target))
+             End Sub)
     End Sub
 
     <Fact> Public Sub PauseAndContinue_GiveTheSameFile_CancelRemovesThePartialFile_RunningOrPaused()
-        chunkDelay = 50
-        Dim target As String = Path.Combine(folder, "paused.bin")
-        Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
-        WaitFor(Function() p.proBar.Value > 0)
-        Pause(p)
-        Assert.True(p.statusTable.Rows.Count > 0)
-        p.stopButton.PerformClick()
-        WaitFor(Function() p.bt_open.Enabled, 60)
-        Assert.Equal(body, File.ReadAllBytes(target))
+        OnUI(Sub()
+                 chunkDelay = 50
+                 Dim target As String = Path.Combine(folder, "paused.bin")
+                 Dim p As DalriZo.DlgDownloadPro = StartDownload(target)
+                 WaitFor(Function() p.proBar.Value > 0)
+                 Pause(p)
+                 Assert.True(p.statusTable.Rows.Count > 0)
+                 p.stopButton.PerformClick()
+                 WaitFor(Function() p.bt_open.Enabled, 60)
+                 Assert.Equal(body, File.ReadAllBytes(target))
 
-        For Each pauseFirst As Boolean In {False, True}
-            Dim target2 As String = Path.Combine(folder, "cancelled-" & pauseFirst & ".bin")
-            p = StartDownload(target2)
-            WaitFor(Function() p.proBar.Value > 0)
-            If pauseFirst Then Pause(p)
-            AnswerYes(Sub() p.bt_cancle.PerformClick())
-            WaitFor(Function() Not File.Exists(target2), If(pauseFirst, 0, 20))
-        Next
+                 For Each pauseFirst As Boolean In {False, True}
+                     Dim target2 As String = Path.Combine(folder, "cancelled-" & pauseFirst & ".bin")
+                     p = StartDownload(target2)
+                     WaitFor(Function() p.proBar.Value > 0)
+                     If pauseFirst Then Pause(p)
+                     AnswerYes(Sub() p.bt_cancle.PerformClick())
+                     WaitFor(Function() Not File.Exists(target2), If(pauseFirst, 0, 20))
+                 Next
+             End Sub)
     End Sub
 
     ''' <summary>Pauses and waits until every block not done has kept where it stopped.</summary>

@@ -25,7 +25,7 @@ Public Class HelpTests
     Private ReadOnly savedVersions As String = File.ReadAllText(versions)
     Private ReadOnly settings As DalriZo.My.MySettings = DalriZo.My.MySettings.Default
     Private ReadOnly server As StandInServer.SoapServer
-    Private ReadOnly main As MainForm
+    Private main As MainForm
     Private ReadOnly seen As New List(Of String)
     Private ReadOnly answered As New List(Of Form)
     Private WithEvents answering As New Timer With {.Interval = 100}
@@ -47,20 +47,24 @@ Public Class HelpTests
         settings("DalriZo_DalriZoService_Service") = "http://127.0.0.1:" & port & "/DalriZoService/Service.asmx"
         settings("DalriZo4_com_respread_service_Spread_x0020_Web_x0020_Service") = "http://127.0.0.1:" & port & "/spread/service.asmx"
         TestDatabase.Prepare()
-        main = New MainForm
-        Registry.CurrentUser.CreateSubKey(IEKey).Close()
-        main.Show()
-        WaitFor(Function() main.UpdateTimer.Enabled)
-        main.UpdateTimer.Enabled = False
-        main.CheckDefaultDownloadTimer.Enabled = False
-        answering.Start()
+        OnUI(Sub()
+                 main = New MainForm
+                 Registry.CurrentUser.CreateSubKey(IEKey).Close()
+                 main.Show()
+                 WaitFor(Function() main.UpdateTimer.Enabled)
+                 main.UpdateTimer.Enabled = False
+                 main.CheckDefaultDownloadTimer.Enabled = False
+                 answering.Start()
+             End Sub)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        answering.Stop()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-            f.Dispose()
-        Next
+        OnUI(Sub()
+                 answering.Stop()
+                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                     f.Dispose()
+                 Next
+             End Sub)
         server.Stop()
         File.WriteAllText(versions, savedVersions)
         Environment.SetEnvironmentVariable("PATH", savedPath)
@@ -94,87 +98,93 @@ Public Class HelpTests
     End Function
 
     <Fact> Public Sub D12_Statistics_Options_AndPreviewWholeGroupToggle()
-        Dim figures As New Dictionary(Of String, String)
-        Dim connections As Integer = settings.MaxConPerFile
-        Dim preview As Boolean = settings.PreviewWholeGroup
-        answer = Sub(d)
-                     If TypeOf d Is DlgStat Then
-                         For Each item As ListViewItem In CType(d, DlgStat).lvStat.Items
-                             figures(item.Text) = item.SubItems(1).Text
-                         Next
-                         d.Close()
-                     Else
-                         CType(d, DlgOption).nudConnections.Value = 7
-                         CType(d, DlgOption).btnOK.PerformClick()
-                     End If
-                 End Sub
-        main.StatisticsToolStripMenuItem.PerformClick()
-        main.OptionToolStripMenuItem.PerformClick()
-        main.TSMIPreviewWhole.PerformClick()
+        OnUI(Sub()
+                 Dim figures As New Dictionary(Of String, String)
+                 Dim connections As Integer = settings.MaxConPerFile
+                 Dim preview As Boolean = settings.PreviewWholeGroup
+                 answer = Sub(d)
+                              If TypeOf d Is DlgStat Then
+                                  For Each item As ListViewItem In CType(d, DlgStat).lvStat.Items
+                                      figures(item.Text) = item.SubItems(1).Text
+                                  Next
+                                  d.Close()
+                              Else
+                                  CType(d, DlgOption).nudConnections.Value = 7
+                                  CType(d, DlgOption).btnOK.PerformClick()
+                              End If
+                          End Sub
+                 main.StatisticsToolStripMenuItem.PerformClick()
+                 main.OptionToolStripMenuItem.PerformClick()
+                 main.TSMIPreviewWhole.PerformClick()
 
-        Assert.Equal(MainLib.gSearchDB.GetTotalFilesNum().ToString, figures("Indexed files"))
-        Assert.Equal(MainLib.gSearchDB.GetDupeGroupCount().ToString, figures("Duplicate groups"))
-        Assert.Equal(7, settings.MaxConPerFile)
-        Assert.Equal(Not preview, settings.PreviewWholeGroup)
-        Assert.Equal(settings.PreviewWholeGroup, main.TSMIPreviewWhole.Checked)
-        settings.MaxConPerFile = connections
-        settings.PreviewWholeGroup = preview
-        settings.Save()
+                 Assert.Equal(MainLib.gSearchDB.GetTotalFilesNum().ToString, figures("Indexed files"))
+                 Assert.Equal(MainLib.gSearchDB.GetDupeGroupCount().ToString, figures("Duplicate groups"))
+                 Assert.Equal(7, settings.MaxConPerFile)
+                 Assert.Equal(Not preview, settings.PreviewWholeGroup)
+                 Assert.Equal(settings.PreviewWholeGroup, main.TSMIPreviewWhole.Checked)
+                 settings.MaxConPerFile = connections
+                 settings.PreviewWholeGroup = preview
+                 settings.Save()
+             End Sub)
     End Sub
 
     <Fact> Public Sub D13_HelpMenu_OpensHelpTopicLinksAndDialogs()
-        answer = Sub(d)
-                     If TypeOf d Is dlgUpgrade Then
-                         CType(d, dlgUpgrade).txtCode.Text = "ENT-0000-1111"
-                         CType(d, dlgUpgrade).btnUpgrade.PerformClick()
-                     End If
-                     d.Close()
-                 End Sub
-        main.ContentAndIndexToolStripMenuItem.PerformClick()
-        main.OnlineSupportForumToolStripMenuItem.PerformClick()
-        main.DalriZoWebSiteHttpDalriZonetToolStripMenuItem.PerformClick()
-        main.EmailDalriZocsCyriliocomToolStripMenuItem.PerformClick()
-        main.TipsToolStripMenuItem.PerformClick()
-        main.UpgradeToEnterpriseToolStripMenuItem.PerformClick()
-        main.AboutDalriZoToolStripMenuItem.PerformClick()
-        WaitFor(Function() seen.Contains("AboutForm"))
+        OnUI(Sub()
+                 answer = Sub(d)
+                              If TypeOf d Is dlgUpgrade Then
+                                  CType(d, dlgUpgrade).txtCode.Text = "ENT-0000-1111"
+                                  CType(d, dlgUpgrade).btnUpgrade.PerformClick()
+                              End If
+                              d.Close()
+                          End Sub
+                 main.ContentAndIndexToolStripMenuItem.PerformClick()
+                 main.OnlineSupportForumToolStripMenuItem.PerformClick()
+                 main.DalriZoWebSiteHttpDalriZonetToolStripMenuItem.PerformClick()
+                 main.EmailDalriZocsCyriliocomToolStripMenuItem.PerformClick()
+                 main.TipsToolStripMenuItem.PerformClick()
+                 main.UpgradeToEnterpriseToolStripMenuItem.PerformClick()
+                 main.AboutDalriZoToolStripMenuItem.PerformClick()
+                 WaitFor(Function() seen.Contains("AboutForm"))
 
-        Dim links() As String = Opened(4)
-        Dim page As String = Path.Combine(Application.StartupPath, "DalriZoHelp", "quickstart.htm")
-        Assert.Contains("Quick start", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DalriZoHelp", "quickstart.htm")))
-        Assert.Equal({DalriZo.My.Resources.IDR_EMAIL, DalriZo.My.Resources.IDR_HOMEPAGE, DalriZo.My.Resources.IDR_SUPPORT_FORUM, page}.OrderBy(Function(l) l), _
-                     links.Select(Function(l) l.Replace("mailto:", "").Replace("?subject=DalriZo feedback", "")).OrderBy(Function(l) l))
-        Assert.Equal({"frmTip", "dlgUpgrade", Msg.RG_Refused, "AboutForm"}, seen)
+                 Dim links() As String = Opened(4)
+                 Dim page As String = Path.Combine(Application.StartupPath, "DalriZoHelp", "quickstart.htm")
+                 Assert.Contains("Quick start", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DalriZoHelp", "quickstart.htm")))
+                 Assert.Equal({DalriZo.My.Resources.IDR_EMAIL, DalriZo.My.Resources.IDR_HOMEPAGE, DalriZo.My.Resources.IDR_SUPPORT_FORUM, page}.OrderBy(Function(l) l), _
+                              links.Select(Function(l) l.Replace("mailto:", "").Replace("?subject=DalriZo feedback", "")).OrderBy(Function(l) l))
+                 Assert.Equal({"frmTip", "dlgUpgrade", Msg.RG_Refused, "AboutForm"}, seen)
+             End Sub)
     End Sub
 
     <Fact> Public Sub D14_Register_IsRefused_EditionStaysFree_BuyPagesOpen()
-        answer = Sub(d)
-                     If TypeOf d Is RegForm Then
-                         CType(d, RegForm).txtName.Text = "Jane Doe"
-                         CType(d, RegForm).txtCode.Text = "AAAA-BBBB-CCCC-DDDD"
-                         CType(d, RegForm).btnRegister.PerformClick()
-                     End If
-                     d.Close()
-                 End Sub
-        main.RegisterToolStripMenuItem.PerformClick()
-        main.BuyNowToolStripMenuItem1.PerformClick()
-        main.GetDalriZoHomeFreeToolStripMenuItem.PerformClick()
+        OnUI(Sub()
+                 answer = Sub(d)
+                              If TypeOf d Is RegForm Then
+                                  CType(d, RegForm).txtName.Text = "Jane Doe"
+                                  CType(d, RegForm).txtCode.Text = "AAAA-BBBB-CCCC-DDDD"
+                                  CType(d, RegForm).btnRegister.PerformClick()
+                              End If
+                              d.Close()
+                          End Sub
+                 main.RegisterToolStripMenuItem.PerformClick()
+                 main.BuyNowToolStripMenuItem1.PerformClick()
+                 main.GetDalriZoHomeFreeToolStripMenuItem.PerformClick()
 
-        Assert.Equal({"RegForm", Msg.RG_Refused}, seen)
-        Assert.False(RegCodeHelper.isRegistered())
-        ' Nor does a name and code left in the registry.
-        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY)
-        key.SetValue("RegName", "Jane Doe")
-        key.SetValue("RegCode", "1234-5678-9ABC-DEF0")
-        Assert.False(RegCodeHelper.isRegistered())
-        key.DeleteValue("RegName")
-        key.DeleteValue("RegCode")
-        Assert.Equal(RegHelper.FinalEdition.Free, RegHelper.GetEdition())
-        Assert.True(main.BuyNowToolStripMenuItem.Available)
-        Assert.False(main.UpgradeToolStripMenuItem.Available)
-        Dim pages() As String = Opened(2)
-        Assert.Contains("http://www.vendor.example/buy.aspx", pages)
-        Assert.Contains(pages, Function(p) p.StartsWith("http://www.trialpay.com/"))
+                 Assert.Equal({"RegForm", Msg.RG_Refused}, seen)
+                 Assert.False(RegCodeHelper.isRegistered())
+                 ' Nor does a name and code left in the registry.
+                 Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY)
+                 key.SetValue("RegName", "Jane Doe")
+                 key.SetValue("RegCode", "1234-5678-9ABC-DEF0")
+                 Assert.False(RegCodeHelper.isRegistered())
+                 key.DeleteValue("RegName")
+                 key.DeleteValue("RegCode")
+                 Assert.Equal(RegHelper.FinalEdition.Free, RegHelper.GetEdition())
+                 Assert.True(main.BuyNowToolStripMenuItem.Available)
+                 Assert.False(main.UpgradeToolStripMenuItem.Available)
+                 Dim pages() As String = Opened(2)
+                 Assert.Contains("http://www.vendor.example/buy.aspx", pages)
+                 Assert.Contains(pages, Function(p) p.StartsWith("http://www.trialpay.com/"))
+             End Sub)
     End Sub
 
     ''' <summary>Quit and Exit end the process, so they run in the driver program DalriZoDriver.exe.</summary>
@@ -203,37 +213,39 @@ Public Class HelpTests
     End Function
 
     <Fact> Public Sub D16_Tray_RestoresWindow_SwitchesDownloadHandling_OffersItOnce()
-        Dim saved As Object = DownloadUI()
-        main.ShowInTaskbar = False
-        main.WindowState = FormWindowState.Minimized
-        main.Hide()
-        Dim click As Action(Of MouseButtons) = Sub(b) GetType(NotifyIcon).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main.DalriZoNotifier, {New MouseEventArgs(b, 1, 0, 0, 0)})
-        click(MouseButtons.Right)
-        Assert.False(main.Visible)
-        click(MouseButtons.Left)
-        Assert.True(main.Visible)
-        Assert.True(main.ShowInTaskbar)
-        Assert.Equal(FormWindowState.Normal, main.WindowState)
-        Dim settle As Date = Now.AddSeconds(2)
-        WaitFor(Function() Now > settle)
-        Assert.False(main.UpdateTimer.Enabled)
-        main.Hide()
-        main.OpToolStripMenuItem.PerformClick()
-        Assert.True(main.Visible)
+        OnUI(Sub()
+                 Dim saved As Object = DownloadUI()
+                 main.ShowInTaskbar = False
+                 main.WindowState = FormWindowState.Minimized
+                 main.Hide()
+                 Dim click As Action(Of MouseButtons) = Sub(b) GetType(NotifyIcon).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main.DalriZoNotifier, {New MouseEventArgs(b, 1, 0, 0, 0)})
+                 click(MouseButtons.Right)
+                 Assert.False(main.Visible)
+                 click(MouseButtons.Left)
+                 Assert.True(main.Visible)
+                 Assert.True(main.ShowInTaskbar)
+                 Assert.Equal(FormWindowState.Normal, main.WindowState)
+                 Dim settle As Date = Now.AddSeconds(2)
+                 WaitFor(Function() Now > settle)
+                 Assert.False(main.UpdateTimer.Enabled)
+                 main.Hide()
+                 main.OpToolStripMenuItem.PerformClick()
+                 Assert.True(main.Visible)
 
-        DownloadUI(DownloadOff)
-        WaitFor(Function() main.DownloadByDalriZoOnToolStripMenuItem.Text = Msg.NF_DownloadOFF.Trim)
-        main.DownloadByDalriZoOnToolStripMenuItem.PerformClick()
-        Assert.Equal(DownloadOn, DownloadUI())
-        Assert.Equal(Msg.NF_DownloadON.Trim, main.DownloadByDalriZoOnToolStripMenuItem.Text)
+                 DownloadUI(DownloadOff)
+                 WaitFor(Function() main.DownloadByDalriZoOnToolStripMenuItem.Text = Msg.NF_DownloadOFF.Trim)
+                 main.DownloadByDalriZoOnToolStripMenuItem.PerformClick()
+                 Assert.Equal(DownloadOn, DownloadUI())
+                 Assert.Equal(Msg.NF_DownloadON.Trim, main.DownloadByDalriZoOnToolStripMenuItem.Text)
 
-        DownloadUI(DownloadOff)
-        answer = Sub(d) d.DialogResult = DialogResult.Yes
-        main.CheckDefaultDownloadTimer.Enabled = True
-        WaitFor(Function() DownloadOn.Equals(DownloadUI()))
-        Assert.Equal({Msg.MS_CheckDefaultDownload}, seen)
-        Assert.False(main.CheckDefaultDownloadTimer.Enabled)
-        DownloadUI(If(saved, DownloadOff))
+                 DownloadUI(DownloadOff)
+                 answer = Sub(d) d.DialogResult = DialogResult.Yes
+                 main.CheckDefaultDownloadTimer.Enabled = True
+                 WaitFor(Function() DownloadOn.Equals(DownloadUI()))
+                 Assert.Equal({Msg.MS_CheckDefaultDownload}, seen)
+                 Assert.False(main.CheckDefaultDownloadTimer.Enabled)
+                 DownloadUI(If(saved, DownloadOff))
+             End Sub)
     End Sub
 
     ''' <summary>IE's DownloadUI value, through a key of its own (under Mono, closing one key of a
@@ -245,33 +257,37 @@ Public Class HelpTests
     End Function
 
     <Fact> Public Sub Update_NewerVersionIsOffered_EvenSilently_SameVersionIsUpToDate()
-        Dim mine As String = GetType(MainForm).Assembly.GetName().Version.ToString
-        File.WriteAllText(versions, "<versions><latest>9.1.0.0</latest></versions>")
-        main.CheckUpdate(True)
-        WaitFor(Function() seen.Count = 1)
-        File.WriteAllText(versions, "<versions><latest>" & mine & "</latest></versions>")
-        main.CheckUpdatesToolStripMenuItem.PerformClick()
-        WaitFor(Function() seen.Count = 2)
-        Assert.Equal({String.Format(Msg.UP_NewVersion, "9.1.0.0", mine), String.Format(Msg.UP_UpToDate, mine)}, seen)
+        OnUI(Sub()
+                 Dim mine As String = GetType(MainForm).Assembly.GetName().Version.ToString
+                 File.WriteAllText(versions, "<versions><latest>9.1.0.0</latest></versions>")
+                 main.CheckUpdate(True)
+                 WaitFor(Function() seen.Count = 1)
+                 File.WriteAllText(versions, "<versions><latest>" & mine & "</latest></versions>")
+                 main.CheckUpdatesToolStripMenuItem.PerformClick()
+                 WaitFor(Function() seen.Count = 2)
+                 Assert.Equal({String.Format(Msg.UP_NewVersion, "9.1.0.0", mine), String.Format(Msg.UP_UpToDate, mine)}, seen)
+             End Sub)
     End Sub
 
     <Fact> Public Sub Newsletter_OfferedOnceAtStart_StoredOnce()
-        Dim email As String = Guid.NewGuid.ToString("N") & "@example.org"
-        Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY).DeleteValue("SubscriptionOffered", False)
-        answer = Sub(d)
-                     If TypeOf d Is SubscriptionForm Then
-                         CType(d, SubscriptionForm).txtEmail.Text = email
-                         CType(d, SubscriptionForm).btnSubscribe.PerformClick()
-                     Else
-                         d.DialogResult = DialogResult.OK
-                     End If
-                 End Sub
-        main.TrySubcribe()
-        main.TrySubcribe()
-        main.SubcribeDalriZoToolStripMenuItem.PerformClick()
+        OnUI(Sub()
+                 Dim email As String = Guid.NewGuid.ToString("N") & "@example.org"
+                 Registry.CurrentUser.CreateSubKey(CRegCode.REG_KEY).DeleteValue("SubscriptionOffered", False)
+                 answer = Sub(d)
+                              If TypeOf d Is SubscriptionForm Then
+                                  CType(d, SubscriptionForm).txtEmail.Text = email
+                                  CType(d, SubscriptionForm).btnSubscribe.PerformClick()
+                              Else
+                                  d.DialogResult = DialogResult.OK
+                              End If
+                          End Sub
+                 main.TrySubcribe()
+                 main.TrySubcribe()
+                 main.SubcribeDalriZoToolStripMenuItem.PerformClick()
 
-        Assert.Equal({"SubscriptionForm", String.Format(Msg.SB_Subscribed, email), "SubscriptionForm", String.Format(Msg.SB_AlreadySubscribed, email)}, seen)
-        Assert.Equal(1, File.ReadAllText(StandInServer.NewsletterService.StoreFile).Split({email}, StringSplitOptions.None).Length - 1)
+                 Assert.Equal({"SubscriptionForm", String.Format(Msg.SB_Subscribed, email), "SubscriptionForm", String.Format(Msg.SB_AlreadySubscribed, email)}, seen)
+                 Assert.Equal(1, File.ReadAllText(StandInServer.NewsletterService.StoreFile).Split({email}, StringSplitOptions.None).Length - 1)
+             End Sub)
     End Sub
 
 End Class

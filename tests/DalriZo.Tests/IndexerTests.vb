@@ -160,40 +160,42 @@ Public Class IndexerPauseTests
 
     <Fact>
     Public Sub D3_TrayIndexerItemPausesAndResumesTheWorker()
-        ' One file waits for its hash; the hash phase then pauses 10 s after its batch.
-        Dim db As New IndexerDB(False)
-        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
-        File.WriteAllText(Path.Combine(folder, "a.doc"), "a")
-        db.AddIndexerFolderDirect(folder)
-        db.AddIndexerFile("a.doc", CLng(Query(db, "select FolderID from IndexerFolders where FolderPath=@p0", folder)), 1, Now)
-        db.UpdateIndexerFiles()
-        db.ExecuteQuery("update IndexerStatus set FolderScanStatus=1, FileScanStatus=1, ComputeNTFSStatus=1, ComputeHashStatus=0")
-        Using f As New MainForm
-            ' Its one-time download-manager offer would wait for an answer in the middle of the test.
-            f.CheckDefaultDownloadTimer.Enabled = False
-            f.Show()
-            Assert.True(Pump(Function() f.UpdateTimer.Enabled, 20))
-            f.UpdateTimer.Enabled = False
-            For Each guide As DlgGuidSetting In Application.OpenForms.OfType(Of DlgGuidSetting)().ToList()
-                guide.Dispose()
-            Next
-            f.DalriZoIndexerToolStripMenuItem.PerformClick()
-            Assert.True(f.BgWorkerIndexer.IsBusy)
-            Assert.True(Pump(Function() f.gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stRunning, 10))
-            f.DalriZoIndexerToolStripMenuItem.PerformClick()
-            Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30), "the worker did not pause")
-            Assert.Equal(IndexerEngine.enumIndexerStatus.stPausing, f.gIndexer.mIndexerStatus)
-            Assert.False(f.mIndexerCompleted)
+        OnUI(Sub()
+                 ' One file waits for its hash; the hash phase then pauses 10 s after its batch.
+                 Dim db As New IndexerDB(False)
+                 Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
+                 File.WriteAllText(Path.Combine(folder, "a.doc"), "a")
+                 db.AddIndexerFolderDirect(folder)
+                 db.AddIndexerFile("a.doc", CLng(Query(db, "select FolderID from IndexerFolders where FolderPath=@p0", folder)), 1, Now)
+                 db.UpdateIndexerFiles()
+                 db.ExecuteQuery("update IndexerStatus set FolderScanStatus=1, FileScanStatus=1, ComputeNTFSStatus=1, ComputeHashStatus=0")
+                 Using f As New MainForm
+                     ' Its one-time download-manager offer would wait for an answer in the middle of the test.
+                     f.CheckDefaultDownloadTimer.Enabled = False
+                     f.Show()
+                     Assert.True(Pump(Function() f.UpdateTimer.Enabled, 20))
+                     f.UpdateTimer.Enabled = False
+                     For Each guide As DlgGuidSetting In Application.OpenForms.OfType(Of DlgGuidSetting)().ToList()
+                         guide.Dispose()
+                     Next
+                     f.DalriZoIndexerToolStripMenuItem.PerformClick()
+                     Assert.True(f.BgWorkerIndexer.IsBusy)
+                     Assert.True(Pump(Function() f.gIndexer.mIndexerStatus = IndexerEngine.enumIndexerStatus.stRunning, 10))
+                     f.DalriZoIndexerToolStripMenuItem.PerformClick()
+                     Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30), "the worker did not pause")
+                     Assert.Equal(IndexerEngine.enumIndexerStatus.stPausing, f.gIndexer.mIndexerStatus)
+                     Assert.False(f.mIndexerCompleted)
 
-            f.DalriZoIndexerToolStripMenuItem.PerformClick()
-            Assert.True(f.BgWorkerIndexer.IsBusy)
-            Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30))
-            Assert.True(f.mIndexerCompleted)
-            Assert.Equal("0cc175b9c0f1b6a831c399e269772661", Query(db, "select Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath=@p0", folder))
-        End Using
-        Query(db, "delete from IndexerFiles where FolderID in (select FolderID from IndexerFolders where FolderPath=@p0)", folder)
-        Query(db, "delete from IndexerFolders where FolderPath=@p0", folder)
-        Directory.Delete(folder, True)
+                     f.DalriZoIndexerToolStripMenuItem.PerformClick()
+                     Assert.True(f.BgWorkerIndexer.IsBusy)
+                     Assert.True(Pump(Function() Not f.BgWorkerIndexer.IsBusy, 30))
+                     Assert.True(f.mIndexerCompleted)
+                     Assert.Equal("0cc175b9c0f1b6a831c399e269772661", Query(db, "select Hash from IndexerFiles f join IndexerFolders fo on f.FolderID=fo.FolderID where fo.FolderPath=@p0", folder))
+                 End Using
+                 Query(db, "delete from IndexerFiles where FolderID in (select FolderID from IndexerFolders where FolderPath=@p0)", folder)
+                 Query(db, "delete from IndexerFolders where FolderPath=@p0", folder)
+                 Directory.Delete(folder, True)
+             End Sub)
     End Sub
 
     <Fact>

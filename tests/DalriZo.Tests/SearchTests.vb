@@ -60,26 +60,22 @@ Public Class SearchTests
     ''' Runs the body on the UI thread, on a main window whose search side is joined (not shown).
     ''' </summary>
     Private Shared Sub RunUI(ByVal body As Action(Of MainForm))
-        Dim failure As Exception = Nothing
-        UI.Invoke(New MethodInvoker(Sub()
-                                         Dim previous As SynchronizationContext = SynchronizationContext.Current
-                                         Try
-                                             WindowsFormsSynchronizationContext.AutoInstall = False
-                                             SynchronizationContext.SetSynchronizationContext(New PumpContext)
-                                             Using f As New MainForm
-                                                 f.NotifyTimer.Enabled = False
-                                                 f.CheckDefaultDownloadTimer.Enabled = False
-                                                 f.InitSearchSide()
-                                                 body(f)
-                                             End Using
-                                         Catch ex As Exception
-                                             failure = ex
-                                         Finally
-                                             WindowsFormsSynchronizationContext.AutoInstall = True
-                                             SynchronizationContext.SetSynchronizationContext(previous)
-                                         End Try
-                                     End Sub))
-        If failure IsNot Nothing Then Throw New Exception(failure.ToString)
+        OnUI(Sub()
+                 Dim previous As SynchronizationContext = SynchronizationContext.Current
+                 Try
+                     WindowsFormsSynchronizationContext.AutoInstall = False
+                     SynchronizationContext.SetSynchronizationContext(New PumpContext)
+                     Using f As New MainForm
+                         f.NotifyTimer.Enabled = False
+                         f.CheckDefaultDownloadTimer.Enabled = False
+                         f.InitSearchSide()
+                         body(f)
+                     End Using
+                 Finally
+                     WindowsFormsSynchronizationContext.AutoInstall = True
+                     SynchronizationContext.SetSynchronizationContext(previous)
+                 End Try
+             End Sub)
     End Sub
 
     Private Shared Function Panel(ByVal parent As Control) As SearchPanel

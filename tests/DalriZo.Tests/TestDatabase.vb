@@ -33,6 +33,23 @@ Module TestDatabase
         Return mUI
     End Function
 
+    ''' <summary>
+    ''' Runs a test's forms on that UI thread, so that they and the completions posted to it live on
+    ''' one thread, as in the program (Mono's X11 driver crashes when two threads make and paint
+    ''' windows at once); a failure is thrown again on the test's thread.
+    ''' </summary>
+    Sub OnUI(ByVal body As Action)
+        Dim failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+        UI.Invoke(New MethodInvoker(Sub()
+                                         Try
+                                             body()
+                                         Catch ex As Exception
+                                             failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+                                         End Try
+                                     End Sub))
+        If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
     Sub Prepare(Optional ByVal overwrite As Boolean = False)
         UI()
         Dim vendorFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Reasonable Software House Ltd", "DalriZo 2011")
