@@ -47,13 +47,13 @@ Public Class DownloadTests
                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                      f.Dispose()
                  Next
-                 web.Close()
-                 soap.Stop()
-                 Try
-                     Directory.Delete(folder, True)
-                 Catch ex As IOException
-                 End Try
              End Sub)
+        web.Close()
+        soap.Stop()
+        Try
+            Directory.Delete(folder, True)
+        Catch ex As IOException
+        End Try
     End Sub
 
     <Fact> Public Sub D18_AddDownloadUrl_OpensPreDownloadDialog_WhichAsksTheSize()
