@@ -39,19 +39,19 @@ namespace HistogramHelper
             return this.nextClusterId - 1;
         }
 
-        private void ExpandCluster(int clutserIndex, System.ComponentModel.BackgroundWorker worker)
+        private void ExpandCluster(int pointIndex, System.ComponentModel.BackgroundWorker worker)
         {
-            List<int> similarHists = this.GetAllSimilarHistogramIndices(clutserIndex);
+            List<int> similarHists = this.GetAllSimilarHistogramIndices(pointIndex);
 
             // The point itself is excluded from the list, hence minPoints - 1; with the default of
             // 2, a single similar neighbour is enough.
             if (similarHists.Count < this.minPoints - 1)
             {
-                histograms[clutserIndex].ClId = NOISE;
+                histograms[pointIndex].ClId = NOISE;
                 return;
             }
 
-            histograms[clutserIndex].ClId = nextClusterId;
+            histograms[pointIndex].ClId = nextClusterId;
 
             for (int i = 0; i < similarHists.Count; i++)
             {
@@ -88,7 +88,7 @@ namespace HistogramHelper
                 }
 
             }
-            similarHists.Add(clutserIndex);
+            similarHists.Add(pointIndex);
             nextClusterId++;
 
         }
