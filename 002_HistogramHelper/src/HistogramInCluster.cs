@@ -11,7 +11,7 @@ namespace HistogramHelper
         /// Levels kept per colour channel; the histogram has LEVELS^3 bins.
         /// </summary>
         private const int LEVELS = 4;
-        private const int FULL_SIMILARITY = 100000;
+        internal const int FULL_SIMILARITY = 100000;
         public readonly string path;
         private double[] histogram = new double[LEVELS * LEVELS * LEVELS];
 

@@ -105,7 +105,7 @@ namespace HistogramHelper
                 {
                     similarHists.Add(i);
                 }
-                else if (i != p && !histograms[i].IsSimilarityLessThan(histograms[p], this.minSimilarity * 100000))
+                else if (i != p && !histograms[i].IsSimilarityLessThan(histograms[p], this.minSimilarity * HistogramInCluster.FULL_SIMILARITY))
                 {
                     similarHists.Add(i);
                 }
