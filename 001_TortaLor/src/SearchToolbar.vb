@@ -156,10 +156,10 @@ Partial Public Class SearchToolbar
     Public Sub GoHomeWebsite()
         Try
             Dim weburi As String = "http://toolbar.example/search.aspx"
-            Dim flag As Object = Nothing
+            Dim none As Object = Nothing
             ' Navigate opens in the browser window hosting the band. The optional arguments are
             ' passed as Nothing.
-            Explorer.Navigate(weburi, flag, flag, flag, flag)
+            Explorer.Navigate(weburi, none, none, none, none)
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
         End Try
@@ -174,8 +174,8 @@ Partial Public Class SearchToolbar
             ' query.
             If url.Length > 0 Then
                 Dim weburi As String = "http://toolbar.example/searchAuto.aspx?q=" & url
-                Dim flag As Object = Nothing
-                Explorer.Navigate(weburi, flag, flag, flag, flag)
+                Dim none As Object = Nothing
+                Explorer.Navigate(weburi, none, none, none, none)
             Else
                 GoHomeWebsite()
             End If
@@ -435,8 +435,8 @@ Partial Public Class SearchToolbar
     Private Sub LogoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoButton.Click
         Try
             Dim weburi As String = "http://www.example/"
-            Dim flag As Object = Nothing
-            Explorer.Navigate(weburi, flag, flag, flag, flag)
+            Dim none As Object = Nothing
+            Explorer.Navigate(weburi, none, none, none, none)
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
         End Try
