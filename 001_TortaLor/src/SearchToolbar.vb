@@ -258,7 +258,6 @@ Partial Public Class SearchToolbar
             Dim historyDoc As New XmlDocument
             historyDoc.XmlResolver = Nothing
             historyDoc.Load(historyXmlPath)
-            historyDoc.Load(historyXmlPath)
 
             'get history
             Dim historyNode As XmlNode = historyDoc.SelectSingleNode("history")
