@@ -211,16 +211,16 @@ Public Class IndexerEngine
                 Thread.Sleep(500)
                 Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                 Dim fInfo As New FileInfo(e.FullPath)
-                Dim FileNTFSLinks, FileNTFSIndex As Long
-                Dim NTFSVolumeSerNum As Integer
-                Dim NTFSFinndNum As Integer
-                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
-                ' Packs two values into one Long: FileNTFSLinks in the high 32 bits plus
-                ' FileNTFSIndex. For example, links 1 and index 5 give 4294967296 + 5 =
+                Dim nIndexHigh, nIndexLow As Long
+                Dim nNumOfLinks As Integer
+                Dim nDriveSN As Integer
+                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                ' Packs two values into one Long: nIndexHigh in the high 32 bits plus
+                ' nIndexLow. For example, high part 1 and low part 5 give 4294967296 + 5 =
                 ' 4294967301. The same packing is used in every handler and in
                 ' ComputeIndexerNTFSIndexes.
-                Dim iNTFSIndex As Long = (FileNTFSLinks << 32) + FileNTFSIndex
-                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, NTFSVolumeSerNum, NTFSFinndNum, iNTFSIndex, 0, 0)
+                Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
+                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
             End If
 
 
@@ -268,23 +268,23 @@ Public Class IndexerEngine
                 Thread.Sleep(500)
                 Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                 Dim fInfo As New FileInfo(e.FullPath)
-                Dim FileNTFSLinks, FileNTFSIndex As Long
-                Dim NTFSVolumeSerNum As Integer
-                Dim NTFSFinndNum As Integer
-                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
-                Dim iNTFSIndex As Long = (FileNTFSLinks << 32) + FileNTFSIndex
+                Dim nIndexHigh, nIndexLow As Long
+                Dim nNumOfLinks As Integer
+                Dim nDriveSN As Integer
+                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
 
-                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, NTFSVolumeSerNum, NTFSFinndNum, iNTFSIndex, 0, 0)
+                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
             Else
                 Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                 Dim fInfo As New FileInfo(e.FullPath)
                 Dim iFolderId As Long
-                Dim FileNTFSLinks, FileNTFSIndex As Long
-                Dim NTFSVolumeSerNum As Integer
-                Dim NTFSFinndNum As Integer
-                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
-                Dim iNTFSIndex As Long = (FileNTFSLinks << 32) + FileNTFSIndex
-                mIndexerDB.AddIndexerFileHashDirect(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, NTFSVolumeSerNum, NTFSFinndNum, iNTFSIndex, FileNTFSLinks, FileNTFSIndex)
+                Dim nIndexHigh, nIndexLow As Long
+                Dim nNumOfLinks As Integer
+                Dim nDriveSN As Integer
+                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
+                mIndexerDB.AddIndexerFileHashDirect(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
             End If
 
         Catch ex As UnauthorizedAccessException
@@ -375,33 +375,33 @@ Public Class IndexerEngine
                 Thread.Sleep(500)
                 Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                 Dim fInfo As New FileInfo(e.FullPath)
-                Dim FileNTFSLinks, FileNTFSIndex As Long
-                Dim NTFSVolumeSerNum As Integer
-                Dim NTFSFinndNum As Integer
-                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
-                Dim iNTFSIndex As Long = (FileNTFSLinks << 32) + FileNTFSIndex
-                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, NTFSVolumeSerNum, NTFSFinndNum, iNTFSIndex, FileNTFSLinks, FileNTFSIndex)
+                Dim nIndexHigh, nIndexLow As Long
+                Dim nNumOfLinks As Integer
+                Dim nDriveSN As Integer
+                NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
+                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
             Else
                 If mIndexerDB.IsIndexerFileExist(e.OldFullPath) = True Then
                     ' Waits 50 ms before hashing the renamed file.
                     Thread.Sleep(50)
                     Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                     Dim fInfo As New FileInfo(e.FullPath)
-                    Dim FileNTFSLinks, FileNTFSIndex As Long
-                    Dim NTFSVolumeSerNum As Integer
-                    Dim NTFSFinndNum As Integer
-                    NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
-                    Dim iNTFSIndex As Long = (FileNTFSLinks << 32) + FileNTFSIndex
-                    mIndexerDB.UpdateIndexerFileHashDirect3(e.OldFullPath, e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, NTFSVolumeSerNum, NTFSFinndNum, iNTFSIndex, FileNTFSLinks, FileNTFSIndex)
+                    Dim nIndexHigh, nIndexLow As Long
+                    Dim nNumOfLinks As Integer
+                    Dim nDriveSN As Integer
+                    NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                    Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
+                    mIndexerDB.UpdateIndexerFileHashDirect3(e.OldFullPath, e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
                 Else
                     Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                     Dim fInfo As New FileInfo(e.FullPath)
-                    Dim FileNTFSLinks, FileNTFSIndex As Long
-                    Dim NTFSVolumeSerNum As Integer
-                    Dim NTFSFinndNum As Integer
-                    NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
-                    Dim iNTFSIndex As Long = (FileNTFSLinks << 32) + FileNTFSIndex
-                    mIndexerDB.AddIndexerFileHashDirect(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, NTFSVolumeSerNum, NTFSFinndNum, iNTFSIndex, FileNTFSLinks, FileNTFSIndex)
+                    Dim nIndexHigh, nIndexLow As Long
+                    Dim nNumOfLinks As Integer
+                    Dim nDriveSN As Integer
+                    NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                    Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
+                    mIndexerDB.AddIndexerFileHashDirect(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
                 End If
             End If
         Catch ex As UnauthorizedAccessException
@@ -654,19 +654,19 @@ Public Class IndexerEngine
                     sFolderPath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
                     Dim fInfo As New FileInfo(sFolderPath)
                     Dim oNTFS As Object = NTFSFileHelper.IsNTFS(sFolderPath)
-                    Dim FileNTFSLinks, FileNTFSIndex As Long
-                    Dim NTFSVolumeSerNum As Integer
-                    Dim NTFSFinndNum As Integer
+                    Dim nIndexHigh, nIndexLow As Long
+                    Dim nNumOfLinks As Integer
+                    Dim nDriveSN As Integer
                     Dim bFileNTFS As Boolean = False
                     ' When IsNTFS is false, the four output values keep their default 0, so zero
                     ' ids and a packed value of 0 are stored for that row.
                     If CBool(oNTFS) Then
-                        NTFSFileHelper.GetIndexerFileUniqueIndex(sFolderPath, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
+                        NTFSFileHelper.GetIndexerFileUniqueIndex(sFolderPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
 
                     End If
 
-                    Dim iLinks As Long = (FileNTFSLinks << 32) + FileNTFSIndex
-                    mIndexerDB.UpdateIndexerNTFSIndex(lFileID, iLinks, FileNTFSLinks, FileNTFSIndex, NTFSVolumeSerNum, NTFSFinndNum)
+                    Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
+                    mIndexerDB.UpdateIndexerNTFSIndex(lFileID, iNTFSIndex, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
 
                     lComputedFiles += 1
                     Dim i1 As Integer
