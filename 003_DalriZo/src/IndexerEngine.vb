@@ -177,8 +177,8 @@ Public Class IndexerEngine
         Try
             ' Gives the parent folder, for example "c:\data\a.txt" becomes "c:\data". It is both
             ' the input to the exclusion test and the folder row added below when missing.
-            Dim sIndexerExclFolders As String = GetFileFolder(e.FullPath)
-            If Me.IndexerPathContain(mIndexerExclFolders, sIndexerExclFolders) = True Then
+            Dim sFileFolder As String = GetFileFolder(e.FullPath)
+            If Me.IndexerPathContain(mIndexerExclFolders, sFileFolder) = True Then
                 Exit Sub
             End If
             Dim fAttr As New FileInfo(e.FullPath)
@@ -203,8 +203,8 @@ Public Class IndexerEngine
             End If
             ' Folder rows keep the path's case, the same form IndexerDirSearch writes; the
             ' existence test ignores case.
-            If mIndexerDB.IsIndexerFolderExist(sIndexerExclFolders) = False Then
-                mIndexerDB.AddIndexerFolderDirect(sIndexerExclFolders)
+            If mIndexerDB.IsIndexerFolderExist(sFileFolder) = False Then
+                mIndexerDB.AddIndexerFolderDirect(sFileFolder)
             End If
             If mIndexerDB.IsIndexerFileExist(e.FullPath) = True Then
                 ' Waits half a second before the file is opened for hashing.
@@ -240,8 +240,8 @@ Public Class IndexerEngine
     ''' </summary>
     Private Sub OnCreatedEvent(ByVal [source] As Object, ByVal e As FileSystemEventArgs)
         Try
-            Dim sIndexerExclFolders As String = GetFileFolder(e.FullPath)
-            If Me.IndexerPathContain(mIndexerExclFolders, sIndexerExclFolders) = True Then
+            Dim sFileFolder As String = GetFileFolder(e.FullPath)
+            If Me.IndexerPathContain(mIndexerExclFolders, sFileFolder) = True Then
                 Exit Sub
             End If
             Dim fAttr As New FileInfo(e.FullPath)
@@ -261,8 +261,8 @@ Public Class IndexerEngine
             If IsRecycleFile(e.FullPath) = True Then
                 Exit Sub
             End If
-            If mIndexerDB.IsIndexerFolderExist(sIndexerExclFolders) = False Then
-                mIndexerDB.AddIndexerFolderDirect(sIndexerExclFolders)
+            If mIndexerDB.IsIndexerFolderExist(sFileFolder) = False Then
+                mIndexerDB.AddIndexerFolderDirect(sFileFolder)
             End If
             If mIndexerDB.IsIndexerFileExist(e.FullPath) = True Then
                 Thread.Sleep(500)
@@ -304,8 +304,8 @@ Public Class IndexerEngine
     ''' </summary>
     Private Sub OnDeletedEvent(ByVal [source] As Object, ByVal e As FileSystemEventArgs)
         Try
-            Dim sIndexerExclFolders As String = GetFileFolder(e.FullPath)
-            If Me.IndexerPathContain(mIndexerExclFolders, sIndexerExclFolders) = True Then
+            Dim sFileFolder As String = GetFileFolder(e.FullPath)
+            If Me.IndexerPathContain(mIndexerExclFolders, sFileFolder) = True Then
                 Exit Sub
             End If
             Dim fAttr As New FileInfo(e.FullPath)
@@ -345,8 +345,8 @@ Public Class IndexerEngine
     ''' </summary>
     Private Sub OnRenamedEvent(ByVal [source] As Object, ByVal e As RenamedEventArgs)
         Try
-            Dim sIndexerExclFolders As String = GetFileFolder(e.FullPath)
-            If Me.IndexerPathContain(mIndexerExclFolders, sIndexerExclFolders) = True Then
+            Dim sFileFolder As String = GetFileFolder(e.FullPath)
+            If Me.IndexerPathContain(mIndexerExclFolders, sFileFolder) = True Then
                 Exit Sub
             End If
             Dim fAttr As New FileInfo(e.FullPath)
@@ -648,12 +648,12 @@ Public Class IndexerEngine
                     Dim lFileID As Long = CType(row("fileID"), Long)
                     Dim sFileName As String = CType(row("fileName"), String)
                     Dim soFolderPath As Object = row("folderPath")
-                    Dim sFolderPath As String
+                    Dim sFilePath As String
                     ' Rebuilds the full path, for example "c:\data" and "a.txt" give
                     ' "c:\data\a.txt" (with "/" under Mono).
-                    sFolderPath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
-                    Dim fInfo As New FileInfo(sFolderPath)
-                    Dim oNTFS As Object = NTFSFileHelper.IsNTFS(sFolderPath)
+                    sFilePath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
+                    Dim fInfo As New FileInfo(sFilePath)
+                    Dim oNTFS As Object = NTFSFileHelper.IsNTFS(sFilePath)
                     Dim nIndexHigh, nIndexLow As Long
                     Dim nNumOfLinks As Integer
                     Dim nDriveSN As Integer
@@ -661,7 +661,7 @@ Public Class IndexerEngine
                     ' When IsNTFS is false, the four output values keep their default 0, so zero
                     ' ids and a packed value of 0 are stored for that row.
                     If CBool(oNTFS) Then
-                        NTFSFileHelper.GetIndexerFileUniqueIndex(sFolderPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
+                        NTFSFileHelper.GetIndexerFileUniqueIndex(sFilePath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
 
                     End If
 
@@ -727,9 +727,9 @@ Public Class IndexerEngine
                         Dim lFileID As Long = CType(row("fileID"), Long)
                         Dim sFileName As String = CType(row("fileName"), String)
                         Dim soFolderPath As Object = row("folderPath")
-                        Dim sFolderPath As String
-                        sFolderPath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
-                        Dim sFileHash As String = mIndexerDB.ComputeHash(sFolderPath)
+                        Dim sFilePath As String
+                        sFilePath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
+                        Dim sFileHash As String = mIndexerDB.ComputeHash(sFilePath)
                         mIndexerDB.UpdateIndexerFileHash(lFileID, sFileHash, 1)
                         lComputedFiles += 1
                         ' The percentage is capped at 99 until the count exactly equals the total,
