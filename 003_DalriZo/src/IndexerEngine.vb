@@ -66,7 +66,6 @@ Public Class IndexerEngine
     Public Sub InitIndexerExcludeFolders()
         Try
             Dim ProgramFilesFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
-            Dim sDrv As String = ProgramFilesFolder.Substring(0, Math.Max(ProgramFilesFolder.IndexOf("\"), 0)).Trim.ToLower
             Dim WinSysPath As String
             Dim ProgramFilesFolder2 As String
             If ProgramFilesFolder.Contains("86") Then
@@ -428,8 +427,7 @@ Public Class IndexerEngine
     ''' </summary>
     Public Function StartIndexerScan(ByVal worker As BackgroundWorker)
         Try
-            Dim lRetVal, i As Long
-            Dim sSql, sSqlAlter, sSqlCmpress As String
+            Dim sSql, sSqlAlter As String
             sSql = ""
             sSqlAlter = ""
             InitIndexerExcludeFolders()
@@ -474,8 +472,6 @@ Public Class IndexerEngine
             If mIndexerDB.GetIndexerProgress(SearchEngine.enumIndexerStatusType.ComputeHashStatus) = False And worker.CancellationPending = False Then
                 ComputeIndexerFilesHashes(worker)
             End If
-            Dim itotlaNum As DateTime = DateTime.Now
-            Dim ptotaltime As Object = (DateTime.Now - itotlaNum)
             ' Set only after all four phase calls have returned and the scan was not cancelled.
             mIndexerComplete = (worker.CancellationPending = False)
         Catch ex As UnauthorizedAccessException
@@ -499,7 +495,6 @@ Public Class IndexerEngine
             ' Reports a fixed value of 10 with a resource message; the number does not track this
             ' phase's progress.
             worker.ReportProgress(10, My.Resources.DialogMessage.LB_ScanIndexerFolders)
-            Dim startTime As Object = DateTime.Now
             For Each d As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
                 If d.DriveType = IO.DriveType.Fixed Then
                     ' Drive roots are passed as named, such as "C:\". IsHiddenFolder never treats a
@@ -512,10 +507,6 @@ Public Class IndexerEngine
             Next
             mIndexerDB.UpdateIndexerFolders()
             mIndexerDB.UpdateIndexerProgress(SearchEngine.enumIndexerStatusType.ScanFoldersStatus, True)
-            Dim sSqlTBC As Object = "Select count(*) from indexerFolders"
-            Dim lFolderNum As Object = Convert.ToInt64(mIndexerDB.ExecuteScalar(sSqlTBC))
-            Dim endTime As Object = DateTime.Now
-            Dim totaltime As Object = (endTime - startTime).TotalSeconds
         Catch ex As UnauthorizedAccessException
         Catch ex As FileNotFoundException
         Catch ex As DirectoryNotFoundException
@@ -567,11 +558,9 @@ Public Class IndexerEngine
     Public Sub ScanIndexerFiles(ByVal worker As BackgroundWorker)
         Try
             worker.ReportProgress(10, My.Resources.DialogMessage.LB_ScanIndexerFiles)
-            Dim startTime1 As Object = DateTime.Now
             Dim pFoldersTable As DataTable = mIndexerDB.GetIndexerFolders()
 
             Dim lFolderID As Long = 0
-            Dim ltotlaNum1 As Object = mIndexerDB.GetTotalFoldersNum()
             For i As Integer = 0 To pFoldersTable.Rows.Count - 1
                 Dim row As DataRow = pFoldersTable.Rows(i)
                 Dim sFullPath As String = CType(row("FolderPath"), String)
@@ -582,8 +571,7 @@ Public Class IndexerEngine
                     For Each f As String In Directory.GetFiles(sFullPath.ToString)
                         Try
                             Dim fInfo As New FileInfo(f)
-                            Dim fAttr As New FileInfo(f)
-                            If (fAttr.Attributes And FileAttributes.Hidden) = FileAttributes.Hidden Then
+                            If (fInfo.Attributes And FileAttributes.Hidden) = FileAttributes.Hidden Then
                                 Continue For
                             End If
                             ' The name is stored trimmed, in its own case. Later phases rebuild
@@ -612,11 +600,6 @@ Public Class IndexerEngine
             Next
             mIndexerDB.UpdateIndexerFiles()
             mIndexerDB.UpdateIndexerProgress(SearchEngine.enumIndexerStatusType.ScanFilesStatus, True)
-            Dim sSqlTBC1 As Object = "Select count(*) from indexerFiles"
-
-            Dim lFileNum As Object = Convert.ToInt64(mIndexerDB.ExecuteScalar(sSqlTBC1))
-            Dim endTime1 As Object = DateTime.Now
-            Dim totaltime1 As Object = (endTime1 - startTime1).TotalSeconds
 
         Catch ex As UnauthorizedAccessException
         Catch ex As FileNotFoundException
@@ -638,7 +621,6 @@ Public Class IndexerEngine
             Dim lComputedFiles As Long = mIndexerDB.ComputedTotalFilesNum2
 
 
-            Dim startTime As Object = DateTime.Now
             Dim pIndexerFilesTable As DataTable = mIndexerDB.GetThousandIndexerFiles()
             While pIndexerFilesTable.Rows.Count > 0
 
@@ -653,14 +635,12 @@ Public Class IndexerEngine
                     ' "c:\data\a.txt" (with "/" under Mono).
                     sFilePath = soFolderPath.trim.ToString & Path.DirectorySeparatorChar & sFileName.Trim.ToString
                     Dim fInfo As New FileInfo(sFilePath)
-                    Dim oNTFS As Object = NTFSFileHelper.IsNTFS(sFilePath)
                     Dim nIndexHigh, nIndexLow As Long
                     Dim nNumOfLinks As Integer
                     Dim nDriveSN As Integer
-                    Dim bFileNTFS As Boolean = False
                     ' When IsNTFS is false, the four output values keep their default 0, so zero
                     ' ids and a packed value of 0 are stored for that row.
-                    If CBool(oNTFS) Then
+                    If NTFSFileHelper.IsNTFS(sFilePath) Then
                         NTFSFileHelper.GetIndexerFileUniqueIndex(sFilePath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
 
                     End If
@@ -669,18 +649,18 @@ Public Class IndexerEngine
                     mIndexerDB.UpdateIndexerNTFSIndex(lFileID, iNTFSIndex, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
 
                     lComputedFiles += 1
-                    Dim i1 As Integer
+                    Dim iPercent As Integer
                     ' Dividing Long by Long gives a Double in VB, so nothing is truncated before
                     ' CInt rounds. For example, 250 of 1000 gives 25 and 2 of 3 gives 66.67, which
                     ' becomes 67. A count at or past the total shows 100.
                     If lComputedFiles < lTotalFiles Then
-                        i1 = CInt((lComputedFiles / lTotalFiles) * 100)
+                        iPercent = CInt((lComputedFiles / lTotalFiles) * 100)
                     End If
                     If lComputedFiles >= lTotalFiles Then
-                        i1 = 100
+                        iPercent = 100
                     End If
 
-                    worker.ReportProgress(10, String.Format(My.Resources.DialogMessage.LB_ComputeIndexerNTFSIndexes, lComputedFiles, i1))
+                    worker.ReportProgress(10, String.Format(My.Resources.DialogMessage.LB_ComputeIndexerNTFSIndexes, lComputedFiles, iPercent))
                     If worker.CancellationPending = True Then
                         Return
                     End If
@@ -693,11 +673,6 @@ Public Class IndexerEngine
             End While
 
             mIndexerDB.UpdateIndexerProgress(SearchEngine.enumIndexerStatusType.ComputeNTFSStatus, True)
-            Dim sSqlTBC As Object = "Select count(*) from indexerFiles"
-
-            Dim lFileNum As Object = Convert.ToInt64(mIndexerDB.ExecuteScalar(sSqlTBC))
-            Dim endTime As Object = DateTime.Now
-            Dim totaltime As Object = (endTime - startTime).TotalSeconds
         Catch ex As UnauthorizedAccessException
         Catch ex As FileNotFoundException
         Catch ex As DirectoryNotFoundException
@@ -735,14 +710,14 @@ Public Class IndexerEngine
                         ' The percentage is capped at 99 until the count exactly equals the total,
                         ' so 100 appears only for the last file. For example, 999 of 1000 gives
                         ' 99.9, CInt rounds it to 100 and the cap lowers it to 99.
-                        Dim i1 As Integer = CInt((lComputedFiles / lTotalFiles) * 100)
-                        If i1 > 99 Then
-                            i1 = 99
+                        Dim iPercent As Integer = CInt((lComputedFiles / lTotalFiles) * 100)
+                        If iPercent > 99 Then
+                            iPercent = 99
                         End If
                         If lComputedFiles = lTotalFiles Then
-                            i1 = 100
+                            iPercent = 100
                         End If
-                        worker.ReportProgress(10, String.Format(My.Resources.DialogMessage.LB_ComputeIndexerFilesHashes, lComputedFiles, i1))
+                        worker.ReportProgress(10, String.Format(My.Resources.DialogMessage.LB_ComputeIndexerFilesHashes, lComputedFiles, iPercent))
                         If worker.CancellationPending = True Then
                             ' Cancelling returns without the batch update and without the
                             ' completion flag, so the next StartIndexerScan runs this phase again.
