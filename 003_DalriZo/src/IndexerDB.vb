@@ -97,8 +97,7 @@ Public Class IndexerDB
     Public Function ConnectObj() As SqlCeConnection
         Try
             Dim myConn As SqlCeConnection
-            Dim myStr As String = ConnString
-            myConn = New SqlCeConnection(myStr)
+            myConn = New SqlCeConnection(ConnString)
             myConn.Open()
             Return myConn
         Catch ex As Exception
@@ -321,9 +320,7 @@ Public Class IndexerDB
     ''' before Init runs.
     ''' </summary>
     Public Sub New(Optional ByVal ClearPreviousDB As Boolean = False)
-        Dim _DBPath As String
-        _DBPath = DBPath
-        NewProc(_DBPath, ClearPreviousDB)
+        NewProc(DBPath, ClearPreviousDB)
         IsDirty = False
     End Sub
 
@@ -371,29 +368,29 @@ Public Class IndexerDB
     ''' </summary>
     Private Sub NewProc(ByVal _DBPath As String, Optional ByVal ClearPreviousDB As Boolean = False)
         'I'm not sure if C:\DocumentsAndSettings doen't exist so gotta check
-        Dim qq As Microsoft.VisualBasic.MyServices.FileSystemProxy
+        Dim fileSystem As Microsoft.VisualBasic.MyServices.FileSystemProxy
 
         Dim mypath As String
-        qq = My.Computer.FileSystem
-        If Not qq.DirectoryExists(_DBPath) Then
-            _DBPath = qq.SpecialDirectories.Temp
+        fileSystem = My.Computer.FileSystem
+        If Not fileSystem.DirectoryExists(_DBPath) Then
+            _DBPath = fileSystem.SpecialDirectories.Temp
             ' Also changes the shared DBPath. Later parameterless instances and RecopyDBFile then
             ' use the temp folder as well.
             DBPath = _DBPath
         End If
-        qq = Nothing
+        fileSystem = Nothing
         mypath = IO.Path.Combine(_DBPath, DBName)
         ' Points at the same file as mypath. Every connection from ConnectObj goes to this file.
         ConnString = "Data Source=" + _DBPath + "\" + DBName + ";Max Database Size = 3072"
-        qq = My.Computer.FileSystem
+        fileSystem = My.Computer.FileSystem
 
 
         ' The copy overwrites the file, so ClearPreviousDB discards all indexed data. An existing
         ' file is otherwise kept as it is.
-        If Not qq.FileExists(mypath) OrElse ClearPreviousDB Then
-            qq.CopyFile(IO.Path.Combine(Application.StartupPath, DBName), mypath, True)
+        If Not fileSystem.FileExists(mypath) OrElse ClearPreviousDB Then
+            fileSystem.CopyFile(IO.Path.Combine(Application.StartupPath, DBName), mypath, True)
         End If
-        qq = Nothing
+        fileSystem = Nothing
         Init()
     End Sub
 
@@ -408,7 +405,7 @@ Public Class IndexerDB
     ''' closed again before the Max(FolderId) query, because that query calls Open unconditionally.
     ''' </summary>
     Public Sub Init()
-        Dim t As Object
+        Dim maxFileId As Object
         Try
             ' Clearing first lets Init run again on the same FilesDS without the previous run's
             ' tables clashing with the new schemas.
@@ -550,7 +547,7 @@ Public Class IndexerDB
             'failure before executing any action & handle it accordingly.
             If Conn1.State <> ConnectionState.Open Then Conn1.Open()
             'Use ".ExecuteScalar()" (you are after a specific scalar value):
-            t = myCmd.ExecuteScalar
+            maxFileId = myCmd.ExecuteScalar
             ' Closing here matters, because the Folders block below calls Conn1.Open without
             ' checking, and Open on an open connection throws.
             Conn1.Close()
@@ -567,11 +564,11 @@ Public Class IndexerDB
             '(I'm using the local variable to do that as per the example from MS
             'but I thing it's redundant as you can access the value using the
             'DataSet itself, same way the Primary Key has been made):
-            Dim z As Long
-            ' On an empty Files table, Max returns DBNull and z stays 0, so the seed is 1. If the
-            ' highest FileId is 41, the seed is 42.
-            If Not IsDBNull(t) Then z = t
-            FilesDS.Tables("Files").Columns("FileId").AutoIncrementSeed = z + 1
+            Dim lastFileId As Long
+            ' On an empty Files table, Max returns DBNull and lastFileId stays 0, so the seed is 1.
+            ' If the highest FileId is 41, the seed is 42.
+            If Not IsDBNull(maxFileId) Then lastFileId = maxFileId
+            FilesDS.Tables("Files").Columns("FileId").AutoIncrementSeed = lastFileId + 1
             'And finally for the Files Table, we also need to set a combination
             '"Primary Key" field which in our case is FileName and FolderID:
             Dim PK(1) As DataColumn
@@ -817,15 +814,15 @@ Public Class IndexerDB
             Dim adapter As New SqlCeDataAdapter(Sql, myConn)
             Dim ds As New DataSet
             adapter.Fill(ds)
-            Dim CardsDS As DataSet = Me.GetResultDataSet
-            Dim sqlHash As Security.Cryptography.MD5CryptoServiceProvider
+            Dim resultDS As DataSet = Me.GetResultDataSet
+            Dim md5 As Security.Cryptography.MD5CryptoServiceProvider
             Dim MyFileStream As System.IO.FileStream
-            sqlHash = New Security.Cryptography.MD5CryptoServiceProvider()
+            md5 = New Security.Cryptography.MD5CryptoServiceProvider()
 
-            For Each CardsDR As DataRow In CardsDS.Tables(0).Rows
-                If CardsDR("SourceType") = SearchEngine.enumSourceType.FileSystem Then
+            For Each resultDR As DataRow In resultDS.Tables(0).Rows
+                If resultDR("SourceType") = SearchEngine.enumSourceType.FileSystem Then
                     Dim fullpath As String
-                    fullpath = CardsDR("FolderPath") & "\" & CardsDR("FileName")
+                    fullpath = resultDR("FolderPath") & "\" & resultDR("FileName")
                     MyFileStream = Nothing
                     Try
                         MyFileStream = New System.IO.FileStream(fullpath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
@@ -834,9 +831,9 @@ Public Class IndexerDB
                     End Try
                     If MyFileStream IsNot Nothing Then
                         Dim hashDr As DataRow = ds.Tables(0).NewRow
-                        hashDr("FileID") = CardsDR("FileID")
+                        hashDr("FileID") = resultDR("FileID")
                         Dim hash As Byte()
-                        hash = sqlHash.ComputeHash(MyFileStream)
+                        hash = md5.ComputeHash(MyFileStream)
                         hashDr("HashValue") = Replace(BitConverter.ToString(hash), "-", "")
                         ds.Tables(0).Rows.Add(hashDr)
                         MyFileStream.Close()
@@ -847,7 +844,7 @@ Public Class IndexerDB
             Next
             ' The command builder must exist before Update so the adapter can derive an INSERT
             ' from the "Select * from Hashes" query for the new rows.
-            Dim cmd2 As New SqlCeCommandBuilder(adapter)
+            Dim cmdb As New SqlCeCommandBuilder(adapter)
             adapter.Update(ds)
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
@@ -936,11 +933,11 @@ Public Class IndexerDB
             ' the SQL literal. Any row with that path counts as a match.
             sSQL = String.Format("Select * from IndexerFolders where FolderPath='{0}'", FolderPath.ToLower.Replace("'", "''"))
 
-            Dim myConn As Object
-            myConn = ExecuteScalar(sSQL)
+            Dim found As Object
+            found = ExecuteScalar(sSQL)
             ' Nothing means no row matched. DBNull.Value means the first column of the matching
             ' row was null, and that is also reported as not found.
-            If myConn Is DBNull.Value Or myConn Is Nothing Then Return False
+            If found Is DBNull.Value Or found Is Nothing Then Return False
             Return True
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
@@ -962,9 +959,9 @@ Public Class IndexerDB
                                  "inner join IndexerFolders info on inf.folderid=info.folderid " + _
                                  "where info.FolderPath='{0}' and inf.FileName='{1}'", FolderPath.ToLower.Replace("'", "''"), FileName.ToLower.Replace("'", "''"))
 
-            Dim myConn As Object
-            myConn = ExecuteScalar(sSQL)
-            If myConn Is DBNull.Value Or myConn Is Nothing Then Return False
+            Dim found As Object
+            found = ExecuteScalar(sSQL)
+            If found Is DBNull.Value Or found Is Nothing Then Return False
             Return True
         Catch ex As Exception
             IndexerAppLogHelper.LogText(ex.ToString)
