@@ -1284,7 +1284,7 @@ Public Class IndexerDB
     ''' AddIndexerFileHashDirect, which stores an empty string, so the row is not counted by
     ''' ComputedTotalFilesNum. If no row matches, nothing changes.
     ''' </summary>
-    Public Sub UpdateIndexerFileHashDirect2(ByVal fileFullPath As String, ByVal FileSize As Long, ByVal modDate As DateTime, ByVal Hash As String, Optional ByVal NTFSNumOfLinks As Integer = 0, Optional ByVal NTFSDriveSN As Integer = 0, Optional ByVal NTFSIndex As Long = 0, Optional ByVal NTFSIndexHigh As Long = 0, _
+    Public Sub UpdateIndexerFileHashByPath(ByVal fileFullPath As String, ByVal FileSize As Long, ByVal modDate As DateTime, ByVal Hash As String, Optional ByVal NTFSNumOfLinks As Integer = 0, Optional ByVal NTFSDriveSN As Integer = 0, Optional ByVal NTFSIndex As Long = 0, Optional ByVal NTFSIndexHigh As Long = 0, _
                                             Optional ByVal NTFSIndexLow As Long = 0)
         Try
             Dim FolderPath As String, FileName As String
@@ -1349,7 +1349,7 @@ Public Class IndexerDB
     ''' the old path, the one with the highest fileID is updated. When none matches, Max returns
     ''' DBNull, Convert.ToInt64 throws, and the outer Catch logs it with nothing updated.
     ''' </summary>
-    Public Sub UpdateIndexerFileHashDirect3(ByVal oldFilePath As String, ByVal fileFullPath As String, ByVal FileSize As Long, ByVal modDate As DateTime, ByVal Hash As String, Optional ByVal NTFSNumOfLinks As Integer = 0, Optional ByVal NTFSDriveSN As Integer = 0, Optional ByVal NTFSIndex As Long = 0, Optional ByVal NTFSIndexHigh As Long = 0, _
+    Public Sub UpdateIndexerFileHashRenamed(ByVal oldFilePath As String, ByVal fileFullPath As String, ByVal FileSize As Long, ByVal modDate As DateTime, ByVal Hash As String, Optional ByVal NTFSNumOfLinks As Integer = 0, Optional ByVal NTFSDriveSN As Integer = 0, Optional ByVal NTFSIndex As Long = 0, Optional ByVal NTFSIndexHigh As Long = 0, _
                                             Optional ByVal NTFSIndexLow As Long = 0)
         Try
             Dim FolderPath As String, FileName As String
@@ -1563,7 +1563,7 @@ Public Class IndexerDB
     ''' Counts rows whose NTFSIndex is set (0 on a volume that is not NTFS), which are exactly the
     ''' rows GetThousandIndexerFiles leaves out.
     ''' </summary>
-    Public Function ComputedTotalFilesNum2() As Long
+    Public Function ComputedNTFSFilesNum() As Long
         Try
 
             Dim sSQL As String

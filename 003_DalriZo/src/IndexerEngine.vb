@@ -219,7 +219,7 @@ Public Class IndexerEngine
                 ' 4294967301. The same packing is used in every handler and in
                 ' ComputeIndexerNTFSIndexes.
                 Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
-                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
+                mIndexerDB.UpdateIndexerFileHashByPath(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
             End If
 
 
@@ -273,7 +273,7 @@ Public Class IndexerEngine
                 NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
                 Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
 
-                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
+                mIndexerDB.UpdateIndexerFileHashByPath(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
             Else
                 Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                 Dim fInfo As New FileInfo(e.FullPath)
@@ -338,7 +338,7 @@ Public Class IndexerEngine
     End Sub
     ''' <summary>
     ''' Covers three cases. If the new path is already indexed, its row is refreshed. If only the
-    ''' old path is indexed, UpdateIndexerFileHashDirect3 moves that row from OldFullPath to
+    ''' old path is indexed, UpdateIndexerFileHashRenamed moves that row from OldFullPath to
     ''' FullPath with fresh hash and NTFS values. If neither is indexed, the file is added as new.
     ''' All filters are tested on the new path only.
     ''' </summary>
@@ -379,7 +379,7 @@ Public Class IndexerEngine
                 Dim nDriveSN As Integer
                 NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
                 Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
-                mIndexerDB.UpdateIndexerFileHashDirect2(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
+                mIndexerDB.UpdateIndexerFileHashByPath(e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
             Else
                 If mIndexerDB.IsIndexerFileExist(e.OldFullPath) = True Then
                     ' Waits 50 ms before hashing the renamed file.
@@ -391,7 +391,7 @@ Public Class IndexerEngine
                     Dim nDriveSN As Integer
                     NTFSFileHelper.GetIndexerFileUniqueIndex(e.FullPath, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
                     Dim iNTFSIndex As Long = (nIndexHigh << 32) + nIndexLow
-                    mIndexerDB.UpdateIndexerFileHashDirect3(e.OldFullPath, e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
+                    mIndexerDB.UpdateIndexerFileHashRenamed(e.OldFullPath, e.FullPath, fInfo.Length, fInfo.LastWriteTime, sFileHash, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
                 Else
                     Dim sFileHash As String = mIndexerDB.ComputeHash(e.FullPath)
                     Dim fInfo As New FileInfo(e.FullPath)
@@ -612,13 +612,13 @@ Public Class IndexerEngine
     ''' Phase three reads file rows in batches from GetThousandIndexerFiles, gets NTFS ids for each
     ''' and writes them row by row, then calls UpdateIndexerNTFSIndexes and pauses 10 seconds per
     ''' batch. The loop ends only when a batch comes back empty, so rows written in one pass must
-    ''' stop being returned by that query. The count starts at ComputedTotalFilesNum2, so the
+    ''' stop being returned by that query. The count starts at ComputedNTFSFilesNum, so the
     ''' progress figure carries on across restarts.
     ''' </summary>
     Public Sub ComputeIndexerNTFSIndexes(ByVal worker As BackgroundWorker)
         Try
             Dim lTotalFiles As Long = mIndexerDB.GetTotalFilesNum()
-            Dim lComputedFiles As Long = mIndexerDB.ComputedTotalFilesNum2
+            Dim lComputedFiles As Long = mIndexerDB.ComputedNTFSFilesNum
 
 
             Dim pIndexerFilesTable As DataTable = mIndexerDB.GetThousandIndexerFiles()
