@@ -15,7 +15,6 @@ Public Class CToolbarSqlCmd
     Dim _conn As SqlCeConnection
     Public Sub Open()
         Try
-            Dim dbdir As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\Reasonable Software House Ltd"
             ' Points to the database file under the user's application data folder, with Max
             ' Database Size in megabytes; if Open fails, the error is only logged and the
             ' connection may stay unopened.
@@ -264,13 +263,13 @@ Public Class CToolbarSqlCmd
     Public Shared Function GetDBPath() As String
         Try
             Dim configDir As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles).Trim + "\Internet Explorer"
-            Dim sFileText As StreamReader
+            Dim reader As StreamReader
             Dim sFileName As String = configDir & "\DalriZoDatabasePath.txt"
 
-            sFileText = New StreamReader(sFileName, Encoding.GetEncoding("GB2312"))
-            Dim sSqlServerInstance As String = sFileText.ReadToEnd().ToString()
-            sFileText.Close()
-            Return sSqlServerInstance.Trim
+            reader = New StreamReader(sFileName, Encoding.GetEncoding("GB2312"))
+            Dim sDBPath As String = reader.ReadToEnd()
+            reader.Close()
+            Return sDBPath.Trim
         Catch ex As Exception
             toolbarAppLogHelper.LogText(ex.ToString)
         End Try
