@@ -1,6 +1,3 @@
-Imports System.Data.SqlClient
-Imports System.Data.Common
-Imports System.Data
 Imports System.Data.SqlServerCe
 Imports System.IO
 Imports System.Text

@@ -1,6 +1,3 @@
-Imports System.Data.SqlServerCe
-
-
 ''' <summary>
 ''' Has no members besides an empty constructor.
 ''' </summary>

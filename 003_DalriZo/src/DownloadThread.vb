@@ -1,4 +1,3 @@
-Imports System
 Imports System.IO
 Imports System.Threading
 Imports System.Net

@@ -1,9 +1,5 @@
-Imports System
-Imports System.Data
 Imports System.Data.SqlServerCe
 Imports System.IO
-Imports System.Windows.Forms
-Imports System.Management
 
 ''' <summary>
 ''' Keeps one SQL Server Compact file in step with the indexer. The constructor copies a template

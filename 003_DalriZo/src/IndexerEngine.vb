@@ -1,8 +1,5 @@
-Imports Microsoft.Win32.SafeHandles
-Imports System
 Imports System.IO
 Imports System.Threading
-Imports System.Runtime.InteropServices
 Imports System.ComponentModel
 ''' <summary>
 ''' Runs the background indexing pass and keeps the index current afterwards. OnStart builds the
