@@ -133,8 +133,7 @@ Public Class DownloadThread
             Dim dnTableAdapter As New DalriZo.ToolbarDataSetTableAdapters.IndexerFilesTableAdapter
             dnTableAdapter.ConnectionString = dbPathString
 
-            Dim FileInfo As New CFileInfo()
-            FileInfo = GetFileInfoByUrl(url)
+            Dim FileInfo As CFileInfo = GetFileInfoByUrl(url)
 
             ' If GetFileInfoByUrl returned Nothing, this line throws and the Catch block hands the
             ' link to the browser.
