@@ -53,7 +53,7 @@ Public Class CIndexerSqlCmd
         Return sqlInsertRec.ExecuteNonQuery()
     End Function
 
-    Function InserDupeGroups(ByVal dupeGroupID As Long, ByVal fileID As Long)
+    Function InsertDupeGroups(ByVal dupeGroupID As Long, ByVal fileID As Long)
         'construct SQL statement
         Dim sqlCmd As SqlCeCommand = New SqlCeCommand
         Dim stmt As String = "INSERT INTO [IndexerDupeGroups] ([DupeGroupID], [FileID]) VALUES (" _

@@ -218,7 +218,7 @@ Public Class CToolbarSqlCmd
     ''' an empty string. If the query throws, the function falls through and returns the default
     ''' False.
     ''' </summary>
-    Public Function IsFilesExits(ByVal folderID As Long, ByVal fileName As String) As Boolean
+    Public Function IsFileExists(ByVal folderID As Long, ByVal fileName As String) As Boolean
         Try
             Dim cmd As New SqlCeCommand
             Dim sqlcmd As String = "SELECT * FROM [IndexerFiles]" & _
