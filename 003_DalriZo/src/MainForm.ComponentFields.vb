@@ -7,8 +7,6 @@ Imports VB = Microsoft.VisualBasic
 Imports System.Security.Cryptography
 Imports System.ComponentModel
 Imports System.Windows.Forms
-Imports DalriZo.SearchEngineXML
-Imports DalriZo.NewsGroupsTable
 Imports System.Web
 
 Partial Public Class MainForm

@@ -1,8 +1,6 @@
 Imports System.IO
 Imports DalriZo.MainLib
 Imports DalriZo.SearchDB
-Imports DalriZo.StatTable
-Imports DalriZo.bigram_clustering
 Imports Microsoft.VisualBasic
 Imports System.Runtime.InteropServices
 

@@ -8,10 +8,8 @@ Imports System.ComponentModel
 Imports System.Data.SqlServerCe
 Imports System.Xml.XPath
 Imports System.IO.File
-Imports Microsoft.Office.Interop
 Imports System.Threading.Thread
 Imports System.Runtime.InteropServices
-Imports BigramClustering
 Imports Microsoft.Win32
 Imports System.Security.Principal
 #End Region
