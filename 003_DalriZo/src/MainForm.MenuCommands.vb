@@ -150,7 +150,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub OpenToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OpenToolStripMenuItem.Click
+    Private Sub OpenToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OpenToolStripMenuItem.Click
         Try
             Dim filepath As String
             If pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows.Count > 0 Then
@@ -218,7 +218,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenFolderToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OpenFolderToolStripMenuItem.Click
+    Private Sub OpenFolderToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OpenFolderToolStripMenuItem.Click
         Try
             Dim folderpath As String
             If pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows.Count > 0 Then
