@@ -97,16 +97,16 @@ Partial Public Class MainForm
 
     Private Sub QuitToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles QuitToolStripMenuItem.Click
 
-        Dim nocancel As String = ""
+        Dim msgInfo As String = ""
 
         If (MainBgWork.IsBusy = True Or BgWorkerIndexer.IsBusy = True) Then
-            nocancel = My.Resources.DialogMessage.MM_ScanningStillExit
-            nocancel &= vbCrLf & My.Resources.DialogMessage.MM_ExitDalriZoTip
+            msgInfo = My.Resources.DialogMessage.MM_ScanningStillExit
+            msgInfo &= vbCrLf & My.Resources.DialogMessage.MM_ExitDalriZoTip
         Else
-            nocancel = My.Resources.DialogMessage.MM_ExitDalriZoTip
+            msgInfo = My.Resources.DialogMessage.MM_ExitDalriZoTip
         End If
 
-        If MsgBox(nocancel, MsgBoxStyle.YesNo Or MsgBoxStyle.Information) = MsgBoxResult.Yes Then
+        If MsgBox(msgInfo, MsgBoxStyle.YesNo Or MsgBoxStyle.Information) = MsgBoxResult.Yes Then
 
             ' The tray icon is hidden before exiting so it does not stay in the notification area
             ' after the process ends.
@@ -202,7 +202,7 @@ Partial Public Class MainForm
                     Else
                         ' Notepad is located through the windir variable, not through the file's
                         ' registered application.
-                        notepadpath = System.IO.Path.Combine(System.Environment.GetEnvironmentVariable("windir"), CType("notepad.exe", String))
+                        notepadpath = System.IO.Path.Combine(System.Environment.GetEnvironmentVariable("windir"), "notepad.exe")
                         filepath = System.IO.Path.Combine(CType(r.Cells("FolderPath").Value, String), CType(r.Cells("FileName").Value, String))
                         If (System.IO.File.Exists(filepath)) Then
                             ' The path is wrapped in quotes so names with spaces reach Notepad as
@@ -262,8 +262,7 @@ Partial Public Class MainForm
                 For Each r As DataGridViewRow In pnlResult.DuplicateResultGrid.ResultGrid.SelectedRows
                     filename = System.IO.Path.Combine(CType(r.Cells("FolderPath").Value, String), CType(r.Cells("FileName").Value, String))
                     If (System.IO.File.Exists(filename)) Then
-                        Dim lockp As Integer = 0
-                        PropPage.ShowProperties(lockp, filename)
+                        PropPage.ShowProperties(0, filename)
                     End If
                 Next
             End If
@@ -391,8 +390,8 @@ Partial Public Class MainForm
             fd.ShowDialog()
         Else
 
-            Dim fd2 As New FileActionForm(FileActionForm.enumOpType.OpTypeMove, gSearchDB)
-            If fd2.ShowDialog() = Windows.Forms.DialogResult.Yes Then
+            Dim dlg As New FileActionForm(FileActionForm.enumOpType.OpTypeMove, gSearchDB)
+            If dlg.ShowDialog() = Windows.Forms.DialogResult.Yes Then
                 ' After a move the grid is reloaded, because moved files change their folder
                 ' paths.
                 pnlResult.RefreshResult(gSearchDB, True, Nothing, True)
@@ -401,8 +400,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub CopyToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CopyToolStripMenuItem.Click
-        Dim fd2 As New FileActionForm(FileActionForm.enumOpType.OpTypeCopy, gSearchDB)
-        If fd2.ShowDialog = Windows.Forms.DialogResult.Yes Then
+        Dim dlg As New FileActionForm(FileActionForm.enumOpType.OpTypeCopy, gSearchDB)
+        If dlg.ShowDialog = Windows.Forms.DialogResult.Yes Then
             pnlResult.RefreshResult(gSearchDB, True, Nothing, False)
         End If
     End Sub
