@@ -85,7 +85,7 @@ Public Class DlgDownloadPro
                     Return fileSize
                 Case Else
                     Dim request As HttpWebRequest = WebRequest.Create(url)
-                    request.Proxy = CType(Nothing, System.Net.IWebProxy)
+                    request.Proxy = Nothing
                     request.Method = "GET"
                     request.UserAgent = UserAgent
                     Dim response As HttpWebResponse = request.GetResponse
@@ -246,7 +246,7 @@ Public Class DlgDownloadPro
 
             CheckForIllegalCrossThreadCalls = False
 
-            Dim leaveLength As Object = length Mod blockLength
+            Dim leaveLength As Long = length Mod blockLength
             blockLength = blockLength + leaveLength
             length = length - blockLength
             Dim asyncWork1 As New DownloadFileBlockDelegate(AddressOf DownloadFileBlock)
@@ -254,7 +254,7 @@ Public Class DlgDownloadPro
 
             startPosition = startPosition + blockLength
             blockLength = blockLength - leaveLength
-            Dim blockIndex As Object = 1
+            Dim blockIndex As Integer = 1
             While (length > 0)
 
                 Dim asyncWork As New DownloadFileBlockDelegate(AddressOf DownloadFileBlock)
@@ -276,8 +276,8 @@ Public Class DlgDownloadPro
         End If
 
         Dim startPosition As Long = 0
-        Dim length As Object = fileSize
-        Dim leaveLength As Object = fileSize Mod blockLength
+        Dim length As Long = fileSize
+        Dim leaveLength As Long = fileSize Mod blockLength
         Dim firstBlockLength As Long = blockLength + leaveLength
         length = length - firstBlockLength
 
@@ -313,7 +313,6 @@ Public Class DlgDownloadPro
             Dim blockLength As Long = blockLengthLong
             Dim fileName As String = fileNameString
 
-            Dim tpl = System.Net.ServicePointManager.DefaultConnectionLimit
             OnUIThread(Sub() threadProBar(blockNum).Maximum = blockLength)
             Dim Request As System.Net.WebRequest
             Request = WebRequest.Create(url)
@@ -348,7 +347,6 @@ Public Class DlgDownloadPro
             Dim getBytes As Byte() = New Byte(blockLength - 1) {}
 
             Dim p As Integer = 0
-            Dim tempPostion As Integer = 0
 
             Dim stream2 As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
             stream2.Position = postion
@@ -631,7 +629,7 @@ Public Class DlgDownloadPro
 
     Public Sub updateIndexerFiles()
         Try
-            Dim dbPathString As Object = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
+            Dim dbPathString As String = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
 
             Dim indexerFoldersTableAdapter As New ToolbarDataSetTableAdapters.IndexerFoldersTableAdapter
             indexerFoldersTableAdapter.ConnectionString = dbPathString
@@ -693,7 +691,7 @@ Public Class DlgDownloadPro
 
     Public Function IsFileExits(ByVal folderID As Long, ByVal fileName As String) As Boolean
         Try
-            Dim dbPathString As Object = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
+            Dim dbPathString As String = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
 
             Dim indexerfilesTableAdapter2 As New ToolbarDataSetTableAdapters.IndexerFilesTableAdapter
             indexerfilesTableAdapter2.ConnectionString = dbPathString
@@ -841,7 +839,7 @@ Public Class DlgDownloadPro
 
         CheckForIllegalCrossThreadCalls = False
 
-        Dim blockIndex As Object = 0
+        Dim blockIndex As Integer = 0
         For Each dr As DataRow In statusTable.Rows
 
             Dim startPoint As Long = Convert.ToInt32(dr("start"))
@@ -866,7 +864,6 @@ Public Class DlgDownloadPro
             Dim blockLength As Long = blockLengthLong
             Dim fileName As String = fileNameString
 
-            Dim tpl = System.Net.ServicePointManager.DefaultConnectionLimit
             OnUIThread(Sub()
             threadProBar(blockNum).Maximum = blockLength
             threadProBar(blockNum).Value = blockLength - (endPoint - startPoint) - 1
@@ -895,7 +892,6 @@ Public Class DlgDownloadPro
             Dim getBytes As Byte() = New Byte(blockLength - 1) {}
 
             Dim p As Integer = 0
-            Dim tempPostion As Integer = 0
 
             Dim stream2 As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
             stream2.Position = postion
