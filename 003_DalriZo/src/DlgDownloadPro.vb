@@ -343,38 +343,38 @@ Public Class DlgDownloadPro
 
             Stream = Response.GetResponseStream()
 
-            Dim fileNo As Int32 = 0
+            Dim bytesRead As Int32 = 0
             Dim getBytes As Byte() = New Byte(blockLength - 1) {}
 
             Dim p As Integer = 0
 
-            Dim stream2 As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
-            stream2.Position = postion
+            Dim outFile As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+            outFile.Position = postion
             Do
-                fileNo = Stream.Read(getBytes, p, blockLength - p)
-                If fileNo <= 0 Then
+                bytesRead = Stream.Read(getBytes, p, blockLength - p)
+                If bytesRead <= 0 Then
                     Continue Do
                 End If
 
-                Dim wInstance() As Byte = New Byte(fileNo - 1) {}
-                Buffer.BlockCopy(getBytes, p, wInstance, 0, wInstance.Length)
-                stream2.Write(wInstance, 0, wInstance.Length)
-                postion = postion + fileNo
+                Dim chunk() As Byte = New Byte(bytesRead - 1) {}
+                Buffer.BlockCopy(getBytes, p, chunk, 0, chunk.Length)
+                outFile.Write(chunk, 0, chunk.Length)
+                postion = postion + bytesRead
 
-                p = p + wInstance.Length
+                p = p + chunk.Length
 
                 OnUIThread(Sub()
-                If MainProBar.Value + wInstance.Length > MainProBar.Maximum Then
+                If MainProBar.Value + chunk.Length > MainProBar.Maximum Then
                     MainProBar.Value = MainProBar.Maximum
                 Else
-                    MainProBar.Value += wInstance.Length
+                    MainProBar.Value += chunk.Length
 
                 End If
 
-                If (threadProBar(blockNum).Value + wInstance.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + wInstance.Length >= MainProBar.Maximum) Then
+                If (threadProBar(blockNum).Value + chunk.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + chunk.Length >= MainProBar.Maximum) Then
                     threadProBar(blockNum).Value = threadProBar(blockNum).Maximum
                 Else
-                    threadProBar(blockNum).Value += wInstance.Length
+                    threadProBar(blockNum).Value += chunk.Length
                 End If
 
                 gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
@@ -389,16 +389,16 @@ Public Class DlgDownloadPro
                     End If
                     Exit Do
                 End If
-            Loop Until fileNo <= 0
+            Loop Until bytesRead <= 0
             Stream.Close()
-            stream2.Close()
+            outFile.Close()
 
             Request.Abort()
             Response.Close()
 
             OnUIThread(Sub()
             ' Only a block read to its end is done; one left on a pause may end after Continue.
-            If status = enumStatusType.stStart AndAlso fileNo <= 0 Then
+            If status = enumStatusType.stStart AndAlso bytesRead <= 0 Then
                 statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
                 finishedThreadNum = finishedThreadNum + 1
@@ -888,38 +888,38 @@ Public Class DlgDownloadPro
 
             Stream = Response.GetResponseStream()
 
-            Dim fileNo As Int32 = 0
+            Dim bytesRead As Int32 = 0
             Dim getBytes As Byte() = New Byte(blockLength - 1) {}
 
             Dim p As Integer = 0
 
-            Dim stream2 As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
-            stream2.Position = postion
+            Dim outFile As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+            outFile.Position = postion
             Do
-                fileNo = Stream.Read(getBytes, p, blockLength - p)
-                If fileNo <= 0 Then
+                bytesRead = Stream.Read(getBytes, p, blockLength - p)
+                If bytesRead <= 0 Then
                     Continue Do
                 End If
 
-                Dim wInstance() As Byte = New Byte(fileNo - 1) {}
-                Buffer.BlockCopy(getBytes, p, wInstance, 0, wInstance.Length)
-                stream2.Write(wInstance, 0, wInstance.Length)
-                postion = postion + fileNo
+                Dim chunk() As Byte = New Byte(bytesRead - 1) {}
+                Buffer.BlockCopy(getBytes, p, chunk, 0, chunk.Length)
+                outFile.Write(chunk, 0, chunk.Length)
+                postion = postion + bytesRead
 
-                p = p + wInstance.Length
+                p = p + chunk.Length
 
                 OnUIThread(Sub()
-                If MainProBar.Value + wInstance.Length > MainProBar.Maximum Then
+                If MainProBar.Value + chunk.Length > MainProBar.Maximum Then
                     MainProBar.Value = MainProBar.Maximum
                 Else
-                    MainProBar.Value += wInstance.Length
+                    MainProBar.Value += chunk.Length
 
                 End If
 
-                If (threadProBar(blockNum).Value + wInstance.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + wInstance.Length >= MainProBar.Maximum) Then
+                If (threadProBar(blockNum).Value + chunk.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + chunk.Length >= MainProBar.Maximum) Then
                     threadProBar(blockNum).Value = threadProBar(blockNum).Maximum
                 Else
-                    threadProBar(blockNum).Value += wInstance.Length
+                    threadProBar(blockNum).Value += chunk.Length
                 End If
 
                 gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
@@ -930,16 +930,16 @@ Public Class DlgDownloadPro
                     OnUIThread(Sub() addNewRowToStatusTable(postion, _end, blockLength))
                     Exit Do
                 End If
-            Loop Until fileNo <= 0
+            Loop Until bytesRead <= 0
             Stream.Close()
-            stream2.Close()
+            outFile.Close()
 
             Request.Abort()
             Response.Close()
 
             OnUIThread(Sub()
             ' Only a block read to its end is done; one left on a pause may end after Continue.
-            If status = enumStatusType.stStart AndAlso fileNo <= 0 Then
+            If status = enumStatusType.stStart AndAlso bytesRead <= 0 Then
                 statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
                 finishedThreadNum = finishedThreadNum + 1
