@@ -23,7 +23,7 @@ Public Class DlgDownload
     ''' <summary>
     ''' Represents the connection string of the local database.
     ''' </summary>
-    Public dbPathString As Object = "Data Source = " + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
+    Public dbPathString As String = "Data Source = " + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
 
     ''' <summary>
     ''' Which is the file size we plan to download.

@@ -9,7 +9,7 @@ Public Class DlgDownloadPro
     Public fileSize As Long
     Public action As enumAction = enumAction.save
     Public UserAgent As String = "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; SV1; .NET CLR 2.0.50727)"
-    Public dbPathString = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
+    Public dbPathString As String = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
     Public downloadFileDeleted As Boolean = False
     Public threadCount As Integer = 0
     Public finishedThreadNum As Integer = 0

@@ -353,19 +353,18 @@ Partial Public Class MainForm
     Public Function GetDupelicateTotalByMD5() As Integer
 
         Dim dalriZoDataPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Reasonable Software House Ltd"
-        Dim objConnStr As Object
+        Dim connStr As String
 
         ' The database lives under the roaming application data folder. SQL Server Compact reads
         ' Max Database Size in megabytes.
-        objConnStr = "Data Source = " + dalriZoDataPath + "\DalriZoIndexer.sdf" + ";" + "Max Database Size = 2048"
+        connStr = "Data Source = " + dalriZoDataPath + "\DalriZoIndexer.sdf" + ";" + "Max Database Size = 2048"
 
         'set search string 
         Dim sSQL As String
-        Dim sqlCeCon As New SqlCeConnection(CType(objConnStr, String))
+        Dim sqlCeCon As New SqlCeConnection(connStr)
         sqlCeCon.Open()
         Dim dupeTotal As Integer = 0
         Dim sqlCeCmd As New SqlCeCommand
-        Dim dblogicalDeletedCount As Long = 0
         Dim sqlCeDr As SqlCeDataReader
 
         ' Each row is the size of one hash group that has more than one file, so the sum counts
@@ -458,8 +457,8 @@ Partial Public Class MainForm
 
             Dim tempDB As SearchDB = New SearchDB(False)
             Dim totalScheduledFiles As Object
-            Dim strSQLScheduleFile As Object = "Select count(*) from files"
-            totalScheduledFiles = tempDB.ExecuteScalar(CType(strSQLScheduleFile, String))
+            Dim strSQLScheduleFile As String = "Select count(*) from files"
+            totalScheduledFiles = tempDB.ExecuteScalar(strSQLScheduleFile)
             Dim totalFiles As Long
             Try
                 ' A DBNull or unconvertible count is treated as zero files. The result panel is
