@@ -25,7 +25,7 @@ Public Class DlgAddDownloadUrl
     End Sub
 
     'Get Url file size
-    Private Shared Function CanDownload(ByVal url As String) As Long
+    Private Shared Function GetUrlFileSize(ByVal url As String) As Long
         ' Returns the response's ContentLength, or -1 when any step throws; ContentLength itself
         ' is also -1 when the server sends no length, so -1 alone cannot tell the two cases apart.
         Try

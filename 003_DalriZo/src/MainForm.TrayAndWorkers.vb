@@ -97,14 +97,14 @@ Partial Public Class MainForm
 
     Private Function LoadLanguage()
 
-        Dim MichineLanguage As String
+        Dim machineLanguage As String
         ' The resource culture is switched to the OS install culture only to read that language's
         ' name, then set back below.
         My.Resources.DialogMessage.Culture = My.Computer.Info.InstalledUICulture
 
-        MichineLanguage = My.Resources.DialogMessage.MF_Language
+        machineLanguage = My.Resources.DialogMessage.MF_Language
         'load language from current os into option menu
-        If OptionToolStripMenuItem.Text.IndexOf(MichineLanguage) < 0 Then
+        If OptionToolStripMenuItem.Text.IndexOf(machineLanguage) < 0 Then
             OptionToolStripMenuItem.Text = OptionToolStripMenuItem.Text & "(" & My.Resources.DialogMessage.MF_Language & ")"
         End If
 
