@@ -1,7 +1,5 @@
-Imports System
 Imports System.IO
 Imports System.Media
-Imports System.Drawing
 Imports System.Drawing.Imaging
 Public Class DlgProgress1
 #Region " Member Variables "

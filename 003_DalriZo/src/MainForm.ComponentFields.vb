@@ -6,7 +6,6 @@ Imports System.Threading
 Imports VB = Microsoft.VisualBasic
 Imports System.Security.Cryptography
 Imports System.ComponentModel
-Imports System.Windows.Forms
 Imports System.Web
 
 Partial Public Class MainForm

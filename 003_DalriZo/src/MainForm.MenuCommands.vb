@@ -1,7 +1,6 @@
 Imports System.IO
 Imports DalriZo.MainLib
 Imports DalriZo.SearchDB
-Imports Microsoft.VisualBasic
 Imports System.Runtime.InteropServices
 
 

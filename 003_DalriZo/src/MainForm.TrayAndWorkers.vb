@@ -1,8 +1,6 @@
 #Region "Imports"
 
-Imports System
 Imports System.IO
-Imports System.Diagnostics
 Imports System.Threading
 Imports System.ComponentModel
 Imports System.Data.SqlServerCe
