@@ -344,20 +344,20 @@ Public Class DlgDownloadPro
             Stream = Response.GetResponseStream()
 
             Dim bytesRead As Int32 = 0
-            Dim getBytes As Byte() = New Byte(blockLength - 1) {}
+            Dim blockBuffer As Byte() = New Byte(blockLength - 1) {}
 
             Dim p As Integer = 0
 
             Dim outFile As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
             outFile.Position = postion
             Do
-                bytesRead = Stream.Read(getBytes, p, blockLength - p)
+                bytesRead = Stream.Read(blockBuffer, p, blockLength - p)
                 If bytesRead <= 0 Then
                     Continue Do
                 End If
 
                 Dim chunk() As Byte = New Byte(bytesRead - 1) {}
-                Buffer.BlockCopy(getBytes, p, chunk, 0, chunk.Length)
+                Buffer.BlockCopy(blockBuffer, p, chunk, 0, chunk.Length)
                 outFile.Write(chunk, 0, chunk.Length)
                 postion = postion + bytesRead
 
@@ -889,20 +889,20 @@ Public Class DlgDownloadPro
             Stream = Response.GetResponseStream()
 
             Dim bytesRead As Int32 = 0
-            Dim getBytes As Byte() = New Byte(blockLength - 1) {}
+            Dim blockBuffer As Byte() = New Byte(blockLength - 1) {}
 
             Dim p As Integer = 0
 
             Dim outFile As FileStream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
             outFile.Position = postion
             Do
-                bytesRead = Stream.Read(getBytes, p, blockLength - p)
+                bytesRead = Stream.Read(blockBuffer, p, blockLength - p)
                 If bytesRead <= 0 Then
                     Continue Do
                 End If
 
                 Dim chunk() As Byte = New Byte(bytesRead - 1) {}
-                Buffer.BlockCopy(getBytes, p, chunk, 0, chunk.Length)
+                Buffer.BlockCopy(blockBuffer, p, chunk, 0, chunk.Length)
                 outFile.Write(chunk, 0, chunk.Length)
                 postion = postion + bytesRead
 
