@@ -655,14 +655,14 @@ Public Class DlgDownloadPro
 
             Dim fileInfo As New IO.FileInfo(fileFullName)
 
-            Dim wHigePart As Long = 0
-            Dim wLowPart As Long = 0
-            Dim wSerialNumber As Integer = 0
-            Dim wMaximumComponentLength As Integer = 0
+            Dim nIndexLow As Long = 0
+            Dim nIndexHigh As Long = 0
+            Dim nNumOfLinks As Integer = 0
+            Dim nDriveSN As Integer = 0
 
-            NTFSFileHelper.GetFileUniqueIndex(fileFullName, wLowPart, wHigePart, wSerialNumber, wMaximumComponentLength)
+            NTFSFileHelper.GetFileUniqueIndex(fileFullName, nIndexHigh, nIndexLow, nNumOfLinks, nDriveSN)
 
-            Dim UIntFileID As Int64 = (wLowPart << 32) + wHigePart
+            Dim iNTFSIndex As Int64 = (nIndexHigh << 32) + nIndexLow
 
             Dim CloneDB As New IndexerDB(False)
 
@@ -671,11 +671,11 @@ Public Class DlgDownloadPro
             Else
                 If IsFileExits(folderID, fileName.Trim) Then
                     '存在则更新
-                    sqlCmd.UpdateIndexerFileHashDirect(fileFullName, fileInfo.Length, DateTime.Now, _orgMD5, wSerialNumber, wMaximumComponentLength, UIntFileID, 0, 0)
+                    sqlCmd.UpdateIndexerFileHashDirect(fileFullName, fileInfo.Length, DateTime.Now, _orgMD5, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
                 Else
                     '不存在则插入
 
-                    sqlCmd.AddIndexerFileHashDirect(fileFullName, fileInfo.Length, DateTime.Now, _orgMD5, wSerialNumber, wMaximumComponentLength, UIntFileID, wLowPart, wHigePart)
+                    sqlCmd.AddIndexerFileHashDirect(fileFullName, fileInfo.Length, DateTime.Now, _orgMD5, nNumOfLinks, nDriveSN, iNTFSIndex, nIndexHigh, nIndexLow)
                 End If
             End If
 
