@@ -372,8 +372,7 @@ Partial Public Class SearchToolbar
             End If
 
             Dim ws As New DalriZoAdServer.Service1
-            Dim adSer As New DalriZoAdServer.StructAd
-            adSer = ws.GetDalrizoAdDetial(mLan, "Toolbar", "T", 1)
+            Dim adSer As DalriZoAdServer.StructAd = ws.GetDalrizoAdDetial(mLan, "Toolbar", "T", 1)
             ' The service result is copied field by field into the local StructAd. AdId stays 0
             ' until the first fetch succeeds.
             AdDetial.AdId = adSer.AdId
