@@ -364,21 +364,21 @@ Public Class DlgDownloadPro
                 p = p + chunk.Length
 
                 OnUIThread(Sub()
-                If MainProBar.Value + chunk.Length > MainProBar.Maximum Then
-                    MainProBar.Value = MainProBar.Maximum
-                Else
-                    MainProBar.Value += chunk.Length
+                    If MainProBar.Value + chunk.Length > MainProBar.Maximum Then
+                        MainProBar.Value = MainProBar.Maximum
+                    Else
+                        MainProBar.Value += chunk.Length
 
-                End If
+                    End If
 
-                If (threadProBar(blockNum).Value + chunk.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + chunk.Length >= MainProBar.Maximum) Then
-                    threadProBar(blockNum).Value = threadProBar(blockNum).Maximum
-                Else
-                    threadProBar(blockNum).Value += chunk.Length
-                End If
+                    If (threadProBar(blockNum).Value + chunk.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + chunk.Length >= MainProBar.Maximum) Then
+                        threadProBar(blockNum).Value = threadProBar(blockNum).Maximum
+                    Else
+                        threadProBar(blockNum).Value += chunk.Length
+                    End If
 
-                gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
-                           End Sub)
+                    gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
+                End Sub)
 
                 If status = enumStatusType.stCancel Or status = enumStatusType.stStop Then
                     '如果保存断点信息
@@ -397,36 +397,36 @@ Public Class DlgDownloadPro
             Response.Close()
 
             OnUIThread(Sub()
-            ' Only a block read to its end is done; one left on a pause may end after Continue.
-            If status = enumStatusType.stStart AndAlso bytesRead <= 0 Then
-                statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
+                ' Only a block read to its end is done; one left on a pause may end after Continue.
+                If status = enumStatusType.stStart AndAlso bytesRead <= 0 Then
+                    statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
-                finishedThreadNum = finishedThreadNum + 1
+                    finishedThreadNum = finishedThreadNum + 1
 
-                If finishedThreadNum = threadCount Then
-                    If action = enumAction.open Then
-                        OpenDocument(fileFullName)
-                        Me.Close()
-                    Else
-                        SpeedTimer.Enabled = False
+                    If finishedThreadNum = threadCount Then
+                        If action = enumAction.open Then
+                            OpenDocument(fileFullName)
+                            Me.Close()
+                        Else
+                            SpeedTimer.Enabled = False
 
-                        endDownloadTime = DateTime.Now
-                        Dim totalCostTime = (endDownloadTime - startDownloadTime).TotalSeconds()
+                            endDownloadTime = DateTime.Now
+                            Dim totalCostTime = (endDownloadTime - startDownloadTime).TotalSeconds()
 
 
-                        lb_TimeLeft.Text = String.Format(My.Resources.DialogMessage.LB_Downloaded, GetFileSizeFormat(proBar.Maximum), GetTimeFormat(totalCostTime))
-                        lb_speed.Text = String.Format(My.Resources.DialogMessage.LB_Speed, GetFileSizeFormat(proBar.Maximum / (totalCostTime))) & "/" & My.Resources.DialogMessage.MS_Second
+                            lb_TimeLeft.Text = String.Format(My.Resources.DialogMessage.LB_Downloaded, GetFileSizeFormat(proBar.Maximum), GetTimeFormat(totalCostTime))
+                            lb_speed.Text = String.Format(My.Resources.DialogMessage.LB_Speed, GetFileSizeFormat(proBar.Maximum / (totalCostTime))) & "/" & My.Resources.DialogMessage.MS_Second
 
-                        bt_open.Enabled = True
-                        bt_openFolder.Enabled = True
-                        bt_cancle.Text = My.Resources.DialogMessage.BT_Close
+                            bt_open.Enabled = True
+                            bt_openFolder.Enabled = True
+                            bt_cancle.Text = My.Resources.DialogMessage.BT_Close
 
-                        updateIndexerFiles()
+                            updateIndexerFiles()
 
+                        End If
                     End If
                 End If
-            End If
-                       End Sub)
+            End Sub)
 
             If (status = enumStatusType.stCancel) Then
                 Try
@@ -865,9 +865,9 @@ Public Class DlgDownloadPro
             Dim fileName As String = fileNameString
 
             OnUIThread(Sub()
-            threadProBar(blockNum).Maximum = blockLength
-            threadProBar(blockNum).Value = blockLength - (endPoint - startPoint) - 1
-                       End Sub)
+                threadProBar(blockNum).Maximum = blockLength
+                threadProBar(blockNum).Value = blockLength - (endPoint - startPoint) - 1
+            End Sub)
 
             Dim Request As System.Net.WebRequest
             Request = WebRequest.Create(url)
@@ -909,21 +909,21 @@ Public Class DlgDownloadPro
                 p = p + chunk.Length
 
                 OnUIThread(Sub()
-                If MainProBar.Value + chunk.Length > MainProBar.Maximum Then
-                    MainProBar.Value = MainProBar.Maximum
-                Else
-                    MainProBar.Value += chunk.Length
+                    If MainProBar.Value + chunk.Length > MainProBar.Maximum Then
+                        MainProBar.Value = MainProBar.Maximum
+                    Else
+                        MainProBar.Value += chunk.Length
 
-                End If
+                    End If
 
-                If (threadProBar(blockNum).Value + chunk.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + chunk.Length >= MainProBar.Maximum) Then
-                    threadProBar(blockNum).Value = threadProBar(blockNum).Maximum
-                Else
-                    threadProBar(blockNum).Value += chunk.Length
-                End If
+                    If (threadProBar(blockNum).Value + chunk.Length > threadProBar(blockNum).Maximum) Or (MainProBar.Value + chunk.Length >= MainProBar.Maximum) Then
+                        threadProBar(blockNum).Value = threadProBar(blockNum).Maximum
+                    Else
+                        threadProBar(blockNum).Value += chunk.Length
+                    End If
 
-                gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
-                           End Sub)
+                    gotSizeLabel(blockNum).Text = GetFileSizeFormat(threadProBar(blockNum).Value).ToString
+                End Sub)
 
                 If status = enumStatusType.stCancel Or status = enumStatusType.stStop Then
                     '添加新行
@@ -938,35 +938,35 @@ Public Class DlgDownloadPro
             Response.Close()
 
             OnUIThread(Sub()
-            ' Only a block read to its end is done; one left on a pause may end after Continue.
-            If status = enumStatusType.stStart AndAlso bytesRead <= 0 Then
-                statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
+                ' Only a block read to its end is done; one left on a pause may end after Continue.
+                If status = enumStatusType.stStart AndAlso bytesRead <= 0 Then
+                    statusLabel(blockNum).Text = My.Resources.DialogMessage.MF_Done
 
-                finishedThreadNum = finishedThreadNum + 1
+                    finishedThreadNum = finishedThreadNum + 1
 
-                If finishedThreadNum = threadCount Then
-                    If action = enumAction.open Then
-                        OpenDocument(fileFullName)
-                        Me.Close()
-                    Else
-                        SpeedTimer.Enabled = False
+                    If finishedThreadNum = threadCount Then
+                        If action = enumAction.open Then
+                            OpenDocument(fileFullName)
+                            Me.Close()
+                        Else
+                            SpeedTimer.Enabled = False
 
-                        endDownloadTime = DateTime.Now
-                        Dim totalCostTime = (endDownloadTime - startDownloadTime).TotalSeconds()
+                            endDownloadTime = DateTime.Now
+                            Dim totalCostTime = (endDownloadTime - startDownloadTime).TotalSeconds()
 
-                        lb_TimeLeft.Text = String.Format(My.Resources.DialogMessage.LB_Downloaded, GetFileSizeFormat(proBar.Maximum), GetTimeFormat(totalCostTime))
-                        lb_speed.Text = String.Format(My.Resources.DialogMessage.LB_Speed, GetFileSizeFormat(proBar.Maximum / (totalCostTime))) & "/" & My.Resources.DialogMessage.MS_Second
+                            lb_TimeLeft.Text = String.Format(My.Resources.DialogMessage.LB_Downloaded, GetFileSizeFormat(proBar.Maximum), GetTimeFormat(totalCostTime))
+                            lb_speed.Text = String.Format(My.Resources.DialogMessage.LB_Speed, GetFileSizeFormat(proBar.Maximum / (totalCostTime))) & "/" & My.Resources.DialogMessage.MS_Second
 
-                        bt_open.Enabled = True
-                        bt_openFolder.Enabled = True
-                        bt_cancle.Text = My.Resources.DialogMessage.BT_Close
+                            bt_open.Enabled = True
+                            bt_openFolder.Enabled = True
+                            bt_cancle.Text = My.Resources.DialogMessage.BT_Close
 
-                        updateIndexerFiles()
+                            updateIndexerFiles()
 
+                        End If
                     End If
                 End If
-            End If
-                       End Sub)
+            End Sub)
 
             If (status = enumStatusType.stCancel) Then
                 Try

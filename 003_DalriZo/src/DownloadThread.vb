@@ -54,56 +54,56 @@ Public Class DownloadThread
         Dim networkStream As Stream = Nothing
 
         Try
-        '3.1, create the httprquest
-        Dim request As HttpWebRequest = DirectCast(HttpWebRequest.Create(url), HttpWebRequest)
-        ' The range end is inclusive, so position 1000 with blockLength 500 asks for bytes
-        ' 1000-1499; the offsets are 64-bit, so blocks past 2 GB are asked for too.
-        request.AddRange(position, position + blockLength - 1)
-        ' Five minutes, in milliseconds, before a stalled read or write times out.
-        request.ReadWriteTimeout = 300000
-        '3.2, get the responseStream
-        Dim response As HttpWebResponse = DirectCast(request.GetResponse, HttpWebResponse)
-        ' A header of "bytes 1000-1499/5000" yields 1000. With no header, startPosition is 0.
-        Dim tempStr As String = response.Headers("Content-Range")
-        Dim startPosition As Long
-        If tempStr IsNot Nothing Then
-            tempStr = tempStr.Replace("bytes ", "")
-            tempStr = tempStr.Substring(0, tempStr.IndexOf("-"))
-            startPosition = Convert.ToInt64(tempStr)
-        Else
-            startPosition = 0
-        End If
-        networkStream = response.GetResponseStream
-
-        Dim nContentLength As Integer
-        nContentLength = 0
-
-        '4,Output to the file
-        blockBytes = New Byte(blockLength - 1) {}
-
-        Dim rc As Integer = 0
-        Dim readLen As Integer = 0
-        ' FileShare.ReadWrite lets several block threads hold the same file open, and OpenOrCreate
-        ' keeps bytes other blocks already wrote.
-        fs = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
-        ' Each block seeks to its own offset, so the order in which blocks finish does not matter.
-        fs.Position = position
-        Do
-            ' Only the space left in the buffer is requested. Once readLen reaches blockLength the
-            ' count is 0, Read returns 0 and the loop ends.
-            rc = networkStream.Read(blockBytes, readLen, blockLength - readLen)
-            If rc > 0 Then
-                Dim nBuffer(rc - 1) As Byte
-                Buffer.BlockCopy(blockBytes, readLen, nBuffer, 0, nBuffer.Length)
-                fs.Write(nBuffer, 0, nBuffer.Length)
-                ' After the loop, position points one past the last byte written.
-                position = position + rc
-                readLen += nBuffer.Length
+            '3.1, create the httprquest
+            Dim request As HttpWebRequest = DirectCast(HttpWebRequest.Create(url), HttpWebRequest)
+            ' The range end is inclusive, so position 1000 with blockLength 500 asks for bytes
+            ' 1000-1499; the offsets are 64-bit, so blocks past 2 GB are asked for too.
+            request.AddRange(position, position + blockLength - 1)
+            ' Five minutes, in milliseconds, before a stalled read or write times out.
+            request.ReadWriteTimeout = 300000
+            '3.2, get the responseStream
+            Dim response As HttpWebResponse = DirectCast(request.GetResponse, HttpWebResponse)
+            ' A header of "bytes 1000-1499/5000" yields 1000. With no header, startPosition is 0.
+            Dim tempStr As String = response.Headers("Content-Range")
+            Dim startPosition As Long
+            If tempStr IsNot Nothing Then
+                tempStr = tempStr.Replace("bytes ", "")
+                tempStr = tempStr.Substring(0, tempStr.IndexOf("-"))
+                startPosition = Convert.ToInt64(tempStr)
+            Else
+                startPosition = 0
             End If
-        Loop Until rc = 0
+            networkStream = response.GetResponseStream
 
-        networkStream.Close()
-        fs.Close()
+            Dim nContentLength As Integer
+            nContentLength = 0
+
+            '4,Output to the file
+            blockBytes = New Byte(blockLength - 1) {}
+
+            Dim rc As Integer = 0
+            Dim readLen As Integer = 0
+            ' FileShare.ReadWrite lets several block threads hold the same file open, and OpenOrCreate
+            ' keeps bytes other blocks already wrote.
+            fs = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+            ' Each block seeks to its own offset, so the order in which blocks finish does not matter.
+            fs.Position = position
+            Do
+                ' Only the space left in the buffer is requested. Once readLen reaches blockLength the
+                ' count is 0, Read returns 0 and the loop ends.
+                rc = networkStream.Read(blockBytes, readLen, blockLength - readLen)
+                If rc > 0 Then
+                    Dim nBuffer(rc - 1) As Byte
+                    Buffer.BlockCopy(blockBytes, readLen, nBuffer, 0, nBuffer.Length)
+                    fs.Write(nBuffer, 0, nBuffer.Length)
+                    ' After the loop, position points one past the last byte written.
+                    position = position + rc
+                    readLen += nBuffer.Length
+                End If
+            Loop Until rc = 0
+
+            networkStream.Close()
+            fs.Close()
         Catch ex As Exception
             ' A network or file error ends this block only; its streams are closed.
             toolbarAppLogHelper.LogText(ex.ToString)
