@@ -722,7 +722,7 @@ Public Class DalriZoIndexer
                             For Each dupeFilesDataRow As IndexerDataSet.IndexerFilesRow In dupeFilesData
                                 Dim insertIndexerSqlCmd As New CIndexerSqlCmd
                                 insertIndexerSqlCmd.Open()
-                                insertIndexerSqlCmd.InserDupeGroups(dupeGroupForFile, dupeFilesDataRow.FileID)
+                                insertIndexerSqlCmd.InsertDupeGroups(dupeGroupForFile, dupeFilesDataRow.FileID)
                                 insertIndexerSqlCmd.Close()
                             Next
                         End If
