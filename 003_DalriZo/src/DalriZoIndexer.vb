@@ -133,7 +133,7 @@ Public Class DalriZoIndexer
                 folderID = FoldersTableAdapter.GetDataByFolderPath(FileFolder.Trim).Rows(0)("FolderID")
             End If
 
-            If IsFileExits(folderID, GetFileName(e.FullPath)) Then
+            If IsFileExists(folderID, GetFileName(e.FullPath)) Then
                 ' Gives the writing process half a second before the file is opened for hashing.
                 System.Threading.Thread.Sleep(500)
                 Dim fileHash As String = ComputeHash(e.FullPath)
@@ -182,7 +182,7 @@ Public Class DalriZoIndexer
             System.Threading.Thread.Sleep(500)
             Dim fileHash As String = ComputeHash(e.FullPath)
 
-            If IsFileExits(folderID, GetFileName(e.FullPath)) Then
+            If IsFileExists(folderID, GetFileName(e.FullPath)) Then
                 FilesTableAdapter.UpdateFileHash(fileHash, GetFileName(e.FullPath), folderID)
             Else
                 Dim fFileInfo As New IO.FileInfo(e.FullPath)
@@ -290,9 +290,9 @@ Public Class DalriZoIndexer
             System.Threading.Thread.Sleep(500)
             Dim fileHash As String = ComputeHash(e.FullPath)
 
-            If IsFileExits(folderID, GetFileName(e.FullPath)) Then
+            If IsFileExists(folderID, GetFileName(e.FullPath)) Then
                 FilesTableAdapter.UpdateFileHash(fileHash, GetFileName(e.FullPath), folderID)
-            ElseIf IsFileExits(folderID, GetFileName(e.OldFullPath)) Then
+            ElseIf IsFileExists(folderID, GetFileName(e.OldFullPath)) Then
                 Dim filesDataTable As IndexerDataSet.IndexerFilesDataTable = FilesTableAdapter.GetFileIDByPath(GetFileName(e.OldFullPath), folderID)
                 If filesDataTable.Count > 0 Then
                     Dim FileID As Integer = filesDataTable.Rows(0)("FileID")
@@ -367,7 +367,7 @@ Public Class DalriZoIndexer
 #End Region
 
 #Region " Public Functions for Indexer Service "
-    Public Function IsFileExits(ByVal folderID As Long, ByVal fileName As String) As Boolean
+    Public Function IsFileExists(ByVal folderID As Long, ByVal fileName As String) As Boolean
         Try
             Dim FilesTableAdapter As New IndexerDataSetTableAdapters.IndexerFilesTableAdapter
             FilesTableAdapter.ConnectionString = dbPathString
@@ -384,7 +384,7 @@ Public Class DalriZoIndexer
         Catch ex As Exception
             ' On an exception the function falls through and returns False, so the caller treats
             ' the file as not indexed.
-            LogText("In IsFileExits Function: " & ex.ToString & vbCrLf)
+            LogText("In IsFileExists Function: " & ex.ToString & vbCrLf)
         End Try
     End Function
 

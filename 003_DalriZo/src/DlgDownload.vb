@@ -356,7 +356,7 @@ Public Class DlgDownload
     ''' <returns>
     ''' <c>true</c> if [is file exits] [the specified URL]; otherwise, <c>false</c>.
     ''' </returns>
-    Public Function IsFileExits(ByVal folderID As Long, ByVal fileName As String) As Boolean
+    Public Function IsFileExists(ByVal folderID As Long, ByVal fileName As String) As Boolean
         Try
             Dim indexerFileTableAdapter As New IndexerFilesTableAdapter
             indexerFileTableAdapter.ConnectionString = dbPathString
@@ -369,7 +369,7 @@ Public Class DlgDownload
                 Return False
             End If
         Catch ex As Exception
-            LogText("In IsFileExits Function: " + ex.ToString + vbNewLine)
+            LogText("In IsFileExists Function: " + ex.ToString + vbNewLine)
             Return False
         End Try
     End Function

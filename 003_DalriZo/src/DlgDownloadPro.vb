@@ -669,7 +669,7 @@ Public Class DlgDownloadPro
             If (fileFullName.Substring(0, fileFullName.LastIndexOf(Path.DirectorySeparatorChar)).Equals(Path.GetTempPath().TrimEnd(Path.DirectorySeparatorChar))) Then
 
             Else
-                If IsFileExits(folderID, fileName.Trim) Then
+                If IsFileExists(folderID, fileName.Trim) Then
                     '存在则更新
                     sqlCmd.UpdateIndexerFileHashDirect(fileFullName, fileInfo.Length, DateTime.Now, _orgMD5, nNumOfLinks, nDriveSN, iNTFSIndex, 0, 0)
                 Else
@@ -689,7 +689,7 @@ Public Class DlgDownloadPro
         End Try
     End Sub
 
-    Public Function IsFileExits(ByVal folderID As Long, ByVal fileName As String) As Boolean
+    Public Function IsFileExists(ByVal folderID As Long, ByVal fileName As String) As Boolean
         Try
             Dim dbPathString As String = "Data Source = " & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Reasonable Software House Ltd\DalriZo 2011\DalriZo.sdf;Max Database Size = 2048"
 
@@ -703,7 +703,7 @@ Public Class DlgDownloadPro
                 Return False
             End If
         Catch ex As Exception
-            toolbarAppLogHelper.LogText("In IsFileExits Function: " & ex.ToString & vbCrLf)
+            toolbarAppLogHelper.LogText("In IsFileExists Function: " & ex.ToString & vbCrLf)
             Return False
         End Try
     End Function
