@@ -1,8 +1,5 @@
 Imports BandObjectLib
-Imports System.Drawing
 Imports System.Runtime.InteropServices
-Imports System
-Imports System.Diagnostics
 Imports System.IO
 Imports System.Web
 Imports System.Xml
